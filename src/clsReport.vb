@@ -59,7 +59,7 @@ Public Class clsReport
         synolorApp.Doc.AddRub(sMain(1))
         synolorApp.Construction.ULSBending.AsCalc.ReportLayer(lines.ULSBending, CurrentNoOfSections, DimConcreteULS.Section)
         'Ut Reinforcement/Reinforcement for control crack stress
-        If lines.ULSBending.Count > 0 Then synolorApp.Construction.SLSCrackWidth.AsCalc.ReportLayer(lines.SLSBending, CurrentNoOfSections, DimConcreteULS.Section)
+        If lines.SLSBending.Count > 0 And synolorApp.Construction.SLSCrackWidth.Valid Then synolorApp.Construction.SLSCrackWidth.AsCalc.ReportLayer(lines.SLSBending, CurrentNoOfSections, DimConcreteULS.Section)
 
         synolorApp.Construction.CurrentReinforcment.AsBending.Actual.Report(lines.ULSBending, CurrentNoOfSections, DimConcreteULS.Section)
 
@@ -327,7 +327,7 @@ Public Class clsReport
             synolorApp.Doc.AddText(sSCrcAp(0))
             synolorApp.Doc.AddRows(1)
             synolorApp.Doc.AddWrite(New String() {"A", "T50", "F5.2"}, New Object() {sSCrcAp(1), synolorApp.Construction.SLSCrackControl.Fieff.num})
-            synolorApp.Construction.SLSCrackControl.Force.Report(Lines.SLSBending)
+            synolorApp.Construction.SLSCrackControl.Force.Report(Lines.SLSBending, "")
             synolorApp.Doc.EndTable()
         End If
 
@@ -350,7 +350,7 @@ Public Class clsReport
             synolorApp.Doc.AddText(SSpc(0))
             synolorApp.Doc.AddRows(1)
             synolorApp.Doc.AddWrite(New String() {"A", "T50", "F5.2"}, New Object() {SSpc(1), synolorApp.Construction.SLSCrackWidth.Fieff.num})
-            synolorApp.Construction.SLSCrackWidth.Force.Report(Lines.SLSBending)
+            synolorApp.Construction.SLSCrackWidth.Force.Report(Lines.SLSBending, "")
             synolorApp.Doc.EndTable()
         End If
 
