@@ -1,0 +1,368 @@
+''' <summary>
+''' One drawn item of a view or diagram. A primitive (Linje, Diagram, ArmJarn, ...) records its data
+''' relative to the origin O = (xstartpaper + xstartgeom, zstartpaper + zstartgeom), z downward;
+''' Plot draws it with the colour, thickness and text settings current at that time. An object with
+''' only a text draws that text at O.
+''' </summary>
+Public Class clsDrawObject
+    Private Enum enumKind
+        eIngen
+        eLinje
+        ePolyLinje
+        eGeometri
+        eDiagram
+        eMattLinje
+        eUpplag
+        eKryss
+        eLegend
+        eLegendRam
+        eXaxel
+        eZaxel
+        ePappersRam
+        eArmJarn
+        eBygel
+    End Enum
+
+    Private Const Tol As Single = 3
+    Private Const MaxKrd As Single = 1000000.0F
+
+    Private m_kind As enumKind = enumKind.eIngen
+    ''' <summary>Local points of lines, polylines, curves and the polygon.</summary>
+    Private m_pts As PointF() = New PointF() {}
+    ''' <summary>Length in drawing units (scale applied) of bars, lines, axes and dimension lines.</summary>
+    Private m_len As Single
+    Private m_label As String = ""
+    Private m_n As Integer
+    Private m_tic As Single
+    Private m_skala As Single
+    Private m_textSide As Integer
+    Private m_trnKrd As New clsTrnKrd
+
+    Public Property xstartpaper As Single = 0
+    Public Property zstartpaper As Single = 0
+    Public Property xstartgeom As Single = 0
+    Public Property zstartgeom As Single = 0
+    ''' <summary>Size of symbols and of the automatic text size.</summary>
+    Public Property PixelPerPappersmm As Single = 1
+    ''' <summary>Width of the window drawn in (stored only).</summary>
+    Public Property xwindow As Single
+    Public Property LineColour As enumFarg = enumFarg.eBlack
+    Public Property FillColour As enumFarg = enumFarg.eTransparent
+    Public Property LinjeTjocklek As enumLinjeTjocklek = enumLinjeTjocklek.efin
+    ''' <summary>Em height in drawing units; 0 means 10 * PixelPerPappersmm.</summary>
+    Public Property TextSize As Single = 0
+    Public Property AlignHorizontalText As enumAlignHorizontalText = enumAlignHorizontalText.eLeft
+    Public Property AlignVerticalText As enumAlignVerticalText = enumAlignVerticalText.eBaseline
+    Public Property text As String = ""
+    ''' <summary>Index of the data row (bar, stirrup zone, fatigue segment) the object shows.</summary>
+    Public Property Id As Integer = -1
+    Public Property DiagramTyp As enumDiagramTyp = enumDiagramTyp.eingen
+
+#Region "Hit test"
+    ''' <summary>x of the origin O, in drawing units.</summary>
+    Public ReadOnly Property lxstart As Single
+        Get
+            Return xstartpaper + xstartgeom
+        End Get
+    End Property
+    ''' <summary>z of the origin O, in drawing units.</summary>
+    Public ReadOnly Property lzstart As Single
+        Get
+            Return zstartpaper + zstartgeom
+        End Get
+    End Property
+    ''' <summary>True when a point must go through TrnKrd before Klickad; no object sets it.</summary>
+    Public ReadOnly Property bTransform As Boolean
+        Get
+            Return False
+        End Get
+    End Property
+    Public ReadOnly Property TrnKrd As clsTrnKrd
+        Get
+            Return m_trnKrd
+        End Get
+    End Property
+    Public ReadOnly Property bArmJarn As Boolean
+        Get
+            Return m_kind = enumKind.eArmJarn
+        End Get
+    End Property
+    Public ReadOnly Property bBygel As Boolean
+        Get
+            Return m_kind = enumKind.eBygel
+        End Get
+    End Property
+    Public ReadOnly Property bGeometri As Boolean
+        Get
+            Return m_kind = enumKind.eGeometri
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' True if the local point (relative to O, drawing units) hits a bar (with its label above),
+    ''' a stirrup zone, the beam polygon or a line. Other kinds are never hit.
+    ''' </summary>
+    Public Function Klickad(ByVal x As Integer, ByVal y As Integer) As Boolean
+        Try
+            Select Case m_kind
+                Case enumKind.eArmJarn, enumKind.eBygel
+                    Dim th As Single = 1.2F * EffTextSize()
+                    Return x >= Math.Min(0, m_len) - Tol AndAlso x <= Math.Max(0, m_len) + Tol AndAlso y >= -(th + Tol) AndAlso y <= Tol
+                Case enumKind.eLinje
+                    Return x >= Math.Min(0, m_len) - Tol AndAlso x <= Math.Max(0, m_len) + Tol AndAlso Math.Abs(y) <= Tol
+                Case enumKind.eGeometri
+                    Dim inside As Boolean = False
+                    Dim n As Integer = m_pts.Length
+                    Dim j As Integer = n - 1
+                    For i As Integer = 0 To n - 1
+                        Dim pi As PointF = m_pts(i), pj As PointF = m_pts(j)
+                        If (pi.Y > y) <> (pj.Y > y) AndAlso x < (pj.X - pi.X) * (y - pi.Y) / (pj.Y - pi.Y) + pi.X Then inside = Not inside
+                        j = i
+                    Next
+                    Return inside
+            End Select
+        Catch
+        End Try
+        Return False
+    End Function
+#End Region
+
+#Region "Primitives"
+    ''' <summary>Horizontal line from O, lengd * scale long.</summary>
+    Public Sub Linje(ByVal scale As Single, ByVal lengd As Single)
+        m_kind = enumKind.eLinje
+        m_len = lengd * scale
+    End Sub
+
+    ''' <summary>Open polyline through (x*scale, z*scale); the lists are copied.</summary>
+    Public Sub PolyLinje(ByVal scale As Single, ByVal x As List(Of Single), ByVal z As List(Of Single))
+        m_kind = enumKind.ePolyLinje
+        m_pts = Punkter(x, z, scale, scale)
+    End Sub
+
+    ''' <summary>Filled polygon through (xy(0,k), xy(1,k)) * scale for k = iFirst..iLast.</summary>
+    Public Sub Geometri(ByVal iFirst As Integer, ByVal scale As Single, ByVal xy(,) As Single, ByVal iLast As Integer, ByVal bFlag As Boolean)
+        m_kind = enumKind.eGeometri
+        Dim lst As New List(Of PointF)
+        If xy IsNot Nothing Then
+            For k As Integer = Math.Max(iFirst, 0) To Math.Min(iLast, xy.GetUpperBound(1))
+                lst.Add(New PointF(xy(0, k) * scale, xy(1, k) * scale))
+            Next
+        End If
+        m_pts = lst.ToArray()
+    End Sub
+
+    ''' <summary>Curve through (x*xscale, -y*yscale): values are plotted upward. The lists are copied.</summary>
+    Public Sub Diagram(ByVal typ As enumDiagramTyp, ByVal xscale As Single, ByVal yscale As Single, ByVal x As List(Of Single), ByVal y As List(Of Single))
+        m_kind = enumKind.eDiagram
+        m_pts = Punkter(x, y, xscale, -yscale)
+    End Sub
+
+    ''' <summary>Dimension line of lengd * scale with its label (text, or the length in m) above (0) or below (1).</summary>
+    Public Sub MattLinjexy(ByVal scale As Single, ByVal lengd As Single, Optional ByVal text As String = "", Optional ByVal textSide As Integer = 0)
+        m_kind = enumKind.eMattLinje
+        m_len = lengd * scale
+        m_label = If(String.IsNullOrEmpty(text), lengd.ToString("0.00") & " m", text)
+        m_textSide = textSide
+    End Sub
+
+    ''' <summary>Support triangle with its apex at O, labelled text and n under it.</summary>
+    Public Sub Upplag(ByVal n As Integer, ByVal text As String)
+        m_kind = enumKind.eUpplag
+        m_label = text & n.ToString()
+    End Sub
+
+    ''' <summary>A cross at O marking a section.</summary>
+    Public Sub Kryss()
+        m_kind = enumKind.eKryss
+    End Sub
+
+    ''' <summary>Legend row n: a colour box in LineColour and the text.</summary>
+    Public Sub Legend(ByVal n As Integer, ByVal text As String)
+        m_kind = enumKind.eLegend
+        m_n = n
+        m_label = If(text, "")
+    End Sub
+
+    ''' <summary>Frame round legend rows 0..n; text (the last row) sets the width.</summary>
+    Public Sub LegendRam(ByVal n As Integer, ByVal text As String)
+        m_kind = enumKind.eLegendRam
+        m_n = n
+        m_label = If(text, "")
+    End Sub
+
+    ''' <summary>Horizontal axis from O, lengd * scale long.</summary>
+    Public Sub Xaxel(ByVal scale As Single, ByVal lengd As Single)
+        m_kind = enumKind.eXaxel
+        m_len = lengd * scale
+    End Sub
+
+    ''' <summary>Vertical value axis of lengd value units (negative downward) with ticks every tic, labelled to the right.</summary>
+    Public Sub Zaxel(ByVal skala As Single, ByVal tic As Single, ByVal lengd As Single)
+        m_kind = enumKind.eZaxel
+        m_skala = skala
+        m_tic = tic
+        m_len = lengd
+    End Sub
+
+    ''' <summary>Frame round the whole window (absolute, O is ignored).</summary>
+    Public Sub PappersRam(ByVal xwindow As Integer, ByVal zwindow As Integer)
+        m_kind = enumKind.ePappersRam
+        m_pts = {New PointF(0, 0), New PointF(xwindow - 1, 0), New PointF(xwindow - 1, zwindow - 1), New PointF(0, zwindow - 1), New PointF(0, 0)}
+    End Sub
+
+    ''' <summary>A longitudinal bar of lengd * scale with its label; right-click opens the bar.</summary>
+    Public Sub ArmJarn(ByVal scale As Single, ByVal lengd As Single, ByVal text As String)
+        m_kind = enumKind.eArmJarn
+        m_len = lengd * scale
+        m_label = If(text, "")
+    End Sub
+
+    ''' <summary>A stirrup zone of lengd * scale with its label; right-click opens the zone.</summary>
+    Public Sub Bygel(ByVal scale As Single, ByVal lengd As Single, ByVal text As String)
+        m_kind = enumKind.eBygel
+        m_len = lengd * scale
+        m_label = If(text, "")
+    End Sub
+
+    Private Shared Function Punkter(ByVal x As List(Of Single), ByVal y As List(Of Single), ByVal xscale As Single, ByVal yscale As Single) As PointF()
+        Dim lst As New List(Of PointF)
+        If x IsNot Nothing AndAlso y IsNot Nothing Then
+            For k As Integer = 0 To Math.Min(x.Count, y.Count) - 1
+                lst.Add(New PointF(x(k) * xscale, y(k) * yscale))
+            Next
+        End If
+        Return lst.ToArray()
+    End Function
+#End Region
+
+#Region "Plot"
+    Private Function EffTextSize() As Single
+        If TextSize > 0 Then Return TextSize
+        Dim ts As Single = 10 * PixelPerPappersmm
+        Return If(ts > 0, ts, 10)
+    End Function
+
+    Private Shared Function Ok(ByVal p As PointF) As Boolean
+        Return Not (Single.IsNaN(p.X) OrElse Single.IsNaN(p.Y) OrElse Single.IsInfinity(p.X) OrElse Single.IsInfinity(p.Y))
+    End Function
+
+    Private Shared Function Klamp(ByVal p As PointF) As PointF
+        Return New PointF(Math.Max(-MaxKrd, Math.Min(MaxKrd, p.X)), Math.Max(-MaxKrd, Math.Min(MaxKrd, p.Y)))
+    End Function
+
+    Private Shared Function Rena(ByVal pts As IEnumerable(Of PointF)) As PointF()
+        Return pts.Where(AddressOf Ok).Select(AddressOf Klamp).ToArray()
+    End Function
+
+    Private Shared Sub Linjer(ByVal g As Graphics, ByVal pen As Pen, ByVal ParamArray pts As PointF())
+        Dim p As PointF() = Rena(pts)
+        If p.Length >= 2 Then g.DrawLines(pen, p)
+    End Sub
+
+    ''' <summary>Draws the object. The two flags (screen, printer) make no difference.</summary>
+    Public Sub Plot(ByVal g As Graphics, ByVal bScreen As Boolean, ByVal bPrinter As Boolean)
+        If m_kind = enumKind.eIngen AndAlso String.IsNullOrEmpty(text) Then Return
+        Dim st As Drawing2D.GraphicsState = Nothing
+        Dim pen As Pen = Nothing
+        Dim font As Font = Nothing
+        Dim brush As SolidBrush = Nothing
+        Try
+            st = g.Save()
+            Dim width As Single = If(LinjeTjocklek = enumLinjeTjocklek.egrov, 4, If(LinjeTjocklek = enumLinjeTjocklek.etjock, 2, 1))
+            Dim colour As Color = clsColour.GetFarg(LineColour).Color
+            pen = New Pen(colour, width)
+            Dim ts As Single = EffTextSize()
+            font = New Font(FontFamily.GenericSansSerif, ts, FontStyle.Regular, GraphicsUnit.World)
+            brush = New SolidBrush(colour)
+            Dim p As Single = PixelPerPappersmm
+            If m_kind = enumKind.ePappersRam Then
+                Linjer(g, pen, m_pts)
+                Return
+            End If
+            Dim o As PointF = New PointF(lxstart, lzstart)
+            If Not Ok(o) Then Return
+            o = Klamp(o)
+            g.TranslateTransform(o.X, o.Y)
+
+            Select Case m_kind
+                Case enumKind.eLinje, enumKind.eXaxel
+                    Linjer(g, pen, New PointF(0, 0), New PointF(m_len, 0))
+                Case enumKind.ePolyLinje, enumKind.eDiagram
+                    Linjer(g, pen, m_pts)
+                Case enumKind.eGeometri
+                    Dim pts As PointF() = Rena(m_pts)
+                    If pts.Length >= 3 Then
+                        g.FillPolygon(clsColour.GetBrush(FillColour), pts)
+                        g.DrawPolygon(pen, pts)
+                    End If
+                Case enumKind.eMattLinje
+                    Linjer(g, pen, New PointF(0, 0), New PointF(m_len, 0))
+                    For Each xe As Single In {0, m_len}
+                        Linjer(g, pen, New PointF(xe - 2 * p, 2 * p), New PointF(xe + 2 * p, -2 * p))
+                        Linjer(g, pen, New PointF(xe, -4 * p), New PointF(xe, 4 * p))
+                    Next
+                    If m_textSide = 1 Then
+                        SkrivText(g, font, brush, m_label, m_len / 2, 2, enumAlignHorizontalText.eCenter, enumAlignVerticalText.eTop)
+                    Else
+                        SkrivText(g, font, brush, m_label, m_len / 2, -2, enumAlignHorizontalText.eCenter, enumAlignVerticalText.eBottom)
+                    End If
+                Case enumKind.eUpplag
+                    Linjer(g, pen, New PointF(0, 0), New PointF(-5 * p, 8 * p), New PointF(5 * p, 8 * p), New PointF(0, 0))
+                    SkrivText(g, font, brush, m_label, 0, 9 * p, enumAlignHorizontalText.eCenter, enumAlignVerticalText.eTop)
+                Case enumKind.eKryss
+                    Linjer(g, pen, New PointF(-3 * p, -3 * p), New PointF(3 * p, 3 * p))
+                    Linjer(g, pen, New PointF(-3 * p, 3 * p), New PointF(3 * p, -3 * p))
+                Case enumKind.eLegend
+                    Dim r As Single = m_n * 1.5F * ts
+                    g.FillRectangle(clsColour.GetBrush(LineColour), 0, r + 0.2F * ts, 2 * ts, 0.6F * ts)
+                    SkrivText(g, font, Brushes.Black, m_label, 2.5F * ts, r + 0.5F * ts, enumAlignHorizontalText.eLeft, enumAlignVerticalText.eMiddle)
+                Case enumKind.eLegendRam
+                    Dim w As Single = g.MeasureString(m_label, font).Width
+                    g.DrawRectangle(pen, -0.5F * ts, -0.25F * ts, 3.5F * ts + w, (m_n + 1) * 1.5F * ts + 0.5F * ts)
+                Case enumKind.eZaxel
+                    Linjer(g, pen, New PointF(0, 0), New PointF(0, -m_len * m_skala))
+                    If m_tic <> 0 AndAlso Not Single.IsNaN(m_tic) AndAlso Not Single.IsInfinity(m_tic) Then
+                        Dim nt As Integer = CInt(Math.Min(100, Math.Max(0, Math.Floor(m_len / m_tic + 0.0001))))
+                        For k As Integer = 1 To nt
+                            Dim z As Single = -k * m_tic * m_skala
+                            Linjer(g, pen, New PointF(-2 * p, z), New PointF(2 * p, z))
+                            SkrivText(g, font, brush, (k * m_tic).ToString("0.###"), 3 * p, z, enumAlignHorizontalText.eLeft, enumAlignVerticalText.eMiddle)
+                        Next
+                    End If
+                Case enumKind.eArmJarn, enumKind.eBygel
+                    Linjer(g, pen, New PointF(0, 0), New PointF(m_len, 0))
+                    Linjer(g, pen, New PointF(0, -2 * p), New PointF(0, 2 * p))
+                    Linjer(g, pen, New PointF(m_len, -2 * p), New PointF(m_len, 2 * p))
+                    SkrivText(g, font, brush, m_label, m_len / 2, -1, AlignHorizontalText, AlignVerticalText)
+            End Select
+            If Not String.IsNullOrEmpty(text) Then SkrivText(g, font, brush, text, 0, 0, AlignHorizontalText, AlignVerticalText)
+        Catch
+        Finally
+            If pen IsNot Nothing Then pen.Dispose()
+            If font IsNot Nothing Then font.Dispose()
+            If brush IsNot Nothing Then brush.Dispose()
+            If st IsNot Nothing Then g.Restore(st)
+        End Try
+    End Sub
+
+    ''' <summary>Draws s with its box placed at (x, z) by the two alignments.</summary>
+    Private Shared Sub SkrivText(ByVal g As Graphics, ByVal font As Font, ByVal brush As Brush, ByVal s As String, ByVal x As Single, ByVal z As Single, ByVal ah As enumAlignHorizontalText, ByVal av As enumAlignVerticalText)
+        If String.IsNullOrEmpty(s) OrElse Single.IsNaN(x) OrElse Single.IsNaN(z) Then Return
+        Dim sz As SizeF = g.MeasureString(s, font)
+        Select Case ah
+            Case enumAlignHorizontalText.eCenter : x -= sz.Width / 2
+            Case enumAlignHorizontalText.eRight : x -= sz.Width
+        End Select
+        Select Case av
+            Case enumAlignVerticalText.eMiddle : z -= sz.Height / 2
+            Case enumAlignVerticalText.eBottom : z -= sz.Height
+            Case enumAlignVerticalText.eBaseline
+                Dim ff As FontFamily = font.FontFamily
+                z -= font.Size * ff.GetCellAscent(FontStyle.Regular) / ff.GetEmHeight(FontStyle.Regular)
+        End Select
+        Dim pt As PointF = Klamp(New PointF(x, z))
+        g.DrawString(s, font, brush, pt.X, pt.Y)
+    End Sub
+#End Region
+End Class
