@@ -379,7 +379,7 @@ Partial Public Class clsGraphics
             dr.zstartpaper = zstart
             ' Otherwise the dimension line is offset from zstart by the beam's greatest height at
             ' this scale.
-            dr.zstartgeom = zstart + synolorApp.Construction.Geometry.path.MaxHojd * xyscalegeom
+            dr.zstartgeom = synolorApp.Construction.Geometry.path.MaxHojd * xyscalegeom
             dr.MattLinjexy(xyscalegeom, synolorApp.Construction.CurrentReinforcment.Lengd, , 1)
         End If
 
@@ -434,9 +434,9 @@ Partial Public Class clsGraphics
             ' CurrentNoOfSections - 1.
             For i = 1 To CurrentNoOfSections - 1
                 synolorApp.Construction.Geometry.path.Load(i)
+                Dim scrd_n As Single = synolorApp.Construction.Geometry.path.scrd.num
 
                 If synolorApp.Construction.Fatigue.StatusList(i - 1).Count > 0 Then
-                    Dim scrd_n As Single = synolorApp.Construction.Geometry.path.scrd.num
                     Dim dr As clsDrawObject = Nothing
                     dr = New clsDrawObject
                     dr.xstartpaper = xstart + scrd * xyscalegeom
@@ -447,9 +447,8 @@ Partial Public Class clsGraphics
                     ' Id ties the drawn segment to its StatusList index.
                     dr.Id = i - 1
                     drawObjects.Add(dr)
-                    scrd = scrd_n
-
                 End If
+                scrd = scrd_n
             Next
         End If
     End Sub
@@ -713,7 +712,6 @@ Partial Public Class clsGraphics
         ' % of the window height from zstart. With zstart 0 and zwindow 500 it is 400.
         Dim zdh As Single = (zstart + zwindow * 0.8)  'Flyttad
         Dim maxValue(0) As Single
-        Dim kant As enumKant
         Dim FatInitSst As Single = synolorApp.Construction.Fatigue.Lambda_s_span.num
         ' The scale uses the largest Sst of the whole fatigue model, so every line and envelope is
         ' drawn on one common scale.
@@ -759,7 +757,7 @@ Partial Public Class clsGraphics
                 dr.xwindow = xwindow
                 dr.xstartpaper = xstart
                 dr.zstartpaper = zdh
-                If kant = enumKant.eok Then
+                If env = enumEnvelope.min Then
                     dr.LineColour = enumFarg.eBlue
                 Else
                     dr.LineColour = enumFarg.eGreen
@@ -919,7 +917,7 @@ Partial Public Class clsGraphics
     ''' Writes every flag back to user settings and saves them. My.Settings.Save makes the values
     ''' last beyond this session.
     ''' </summary>
-    Private Sub SetSettings()
+    Public Sub SetSettings()
         My.Settings.BendingAmount_min = ifBendingAmount_min.Value
         My.Settings.BendingAmount_max = ifBendingAmount_max.Value
         My.Settings.ShearAmount = ifShearAmount.Value
@@ -1063,7 +1061,7 @@ Partial Public Class clsGraphics
             dr.Zaxel(skala.Skala, skala.TicMax, skala.LengdMax)
             drawObjects.Add(dr)
         End If
-        Dim str As String = "As ULS displaced"
+        Dim str As String = "Aso"
         Dim a As Single = 12 / scale
         Dim b As Single = (xwindow - 150) / scale
         Dim d As Double = zwindow * 0.02
@@ -1088,7 +1086,7 @@ Partial Public Class clsGraphics
                 Case 4
                     dr.LineColour = enumFarg.eRed : dr.Legend(n, "Fatigue")
                 Case 5
-                    dr.LineColour = enumFarg.eBlack : dr.Legend(n, str)
+                    dr.LineColour = enumFarg.eBrown : dr.Legend(n, str)
             End Select
             drawObjects.Add(dr)
             n += 1
