@@ -1,0 +1,115 @@
+Imports System.Globalization
+Imports System.Text
+
+''' <summary>
+''' The values of the input file, keyed by (enumInPar, id, row) and kept as invariant text, so integer
+''' and single getters read every setter.
+''' File: UTF-8, first line "#synolor-input 1", then "Name TAB id TAB row TAB value" per key.
+''' </summary>
+Public Class clsInputParam
+    Private Const szHeader As String = "#synolor-input 1"
+    Private m_Values As New Dictionary(Of (enumInPar, Integer, Integer), String)
+
+    Public Sub SetIndataParamSingle(ByVal e As enumInPar, ByVal value As Single, ByVal id As Integer, ByVal row As Integer)
+        m_Values((e, id, row)) = value.ToString("R", CultureInfo.InvariantCulture)
+    End Sub
+
+    Public Function GetIndataParamSingle(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As Single
+        Return CSng(GetDouble(e, id, row))
+    End Function
+
+    Public Sub SetIndataParamInteger(ByVal e As enumInPar, ByVal value As Integer, ByVal id As Integer, ByVal row As Integer)
+        m_Values((e, id, row)) = value.ToString(CultureInfo.InvariantCulture)
+    End Sub
+
+    Public Function GetIndataParamInteger(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As Integer
+        Return CInt(GetDouble(e, id, row))
+    End Function
+
+    Public Sub SetIndataParamText(ByVal e As enumInPar, ByVal value As String, ByVal id As Integer, ByVal row As Integer)
+        m_Values((e, id, row)) = If(value, "")
+    End Sub
+
+    Public Function GetIndataParamText(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As String
+        Dim s As String = Nothing
+        If m_Values.TryGetValue((e, id, row), s) Then Return s
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' True when the key is in the store.
+    ''' </summary>
+    Public Function GetOmIndataDefinierat(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As Boolean
+        Return m_Values.ContainsKey((e, id, row))
+    End Function
+
+    Public Sub Clear()
+        m_Values.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Replaces the store with the file's keys. Comment lines, unknown names and malformed lines are skipped.
+    ''' </summary>
+    Public Function Load(ByVal path As String) As Boolean
+        Dim lines() As String = File.ReadAllLines(path, Encoding.UTF8)
+        If lines.Length = 0 OrElse lines(0).Trim() <> szHeader Then Return False
+        m_Values.Clear()
+        For Each line As String In lines
+            If line.StartsWith("#") Then Continue For
+            Dim f() As String = line.Split(ControlChars.Tab)
+            If f.Length <> 4 Then Continue For
+            Dim e As enumInPar
+            Dim id, row As Integer
+            If Not [Enum].TryParse(f(0), False, e) OrElse Not [Enum].IsDefined(GetType(enumInPar), e) Then Continue For
+            If Not Integer.TryParse(f(1), NumberStyles.Integer, CultureInfo.InvariantCulture, id) Then Continue For
+            If Not Integer.TryParse(f(2), NumberStyles.Integer, CultureInfo.InvariantCulture, row) Then Continue For
+            m_Values((e, id, row)) = Unescape(f(3))
+        Next
+        Return True
+    End Function
+
+    Public Function Save(ByVal path As String) As Boolean
+        Dim sb As New StringBuilder()
+        sb.Append(szHeader).Append(vbLf)
+        For Each kv In m_Values.OrderBy(Function(k) k.Key.Item1.ToString(), StringComparer.Ordinal).ThenBy(Function(k) k.Key.Item2).ThenBy(Function(k) k.Key.Item3)
+            sb.Append(kv.Key.Item1.ToString()).Append(ControlChars.Tab)
+            sb.Append(kv.Key.Item2.ToString(CultureInfo.InvariantCulture)).Append(ControlChars.Tab)
+            sb.Append(kv.Key.Item3.ToString(CultureInfo.InvariantCulture)).Append(ControlChars.Tab)
+            sb.Append(Escape(kv.Value)).Append(vbLf)
+        Next
+        File.WriteAllText(path, sb.ToString(), New UTF8Encoding(False))
+        Return True
+    End Function
+
+    Private Function GetDouble(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As Double
+        Dim s As String = Nothing
+        Dim v As Double
+        If m_Values.TryGetValue((e, id, row), s) AndAlso Double.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, v) Then Return v
+        Return 0
+    End Function
+
+    Private Shared Function Escape(ByVal s As String) As String
+        Return s.Replace("\", "\\").Replace(vbTab, "\t").Replace(vbCr, "\r").Replace(vbLf, "\n")
+    End Function
+
+    Private Shared Function Unescape(ByVal s As String) As String
+        Dim sb As New StringBuilder()
+        Dim i As Integer = 0
+        While i < s.Length
+            Dim c As Char = s(i)
+            If c = "\"c AndAlso i + 1 < s.Length Then
+                i += 1
+                Select Case s(i)
+                    Case "t"c : sb.Append(ControlChars.Tab)
+                    Case "n"c : sb.Append(ControlChars.Lf)
+                    Case "r"c : sb.Append(ControlChars.Cr)
+                    Case Else : sb.Append(s(i))
+                End Select
+            Else
+                sb.Append(c)
+            End If
+            i += 1
+        End While
+        Return sb.ToString()
+    End Function
+End Class
