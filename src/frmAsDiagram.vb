@@ -1,0 +1,18 @@
+''' <summary>
+''' Bending reinforcement requirement (eBendingDemand), opened as a modal window from the main window.
+''' </summary>
+Public Class frmAsDiagram
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Protected Overrides ReadOnly Property Kind As enumGraphics
+        Get
+            Return enumGraphics.eBendingDemand
+        End Get
+    End Property
+
+    Protected Overrides Sub ShowSettings()
+        synolorApp.frm.ShowDlgModal(Me, dlgInstAsDiagram)
+    End Sub
+End Class
