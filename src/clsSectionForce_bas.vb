@@ -170,23 +170,22 @@ Public Class clsSectionForce_bas
         SectionForceList.Clear()
         CountList.Clear()
         For i = 0 To NoOfSections - 1
-            ' Only MEdmax is set. The other five values are whatever Me.SectionForce held from its
-            ' last use.
-            Me.SectionForce.MEdmax = 0.1F
+            ' Only MEdmax is set; the other five values are zero.
+            Me.SectionForce = New structSectionForce_NMV With {.MEdmax = 0.1F}
             Me.keySectionForce.Line = 0
             Me.keySectionForce.Section = i
             SectionForceList.Add(Me.keySectionForce, Me.SectionForce)
+            SetCount(keySectionForce)
         Next
-        SetCount(keySectionForce)
     End Sub
     Public Sub Add(NoOfSections As Integer)
         For i = Me.Count(0) To NoOfSections - 1
-            Me.SectionForce.MEdmax = 0.1F
+            Me.SectionForce = New structSectionForce_NMV With {.MEdmax = 0.1F}
             Me.keySectionForce.Line = 0
             Me.keySectionForce.Section = i
             SectionForceList.Add(Me.keySectionForce, Me.SectionForce)
+            SetCount(keySectionForce)
         Next
-        SetCount(keySectionForce)
     End Sub
     Public Function Desc() As String
         Select Case Me.Type

@@ -113,31 +113,30 @@ Public Class clsSectionShearForce_bas
 
         For i = 0 To NoOfSections - 1
 
-            SectionForce.VEd = 0.1
+            SectionForce = New structSectionShearForce With {.VEd = 0.1}
             keyForce.Line = 0
             keyForce.Section = i
             SectionForceList.Add(keyForce, SectionForce)
+            SetCount(keyForce)
         Next
-        ' Records the last key of the loop, i.e. section NoOfSections - 1.
-        SetCount(keyForce)
 
     End Sub
     Public Sub Add(NoOfSections As Int32)
         Dim i As Int32
         For i = count(0) To NoOfSections - 1
-            SectionForce.VEd = 0.1
+            SectionForce = New structSectionShearForce With {.VEd = 0.1}
             keyForce.Line = 0
             keyForce.Section = i
             SectionForceList.Add(keyForce, SectionForce)
+            SetCount(keyForce)
         Next
-        SetCount(keyForce)
     End Sub
 
     ''' <summary>
-    ''' Only NEd, MEd and VEd are checked; VpEd and the min/max fields do not count as changes.
+    ''' NEd, MEd, VEd and VpEd are checked; the min/max fields do not count as changes.
     ''' </summary>
     Public Overridable Function Modifierad() As Boolean
-        Modifierad = MEd.Modifierad Or NEd.Modifierad Or VEd.Modifierad
+        Modifierad = MEd.Modifierad Or NEd.Modifierad Or VEd.Modifierad Or VpEd.Modifierad
     End Function
 
     Public Function Modifierad_SetIndataParam() As Boolean
@@ -150,7 +149,7 @@ Public Class clsSectionShearForce_bas
     ''' <summary>
     ''' Writes at input-parameter scale (stored value * 1000). The parameter index is the
     ''' enumeration position, not the key's Section, and Line is not written, so entries of all
-    ''' lines go out as one run of indices. VpEd is not written.
+    ''' lines go out as one run of indices.
     ''' </summary>
     Public Overridable Sub SetIndataParam()
         Dim Section As Int32 = 0
@@ -161,6 +160,7 @@ Public Class clsSectionShearForce_bas
                 synolorApp.InputParam.SetIndataParamSingle(enumInPar.eSnittkraft_ULS_Idx_NEd, Element.Value.NEd * 1000, Section, 0)
                 synolorApp.InputParam.SetIndataParamSingle(enumInPar.eSnittkraft_ULS_Idx_MEd, Element.Value.MEd * 1000, Section, 0)
                 synolorApp.InputParam.SetIndataParamSingle(enumInPar.eSnittkraft_ULS_Idx_VEd, Element.Value.VEd * 1000, Section, 0)
+                synolorApp.InputParam.SetIndataParamSingle(enumInPar.eSnittkraft_ULS_Idx_VpEd, Element.Value.VpEd * 1000, Section, 0)
                 Section = Section + 1
 
             Next
@@ -180,6 +180,7 @@ Public Class clsSectionShearForce_bas
             SectionForce.NEd = synolorApp.InputParam.GetIndataParamSingle(enumInPar.eSnittkraft_ULS_Idx_NEd, Section, 0) / 1000
             SectionForce.MEd = synolorApp.InputParam.GetIndataParamSingle(enumInPar.eSnittkraft_ULS_Idx_MEd, Section, 0) / 1000
             SectionForce.VEd = synolorApp.InputParam.GetIndataParamSingle(enumInPar.eSnittkraft_ULS_Idx_VEd, Section, 0) / 1000
+            SectionForce.VpEd = synolorApp.InputParam.GetIndataParamSingle(enumInPar.eSnittkraft_ULS_Idx_VpEd, Section, 0) / 1000
             keyForce.Line = 0
             keyForce.Section = Section
 
