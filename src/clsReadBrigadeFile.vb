@@ -152,7 +152,8 @@ Public Class clsReadBrigadeFile
                         For Each szNode In {e.Node1, e.Node2, e.Node3, e.Node4}
                             If szNode IsNot Nothing Then nodes.Add(CInt(szNode))
                         Next
-                        .List.Add(New StructShape With {.Nodes = nodes, .Display = True, .Color = enumFarg.eGrey, .Id = .List.Count})
+                        Dim k As Integer = .List.Count
+                        .List.Add(New StructShape With {.Nodes = nodes, .Display = True, .Color = enumFarg.eGrey, .Id = k})
                     End If
                 Next
             End If

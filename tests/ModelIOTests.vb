@@ -1,0 +1,176 @@
+''' <summary>
+''' Model IO: the XML result file into the force holders, its refusal, the force reductions over
+''' supports, the CSV import of stirrup zones and the input-file round trip of the forces.
+''' </summary>
+Public Class ModelIOTests
+
+    Private Shared Function DataFile(ByVal name As String) As String
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do While dir IsNot Nothing
+            Dim f As String = Path.Combine(dir, "tests", "data", name)
+            If File.Exists(f) Then Return f
+            dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Throw New FileNotFoundException(name)
+    End Function
+
+    ''' <summary>A new app with tests/data/twolines.xml read.</summary>
+    Private Shared Function ReadTwoLines() As clsConcreteDesigner
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        Assert.True(c.ReadSectionForceFile(DataFile("twolines.xml")))
+        Return c
+    End Function
+
+    <Fact>
+    Public Sub ReadXml_KeepsConcurrentEnvelopes_AndEveryLineInEveryHolder()
+        Dim c = ReadTwoLines()
+        Assert.Equal(2, clsLines.Count)
+        Assert.Equal("Girder 2", clsLines.desc(1))
+        Assert.EndsWith("twolines.xml", c.ReadBrigadeFile.FileName)
+
+        ' Line 0, section 1 has two ULS combinations: the max envelope comes from ULS1 (M 900),
+        ' the min one from ULS2 (M -200), each with its own N and V.
+        Dim fe = c.ULSBending.Force.GetForce(0, 1)
+        Assert.Equal({20.0F, -200.0F, -10.0F, -50.0F, 900.0F, 20.0F}, {fe.NEdmin, fe.MEdmin, fe.VEdmin, fe.NEdmax, fe.MEdmax, fe.VEdmax})
+        ' Shear keeps the set with the largest |V|: ULS2's Vmin (-180, Vp 12); stored in MN.
+        Dim n, m, v, vp As Single
+        c.ULSShear.Force.Load(0, 1, n, m, v, vp)
+        Assert.Equal({0.005F, 0.05F, -0.18F, 0.012F}, {n, m, v, vp})
+
+        Dim holders As clsSectionForce_bas() = {c.ULSBending.Force, c.SLSCrackControl.Force, c.SLSCrackWidth.Force,
+            c.Fatigue.PermBending, c.Fatigue.VarBending, c.Fatigue.CyclicBending,
+            c.Fatigue.PermShear, c.Fatigue.VarShear, c.Fatigue.CyclicShear}
+        For Each h In holders
+            Assert.Equal(5, h.Count(0))
+            Assert.Equal(5, h.Count(1))
+            Assert.False(h.SetAndGetIndataParam)
+        Next
+        Assert.Equal(5, c.ULSShear.Force.count(1))
+        ' Results missing in the file read as zeros; fatigue shear comes from Vmax/Vmin.
+        Assert.Equal(0.0F, c.SLSCrackControl.Force.GetForce(1, 1).MEdmax)
+        Assert.Equal(400.0F, c.SLSCrackWidth.Force.GetForce(1, 1).MEdmax)
+        Assert.Equal(300.0F, c.Fatigue.CyclicBending.GetForce(0, 1).MEdmax)
+        Assert.Equal(40.0F, c.Fatigue.CyclicShear.GetForce(0, 1).VEdmax)
+        Assert.Equal(-35.0F, c.Fatigue.VarShear.GetForce(1, 2).VEdmin)
+
+        Assert.Equal({0}, c.ReadBrigadeFile.HasULSShear.ToArray())
+        Assert.Equal({0, 1}, c.ReadBrigadeFile.HasSLS.ToArray())
+        Assert.Equal({0, 1}, c.ReadBrigadeFile.HasFatigue.ToArray())
+        ' Two shell elements (the beam element is skipped) over six nodes.
+        Assert.Equal(2, c.Geometry.Shapes.List.Count)
+        Assert.Equal({2, 3, 6, 5}, c.Geometry.Shapes.List(1).Nodes.ToArray())
+        Assert.Equal(10.0, c.Geometry.Shapes.NodeRepresentations(5).xcoord)
+    End Sub
+
+    <Fact>
+    Public Sub CheckInput_RefusesUnequalSectionCounts_TooManySections_AndNoLines()
+        Dim bad = clsBrigadeReaderHelper.GetInputObject(DataFile("badsections.xml"))
+        Assert.Contains("same number of sections", clsReadBrigadeFile.CheckInput(bad, 999))
+        Dim good = clsBrigadeReaderHelper.GetInputObject(DataFile("twolines.xml"))
+        Assert.Equal("", clsReadBrigadeFile.CheckInput(good, 999))
+        Assert.NotEqual("", clsReadBrigadeFile.CheckInput(good, 4))
+        Assert.NotEqual("", clsReadBrigadeFile.CheckInput(New Input(), 999))
+    End Sub
+
+    <Fact>
+    Public Sub ForceReduction_Rb8_SupportEdge_FEElementEdge_ThroughGetDimMd()
+        Dim c = ReadTwoLines()
+        ' One row per support section (0, 10 and 20 m), none reducing.
+        Assert.Equal({0, 2, 4}, c.ForceReduction.list.Select(Function(r) r.Section).ToArray())
+        Dim row = c.ForceReduction.list(1)
+        Assert.Equal(enumForceRowReduction.None, row.eMoment)
+        Assert.Equal(1, row.RedSection)
+        Assert.True(row.Left)
+        row.UpplagsBredd.num = 0.4F
+
+        Dim f = c.ULSBending.Force
+        Dim n, mmin, v, n2, mmax, v2 As Single
+        Dim Md = Sub(line As Integer, e As enumForceRowReduction, bLeft As Boolean)
+                     row.eMoment = e
+                     row.Left = bLeft
+                     c.ForceReduction.UpdateIndex()
+                     f.GetDimMd(line, 2, n, mmin, v, n2, mmax, v2)
+                 End Sub
+        Md(0, enumForceRowReduction.None, True)
+        Assert.Equal(-1.2F, mmin, 4)
+        ' rb8: |V|·b/4 off |M| (V -500 and 300 kN, b 0.4 m).
+        Md(0, enumForceRowReduction.rb8, True)
+        Assert.Equal(-1.15F, mmin, 4)
+        Assert.Equal(-0.23F, mmax, 4)
+        ' Support edge 0.2 m before section 2 (9.8 m), between -200 at 5 m and -1200 at 10 m.
+        Md(0, enumForceRowReduction.SupportEdge, True)
+        Assert.Equal(-1.16F, mmin, 4)
+        Assert.Equal(-0.156F, mmax, 4)
+        Md(0, enumForceRowReduction.SupportEdge, False)
+        Assert.Equal(-0.24F, mmin, 4)
+        ' FE element edge: the moments of RedSection; the row applies on every line.
+        Md(0, enumForceRowReduction.FE_ElementEdge, True)
+        Assert.Equal({-0.2F, 0.9F}, {mmin, mmax})
+        Md(1, enumForceRowReduction.FE_ElementEdge, True)
+        Assert.Equal({-0.08F, 0.7F}, {mmin, mmax})
+        Assert.Equal(-0.42F, v, 4)
+    End Sub
+
+    <Fact>
+    Public Sub CsvImport_StirrupZones_SemicolonHeader_ColumnsByName()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim f As String = Path.GetTempFileName()
+        File.WriteAllLines(f, {"Teta; Diam ;xSlut;Area;xStart;AntalSkar;Beta;Note", "45;0.012;4;0.0005;0;2;90;a", "30;0.010;10;0.0003;4;4;90"})
+        Dim data = basSynolorApp.synolorApp.Construction.CurrentReinforcment.AsShear.Data
+        data.GetValuesFromCsvFile(f)
+        File.Delete(f)
+        Assert.Equal(2, data.count)
+        data.Load(1)
+        Assert.Equal({4.0F, 10.0F, 0.01F, 4.0F}, {data.xBeg.num, data.xEnd.num, data.Diameter.num, data.AntalSkar.num})
+
+        ' Comma header, a column the header lacks, a short row.
+        Dim csv As New clsReadCsvValues With {.Cols = 1}
+        csv.Col = 0 : csv.ColName = "b"
+        csv.Col = 2 : csv.ColName = "zz"
+        csv.Init("a, B ,c")
+        csv.ValuesFormCsvString("1, 2 ,3")
+        Assert.Equal({"2", ""}, {csv.GetColValue(0), csv.GetColValue(2)})
+        csv.ValuesFormCsvString("1")
+        Assert.Equal("", csv.GetColValue(0))
+    End Sub
+
+    <Fact>
+    Public Sub InputFile_RoundTrip_SiblingXml_VpEd_AndReductions()
+        Dim c = ReadTwoLines()
+        c.ForceReduction.list(1).eMoment = enumForceRowReduction.SupportEdge
+        c.ForceReduction.list(1).UpplagsBredd.num = 0.5F
+        Dim syn As String = Path.Combine(Path.GetTempPath(), "synolor_b2_" & Guid.NewGuid().ToString("N") & ".syn")
+        Dim xml As String = Path.ChangeExtension(syn, ".xml")
+        Try
+            Assert.True(basSynolorApp.synolorApp.SaveAsInputfile(syn))
+            c.SaveBrigadeFile(True)
+            Assert.True(File.Exists(xml))
+            Assert.Equal(xml, c.ReadBrigadeFile.FileName)
+
+            basSynolorApp.synolorApp = New clscaeApp()
+            Dim c2 As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+            Assert.True(basSynolorApp.synolorApp.ReadInputfile(syn))
+            Assert.Equal(xml, c2.ReadBrigadeFile.FileName)
+            Assert.Equal(900.0F, c2.ULSBending.Force.GetForce(0, 1).MEdmax)
+            Assert.Equal(-35.0F, c2.Fatigue.VarShear.GetForce(1, 2).VEdmin)
+            Dim row = c2.ForceReduction.list.Single(Function(r) r.Section = 2)
+            Assert.Equal(enumForceRowReduction.SupportEdge, row.eMoment)
+            Assert.Equal(0.5F, row.UpplagsBredd.num)
+        Finally
+            File.Delete(syn)
+            File.Delete(xml)
+        End Try
+
+        ' Manual shear forces keep VpEd through the input parameters.
+        Dim h As New clsSectionShearForce_bas With {.SetAndGetIndataParam = True}
+        h.VEd.num = 100 : h.VpEd.num = 25
+        h.Save(0)
+        basSynolorApp.synolorApp.InputParam.Clear()
+        h.SetIndataParam()
+        Dim h2 As New clsSectionShearForce_bas
+        h2.GetIndataParam()
+        Assert.Equal(25.0F, h2.GetForce(0, 0).VpEd)
+        Assert.Equal(100.0F, h2.GetForce(0, 0).VEd)
+    End Sub
+End Class
