@@ -17,6 +17,21 @@ Public Module basSynolorApp
     ''' </summary>
     Public bOptionLinjer As Boolean = False
 
+    ''' <summary>
+    ''' The forms' resources name their reader as System.Resources.Extensions 4.0.0.0; synolor.exe.config redirects
+    ''' that to the version beside the exe. Hosts without that config (the test runner) get the same here.
+    ''' </summary>
+    Sub New()
+        AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf ResolveResourcesExtensions
+    End Sub
+
+    Private Function ResolveResourcesExtensions(ByVal sender As Object, ByVal args As ResolveEventArgs) As Reflection.Assembly
+        If Not args.Name.StartsWith("System.Resources.Extensions,", StringComparison.OrdinalIgnoreCase) Then Return Nothing
+        Dim path As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(basSynolorApp).Assembly.Location), "System.Resources.Extensions.dll")
+        If Not File.Exists(path) Then Return Nothing
+        Return Reflection.Assembly.LoadFrom(path)
+    End Function
+
     <STAThread()>
     Public Sub Main()
         Application.EnableVisualStyles()

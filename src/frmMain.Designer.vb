@@ -50,6 +50,8 @@ Partial Class frmMain
         Me.mnuInput_CrossSectionVariations = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuInput_Parameters = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuInput_RebarLayers = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuAvkortning = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuInlagdSkjuvarmering = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSectionForces = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSectionForces_ULS = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSectionForces_ULS_Bending = New System.Windows.Forms.ToolStripMenuItem()
@@ -68,6 +70,7 @@ Partial Class frmMain
         Me.mnuSectionForces_Fatigue_Shear_Variabel = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSectionForces_Fatigue_Shear_Cyclic = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSectionForces_ReductionOverSupport = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSectionForces_ReadSectionForces_XmlFormat = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuResults = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuResults_Bending = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuResults_Bending_DesignForces = New System.Windows.Forms.ToolStripMenuItem()
@@ -182,7 +185,7 @@ Partial Class frmMain
         Me.mnuArkiv_Exit.Name = "mnuArkiv_Exit"
         'mnuInput
         resources.ApplyResources(Me.mnuInput, "mnuInput")
-        Me.mnuInput.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuIndata_Guiden, Me.ToolStripSeparator10, Me.mnuInput_Grundata, Me.mnuInput_MaterialProperties, Me.mnuInput_CrossSection, Me.mnuInput_CrossSectionVariations, Me.mnuInput_Parameters, Me.mnuInput_RebarLayers})
+        Me.mnuInput.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuIndata_Guiden, Me.ToolStripSeparator10, Me.mnuInput_Grundata, Me.mnuInput_MaterialProperties, Me.mnuInput_CrossSection, Me.mnuInput_CrossSectionVariations, Me.mnuInput_Parameters, Me.mnuInput_RebarLayers, Me.mnuAvkortning, Me.mnuInlagdSkjuvarmering})
         Me.mnuInput.Name = "mnuInput"
         'mnuIndata_Guiden
         resources.ApplyResources(Me.mnuIndata_Guiden, "mnuIndata_Guiden")
@@ -208,9 +211,15 @@ Partial Class frmMain
         'mnuInput_RebarLayers
         resources.ApplyResources(Me.mnuInput_RebarLayers, "mnuInput_RebarLayers")
         Me.mnuInput_RebarLayers.Name = "mnuInput_RebarLayers"
+        'mnuAvkortning
+        resources.ApplyResources(Me.mnuAvkortning, "mnuAvkortning")
+        Me.mnuAvkortning.Name = "mnuAvkortning"
+        'mnuInlagdSkjuvarmering
+        resources.ApplyResources(Me.mnuInlagdSkjuvarmering, "mnuInlagdSkjuvarmering")
+        Me.mnuInlagdSkjuvarmering.Name = "mnuInlagdSkjuvarmering"
         'mnuSectionForces
         resources.ApplyResources(Me.mnuSectionForces, "mnuSectionForces")
-        Me.mnuSectionForces.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSectionForces_ULS, Me.mnuSectionForces_SLS, Me.mnuSectionForces_Fatigue, Me.mnuSectionForces_ReductionOverSupport})
+        Me.mnuSectionForces.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSectionForces_ULS, Me.mnuSectionForces_SLS, Me.mnuSectionForces_Fatigue, Me.mnuSectionForces_ReductionOverSupport, Me.mnuSectionForces_ReadSectionForces_XmlFormat})
         Me.mnuSectionForces.Name = "mnuSectionForces"
         'mnuSectionForces_ULS
         resources.ApplyResources(Me.mnuSectionForces_ULS, "mnuSectionForces_ULS")
@@ -269,6 +278,9 @@ Partial Class frmMain
         'mnuSectionForces_ReductionOverSupport
         resources.ApplyResources(Me.mnuSectionForces_ReductionOverSupport, "mnuSectionForces_ReductionOverSupport")
         Me.mnuSectionForces_ReductionOverSupport.Name = "mnuSectionForces_ReductionOverSupport"
+        'mnuSectionForces_ReadSectionForces_XmlFormat
+        resources.ApplyResources(Me.mnuSectionForces_ReadSectionForces_XmlFormat, "mnuSectionForces_ReadSectionForces_XmlFormat")
+        Me.mnuSectionForces_ReadSectionForces_XmlFormat.Name = "mnuSectionForces_ReadSectionForces_XmlFormat"
         'mnuResults
         resources.ApplyResources(Me.mnuResults, "mnuResults")
         Me.mnuResults.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuResults_Bending, Me.mnuResults_Shear, Me.mnuResults_Fatigue, Me.mnuResults_Shear_ReinforcementSketch, Me.mnuResults_Report, Me.mnuResults_Printsettings, Me.ToolStripSeparator9, Me.mnuResults_CopyToClipboard})
@@ -537,5 +549,8 @@ Partial Class frmMain
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents buttonShearDimParam As System.Windows.Forms.ToolStripButton
     Friend WithEvents mnuInput_Grundata As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAvkortning As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuInlagdSkjuvarmering As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSectionForces_ReadSectionForces_XmlFormat As System.Windows.Forms.ToolStripMenuItem
 
 End Class

@@ -282,7 +282,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub mnuAvkortning_Click()
+    Private Sub mnuAvkortning_Click() Handles mnuAvkortning.Click
         If synolorApp.Construction.Valid Then
             dlgAsBojning.AsBending = synolorApp.Construction.CurrentReinforcment.AsBending
             synolorApp.frm.ShowDlgModal(Me, dlgAsBojning)
@@ -290,7 +290,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub mnuInlagdSkjuvarmering_Click()
+    Private Sub mnuInlagdSkjuvarmering_Click() Handles mnuInlagdSkjuvarmering.Click
         If synolorApp.Construction.Valid Then
             dlgAsSkjuvning.AsSkjuvning = synolorApp.Construction.CurrentReinforcment.AsShear
             synolorApp.frm.ShowDlgModal(Me, dlgAsSkjuvning)
@@ -414,7 +414,7 @@ Public Class frmMain
         Modifierad()
     End Sub
 
-    Private Sub mnuSectionForces_ReadSectionForces_XmlFormat_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuSectionForces_ReadSectionForces_XmlFormat_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_ReadSectionForces_XmlFormat.Click
         synolorApp.frm.ShowDlgModal(Me, dlgLasSnittkrafter)
         Me.pictGrafik.Invalidate()
         synolorApp.frm.SetCaptionAndStatusBar(Me, Me.StatusStrip1, synolorApp.Construction.ReadBrigadeFile.FileName)

@@ -1,0 +1,16 @@
+''' <summary>
+''' Help > Support: product, version and the open files as text for the user to copy into a support request.
+''' </summary>
+Public Class dlgArende
+
+    Private Sub dlgArende_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
+        txtInfo.Text = String.Join(vbCrLf, New String() {
+            "Product: " & Application.ProductName,
+            "Version: " & Application.ProductVersion,
+            "Input file: " & synolorApp.CurrentInputFile,
+            "Section-force file: " & synolorApp.Construction.ReadBrigadeFile.FileName,
+            "Operating system: " & Environment.OSVersion.ToString(),
+            "Runtime: " & Environment.Version.ToString()})
+    End Sub
+End Class
