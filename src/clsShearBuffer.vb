@@ -62,6 +62,16 @@ Public Class clsShearBuffer
     End Function
 
     ''' <summary>
+    ''' Required Asw/s [m²/m], cot θ and cot α of (line, section) for the shift rule; False when absent.
+    ''' </summary>
+    Public Function TryGetCot(ByVal line As Integer, ByVal section As Integer, ByRef Aswreq As Single, ByRef cotTheta As Single, ByRef cotAlpha As Single) As Boolean
+        Dim r As structShearResult
+        If Not TryGet(line, section, r) Then Return False
+        Aswreq = r.Aswreq : cotTheta = r.cotTeta : cotAlpha = r.cotAlfa
+        Return True
+    End Function
+
+    ''' <summary>
     ''' True when a result is stored for at least one of the lines.
     ''' </summary>
     Public Function HasAny(ByVal lines As List(Of Integer)) As Boolean

@@ -9,6 +9,7 @@ Public Class clsShearDim
     Public Property eAlternative As enumShearDim
     Public ki As clsFlyttal
     Public Aso As clsFlyttal
+    Private m_eOldAlternative As enumShearDim
 
     ''' <summary>
     ''' Any code other than "A" or "B", including empty text, reads as ki.
@@ -45,6 +46,7 @@ Public Class clsShearDim
         Me.beta = New clsFlyttal(0, 1, "0.00", 1)
         Me.ki = New clsFlyttal(-1, 1, "0.00", 1)
         Me.eAlternative = enumShearDim.eAso
+        m_eOldAlternative = Me.eAlternative
         Me.Aso = New clsFlyttal
         Me.Aso.MinTal = 0
         Me.Aso.MaxTal = 1
@@ -69,10 +71,11 @@ Public Class clsShearDim
     End Function
 
     ''' <summary>
-    ''' All three values count as changes, whichever alternative is active.
+    ''' All three values and a switch of the alternative count as changes, whichever alternative is active.
     ''' </summary>
     Public Function Modifierad() As Boolean
-        Modifierad = SectionToo.Modifierad Or SectionFrom.Modifierad Or beta.Modifierad Or ki.Modifierad Or Aso.Modifierad
+        Modifierad = SectionToo.Modifierad Or SectionFrom.Modifierad Or beta.Modifierad Or ki.Modifierad Or Aso.Modifierad Or m_eOldAlternative <> eAlternative
+        m_eOldAlternative = eAlternative
     End Function
     ''' <summary>
     ''' The two inactive values are not written, so they are not restored by GetIndataParam.
