@@ -1,0 +1,166 @@
+''' <summary>
+''' Guide step 4 and Input > Cross-section variations: one grid row per section of the geometry
+''' path, with x (m), hok, huk, Nexc, the section type and the section dimensions (mm).
+''' </summary>
+Public Class dlgGeometri
+
+    Private m_Status As enumDialogStatus
+    Private ReadOnly m_Rubriker() As String = {"x (m)", "hok", "huk", "Nexc", "Typ", "bw", "bf top", "t top", "ts top", "bf bot", "t bot", "ts bot"}
+    ''' <summary>
+    ''' Column of the section type (1..10); the other columns are clsFlyttal fields.
+    ''' </summary>
+    Private Const colTyp As Integer = 4
+
+    ''' <summary>
+    ''' The path field of column c (not colTyp).
+    ''' </summary>
+    Private Function Falt(ByVal c As Integer) As clsFlyttal
+        With synolorApp.Construction.Geometry.path
+            Select Case c
+                Case 0 : Return .scrd
+                Case 1 : Return .hok
+                Case 2 : Return .huk
+                Case 3 : Return .Nexc
+                Case 5 : Return .bw
+                Case 6 : Return .bfo
+                Case 7 : Return .tfo
+                Case 8 : Return .tso
+                Case 9 : Return .bfu
+                Case 10 : Return .tfu
+                Case Else : Return .tsu
+            End Select
+        End With
+    End Function
+
+    ''' <summary>
+    ''' x is shown in m, the other lengths in mm.
+    ''' </summary>
+    Private Function Skala(ByVal c As Integer) As Single
+        Return If(c = 0, 1.0F, 1000.0F)
+    End Function
+
+    Private Function FormatTal(ByVal c As Integer) As String
+        Return If(c = 0, "0.000", "0")
+    End Function
+
+    Private Sub Grid_Init()
+        With GridEdit
+            .CornerLabel = If(clsfrm.CurrentLanguage = enumLanguage.Sv, "Snitt", "Section")
+            .NumberOfCols = m_Rubriker.Length
+            .NumberOfRows = synolorApp.Construction.CurrentReinforcment.NoOfSections
+            For c As Integer = 0 To .NumberOfCols - 1
+                .CurrentCol = c
+                .ColLabel = m_Rubriker(c)
+                .ColWidth = If(c = 0, 70, 55)
+                .ControlTyp = enumControlTyp.eEdittal
+                If c = colTyp Then
+                    .ColMinTal = 1
+                    .ColMaxTal = 10
+                Else
+                    .ColMinTal = Falt(c).MinTal * Skala(c)
+                    .ColMaxTal = Falt(c).MaxTal * Skala(c)
+                End If
+                .ColFormat = FormatTal(c)
+            Next c
+            .SetRowLabels()
+            .SetRowHeight(18)
+            .Adjust(20)
+            .SetFrmSize(Me, btnBacka, OKButton, 12)
+            ' Room for the line choice above the grid.
+            .Top += 30
+            Me.Height += 30
+            btnBacka.Top += 30
+            OKButton.Top += 30
+        End With
+    End Sub
+
+    Private Sub dlgGeometri_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+        Grid_Init()
+        GridEdit.Clear()
+        SetDataToGridEdit()
+
+        cmbLinjeVal.Visible = bOptionLinjer
+        If bOptionLinjer Then
+            cmbLinjeVal.Items.Clear()
+            For i As Integer = 0 To clsLines.Count - 1
+                cmbLinjeVal.Items.Add(clsLines.desc(i))
+            Next
+            cmbLinjeVal.SelectedIndex = synolorApp.Construction.Geometry.path.Line
+        End If
+
+        synolorApp.frm.SetOkAndBackaButton(OKButton, btnBacka, Nothing)
+        m_Status = enumDialogStatus.eBreak
+    End Sub
+
+    Private Sub SetDataToGridEdit()
+        With synolorApp.Construction.Geometry.path
+            For r As Integer = 0 To GridEdit.NumberOfRows - 1
+                .Load(r)
+                GridEdit.CurrentRow = r
+                For c As Integer = 0 To GridEdit.NumberOfCols - 1
+                    GridEdit.CurrentCol = c
+                    GridEdit.Num = If(c = colTyp, .Typ.num, Falt(c).num * Skala(c))
+                Next c
+            Next r
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Writes back only the rows with a changed cell, so unchanged values keep their full
+    ''' precision and an untouched table is not marked modified.
+    ''' </summary>
+    Private Sub GetDataFromGrid()
+        Dim r As Integer = 0
+        With synolorApp.Construction.Geometry.path
+            Do While Not GridEdit.eof(r)
+                .Load(r)
+                Dim bAndrad As Boolean = False
+                For c As Integer = 0 To GridEdit.NumberOfCols - 1
+                    GridEdit.CurrentCol = c
+                    If c = colTyp Then
+                        If .Typ.num <> CInt(GridEdit.Num) Then
+                            .Typ.num = CInt(GridEdit.Num)
+                            bAndrad = True
+                        End If
+                    ElseIf GridEdit.Txt <> (Falt(c).num * Skala(c)).ToString(FormatTal(c), Globalization.CultureInfo.InvariantCulture) Then
+                        Falt(c).num = GridEdit.Num / Skala(c)
+                        bAndrad = True
+                    End If
+                Next c
+                If bAndrad Then .Save(r)
+                r += 1
+            Loop
+        End With
+    End Sub
+
+    Private Sub cmbLinjeVal_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLinjeVal.SelectedIndexChanged
+        GetDataFromGrid()
+        synolorApp.Construction.Geometry.path.Line = cmbLinjeVal.SelectedIndex
+        GridEdit.Clear()
+        SetDataToGridEdit()
+    End Sub
+
+    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
+        GetDataFromGrid()
+        Me.Hide()
+        m_Status = enumDialogStatus.eNext
+    End Sub
+
+    Private Sub btnBacka_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBacka.Click
+        GetDataFromGrid()
+        Me.Hide()
+        m_Status = enumDialogStatus.ePrevious
+    End Sub
+
+    ''' <summary>
+    ''' Read by the caller after the dialog hides to decide the next guide step.
+    ''' </summary>
+    Property Status() As enumDialogStatus
+        Get
+            Status = m_Status
+        End Get
+        Set(ByVal value As enumDialogStatus)
+            m_Status = value
+        End Set
+    End Property
+End Class
