@@ -1,0 +1,264 @@
+''' <summary>
+''' Geometry of one section of a line: curve coordinate, distances from the result line up to the
+''' top edge (hok) and down to the bottom edge (huk), eccentricity of N, section type and
+''' dimensions, plan coordinates and the support flag (all m).
+''' </summary>
+Public Structure structGeomSection
+    Dim scrd, hok, huk, Nexc, bw, bfo, tfo, tso, bfu, tfu, tsu, X, Y, Z As Single
+    Dim Typ As Integer
+    Dim Support As Boolean
+End Structure
+
+''' <summary>
+''' The sections of every line (Geometry.path). Build makes them from the result file or from
+''' Length/NoOfSections and the cross-section; with omGeometri the table is the user's and is kept
+''' in the input file.
+''' </summary>
+Public Class clsGeometryPath
+    Public scrd As New clsFlyttal(-9999, 9999, "0.000")
+    Public hok As New clsFlyttal(-9999, 9999, "0.000")
+    Public huk As New clsFlyttal(-9999, 9999, "0.000")
+    Public Nexc As New clsFlyttal(-9999, 9999, "0.000")
+    Public bw As New clsFlyttal(0, 9999, "0.000")
+    Public bfo As New clsFlyttal(0, 9999, "0.000")
+    Public tfo As New clsFlyttal(0, 9999, "0.000")
+    Public tso As New clsFlyttal(0, 9999, "0.000")
+    Public bfu As New clsFlyttal(0, 9999, "0.000")
+    Public tfu As New clsFlyttal(0, 9999, "0.000")
+    Public tsu As New clsFlyttal(0, 9999, "0.000")
+    Public Typ As New clsHelTal(1, 10, 1)
+    Public Property Line As Integer
+
+    Private m_Records As New Dictionary(Of BufferKey, structGeomSection)
+    Private m_Default As New structGeomSection With {.hok = 1, .bw = 0.5, .Typ = 1}
+    Private m_bEnabled As Boolean = False
+    Private m_bModified As Boolean = False
+
+    Private Shared Function Key(ByVal iLine As Integer, ByVal iSection As Integer) As BufferKey
+        Return New BufferKey With {.Line = iLine, .Section = iSection}
+    End Function
+
+    ''' <summary>
+    ''' Record of (line, section); a missing one reads as the cross-section at x = 0.
+    ''' </summary>
+    Public Function Record(ByVal iLine As Integer, ByVal iSection As Integer) As structGeomSection
+        Dim r As structGeomSection
+        If m_Records.TryGetValue(Key(iLine, iSection), r) Then Return r
+        Return m_Default
+    End Function
+
+    ''' <summary>
+    ''' Number of records (all lines).
+    ''' </summary>
+    Public ReadOnly Property Count As Integer
+        Get
+            Return m_Records.Count
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Builds every (line, section): positions and supports from the result file when one is
+    ''' read, else evenly over L with supports at both ends; dimensions from the user's table when
+    ''' omGeometri (missing rows from tv), else from tv (reference = soffit: hok = h, huk = 0).
+    ''' </summary>
+    Public Sub Build(ByVal N As Integer, ByVal L As Single, ByVal omGeometri As Boolean, ByVal tv As clsTvarsnitt, ByVal xml As clsReadBrigadeFile)
+        Dim gen As New structGeomSection
+        gen.hok = tv.h.num : gen.huk = 0 : gen.Nexc = 0 : gen.Typ = tv.Typ
+        gen.bw = tv.bw.num
+        gen.bfo = tv.bfo.num : gen.tfo = tv.tfo.num : gen.tso = tv.tso.num
+        gen.bfu = tv.bfu.num : gen.tfu = tv.tfu.num : gen.tsu = tv.tsu.num
+        m_Default = gen
+        m_bEnabled = omGeometri
+        Dim bXml As Boolean = xml IsNot Nothing AndAlso xml.Input IsNot Nothing
+        Dim nLines As Integer = If(bXml, xml.Input.Lines.Length, 1)
+        Dim newRecords As New Dictionary(Of BufferKey, structGeomSection)
+        For l = 0 To nLines - 1
+            For s = 0 To N - 1
+                Dim r As structGeomSection = gen
+                Dim old As structGeomSection
+                Dim bOld As Boolean = omGeometri AndAlso m_Records.TryGetValue(Key(l, s), old)
+                If bOld Then r = old
+                If bXml Then
+                    Dim sec = xml.Input.Lines(l).Sections(s)
+                    r.scrd = sec.Scrd : r.X = sec.X : r.Y = sec.Y : r.Z = sec.Z
+                    r.Support = sec.Support
+                Else
+                    If Not bOld Then
+                        r.scrd = If(N > 1, s * L / (N - 1), 0)
+                        r.Support = (s = 0 Or s = N - 1)
+                    End If
+                    r.X = r.scrd : r.Y = 0 : r.Z = 0
+                End If
+                If r.Typ < 1 Or r.Typ > 10 Then r.Typ = gen.Typ
+                newRecords(Key(l, s)) = r
+            Next
+        Next
+        m_Records = newRecords
+        If Line >= nLines Or Line < 0 Then Line = 0
+    End Sub
+
+    ''' <summary>
+    ''' Copies record (Line, iSection) into the fields without marking them modified.
+    ''' </summary>
+    Public Sub Load(ByVal iSection As Integer)
+        Dim r As structGeomSection = Record(Line, iSection)
+        scrd.num = r.scrd : hok.num = r.hok : huk.num = r.huk : Nexc.num = r.Nexc
+        bw.num = r.bw : bfo.num = r.bfo : tfo.num = r.tfo : tso.num = r.tso
+        bfu.num = r.bfu : tfu.num = r.tfu : tsu.num = r.tsu
+        Typ.num = r.Typ
+        FieldsModifierad()
+    End Sub
+
+    ''' <summary>
+    ''' Pure getter for the report: hok, huk, scrd, Nexc and Typ of (iLine, iSection).
+    ''' </summary>
+    Public Sub Load(ByVal iLine As Integer, ByVal iSection As Integer, ByRef hok As Single, ByRef huk As Single, ByRef scrd As Single, ByRef Nexc As Single, ByRef Typ As Integer)
+        Dim r As structGeomSection = Record(iLine, iSection)
+        hok = r.hok : huk = r.huk : scrd = r.scrd : Nexc = r.Nexc : Typ = r.Typ
+    End Sub
+
+    ''' <summary>
+    ''' Writes the fields to record (Line, iSection) and marks the table modified.
+    ''' </summary>
+    Public Sub Save(ByVal iSection As Integer)
+        Dim r As structGeomSection = Record(Line, iSection)
+        r.scrd = scrd.num : r.hok = hok.num : r.huk = huk.num : r.Nexc = Nexc.num
+        r.bw = bw.num : r.bfo = bfo.num : r.tfo = tfo.num : r.tso = tso.num
+        r.bfu = bfu.num : r.tfu = tfu.num : r.tsu = tsu.num
+        r.Typ = Math.Max(1, Math.Min(10, Typ.num))
+        m_Records(Key(Line, iSection)) = r
+        FieldsModifierad()
+        m_bModified = True
+    End Sub
+
+    Private Function FieldsModifierad() As Boolean
+        Return scrd.Modifierad() Or hok.Modifierad() Or huk.Modifierad() Or Nexc.Modifierad() Or
+               bw.Modifierad() Or bfo.Modifierad() Or tfo.Modifierad() Or tso.Modifierad() Or
+               bfu.Modifierad() Or tfu.Modifierad() Or tsu.Modifierad() Or Typ.Modifierad()
+    End Function
+
+    Public Function GetScrd(ByVal iLine As Integer, ByVal iSection As Integer) As Single
+        Return Record(iLine, iSection).scrd
+    End Function
+
+    ''' <summary>
+    ''' Section of (iLine, iSection): r1 = h, hok, bw, bfo, tfo, tso, bfu, tfu, tsu (m). The
+    ''' envelope does not change the section.
+    ''' </summary>
+    Public Sub GetMatt(ByVal iLine As Integer, ByVal iSection As Integer, ByVal e As enumEnvelope, ByRef Typ As Integer, ByRef r1() As Single, ByRef Nexc As Single)
+        Dim x As Single
+        GetMatt(iLine, iSection, x, e, Typ, r1, Nexc)
+    End Sub
+
+    Public Sub GetMatt(ByVal iLine As Integer, ByVal iSection As Integer, ByRef xkrd As Single, ByVal e As enumEnvelope, ByRef Typ As Integer, ByRef r1() As Single, ByRef Nexc As Single)
+        Dim r As structGeomSection = Record(iLine, iSection)
+        If r1 Is Nothing OrElse r1.Length < 9 Then ReDim Preserve r1(8)
+        r1(0) = r.hok + r.huk : r1(1) = r.hok : r1(2) = r.bw
+        r1(3) = r.bfo : r1(4) = r.tfo : r1(5) = r.tso
+        r1(6) = r.bfu : r1(7) = r.tfu : r1(8) = r.tsu
+        Typ = r.Typ
+        Nexc = r.Nexc
+        xkrd = r.scrd
+    End Sub
+
+    Public Function isSupport(ByVal iSection As Integer) As Boolean
+        Return Record(Line, iSection).Support
+    End Function
+
+    ''' <summary>
+    ''' Greatest height hok + huk over all records.
+    ''' </summary>
+    Public ReadOnly Property MaxHojd As Single
+        Get
+            Dim m As Single = 0
+            For Each r In m_Records.Values
+                m = Math.Max(m, r.hok + r.huk)
+            Next
+            Return m
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' False for a slab strip (type 7), where bars are given by spacing.
+    ''' </summary>
+    Public ReadOnly Property omBalk As Boolean
+        Get
+            Return Record(Line, 0).Typ <> 7
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' True when the per-section table is the user's (omGeometri) and built.
+    ''' </summary>
+    Public Function Valid() As Boolean
+        Return m_bEnabled AndAlso Count > 0
+    End Function
+
+    Public Function Modifierad_SetIndataParam() As Boolean
+        Dim b As Boolean = m_bModified Or FieldsModifierad()
+        m_bModified = False
+        If b Then SetIndataParam()
+        Return b
+    End Function
+
+    ''' <summary>
+    ''' Writes the table (id = line, row = section) when it is the user's.
+    ''' </summary>
+    Public Sub SetIndataParam()
+        If Not m_bEnabled Then Exit Sub
+        Dim counts As New Dictionary(Of Integer, Integer)
+        For Each kv In m_Records
+            Dim l As Integer = kv.Key.Line, s As Integer = kv.Key.Section, r = kv.Value
+            With synolorApp.InputParam
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_scrd, r.scrd, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_hok, r.hok, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_huk, r.huk, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_Nexc, r.Nexc, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_bw, r.bw, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_bfo, r.bfo, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_tfo, r.tfo, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_tso, r.tso, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_bfu, r.bfu, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_tfu, r.tfu, l, s)
+                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_tsu, r.tsu, l, s)
+                .SetIndataParamInteger(enumInPar.eGeometri_rad_kol_Typ, r.Typ, l, s)
+                .SetIndataParamInteger(enumInPar.eGeometri_rad_kol_Upplag, If(r.Support, 1, 0), l, s)
+            End With
+            counts(l) = Math.Max(If(counts.ContainsKey(l), counts(l), 0), s + 1)
+        Next
+        For Each kv In counts
+            synolorApp.InputParam.SetIndataParamInteger(enumInPar.eGeometri_rad_Antal, kv.Value, kv.Key, 0)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Reads the user's table; the next Build keeps its rows when omGeometri.
+    ''' </summary>
+    Public Sub GetIndataParam()
+        m_Records.Clear()
+        Dim l As Integer = 0
+        With synolorApp.InputParam
+            Do While .GetOmIndataDefinierat(enumInPar.eGeometri_rad_Antal, l, 0)
+                For s = 0 To .GetIndataParamInteger(enumInPar.eGeometri_rad_Antal, l, 0) - 1
+                    Dim r As New structGeomSection
+                    r.scrd = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_scrd, l, s)
+                    r.hok = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_hok, l, s)
+                    r.huk = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_huk, l, s)
+                    r.Nexc = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_Nexc, l, s)
+                    r.bw = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_bw, l, s)
+                    r.bfo = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_bfo, l, s)
+                    r.tfo = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_tfo, l, s)
+                    r.tso = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_tso, l, s)
+                    r.bfu = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_bfu, l, s)
+                    r.tfu = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_tfu, l, s)
+                    r.tsu = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_tsu, l, s)
+                    r.Typ = .GetIndataParamInteger(enumInPar.eGeometri_rad_kol_Typ, l, s)
+                    r.Support = .GetIndataParamInteger(enumInPar.eGeometri_rad_kol_Upplag, l, s) <> 0
+                    m_Records(Key(l, s)) = r
+                Next
+                l += 1
+            Loop
+        End With
+        m_bModified = False
+    End Sub
+End Class

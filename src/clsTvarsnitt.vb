@@ -1,0 +1,147 @@
+''' <summary>
+''' A cross-section: type (1..10 in the report's order) and its dimensions in m. Construction.Tvarsnitt
+''' is the user's constant section, Construction.ActualSection the section at a clicked x.
+''' </summary>
+Public Class clsTvarsnitt
+    Public Typ As Integer = 1
+    Public h As New clsFlyttal(0.01, 20.0, "0.000", 1.0)
+    Public bw As New clsFlyttal(0.01, 50.0, "0.000", 0.5)
+    Public bfo As New clsFlyttal(0, 50.0, "0.000", 0)
+    Public tfo As New clsFlyttal(0, 20.0, "0.000", 0)
+    Public tso As New clsFlyttal(0, 20.0, "0.000", 0)
+    Public bfu As New clsFlyttal(0, 50.0, "0.000", 0)
+    Public tfu As New clsFlyttal(0, 20.0, "0.000", 0)
+    Public tsu As New clsFlyttal(0, 20.0, "0.000", 0)
+    Private m_xyscale As Single = 1
+    Private m_iOldTyp As Integer = 1
+
+    ''' <summary>
+    ''' Pixels per metre, set by SetScale.
+    ''' </summary>
+    Public ReadOnly Property xyscale As Single
+        Get
+            Return m_xyscale
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Half the height in pixels.
+    ''' </summary>
+    Public ReadOnly Property zmitt As Single
+        Get
+            Return h.num / 2 * m_xyscale
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Fits h by the widest part into xw by zw pixels.
+    ''' </summary>
+    Public Sub SetScale(ByVal xw As Single, ByVal zw As Single)
+        Dim b As Single = Math.Max(bw.num, Math.Max(bfo.num, bfu.num))
+        If b <= 0 OrElse h.num <= 0 Then
+            m_xyscale = 1
+        Else
+            m_xyscale = Math.Min(xw / b, zw / h.num)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Width of the top and bottom flange and the depth where each haunch meets the web.
+    ''' Rectangle and slab strip have no flanges.
+    ''' </summary>
+    Private Sub Flanges(ByRef bt As Single, ByRef tt As Single, ByRef st As Single, ByRef bb As Single, ByRef tb As Single, ByRef sb As Single)
+        Dim hasFlanges As Boolean = Typ <> 1 AndAlso Typ <> 7
+        bt = bw.num : tt = 0 : st = 0 : bb = bw.num : tb = 0 : sb = 0
+        If hasFlanges AndAlso bfo.num > bw.num AndAlso tfo.num > 0 Then
+            bt = bfo.num : tt = Math.Min(tfo.num, h.num) : st = Math.Min(Math.Max(tso.num, tt), h.num)
+        End If
+        If hasFlanges AndAlso bfu.num > bw.num AndAlso tfu.num > 0 Then
+            bb = bfu.num : tb = Math.Min(tfu.num, h.num - st) : sb = Math.Min(Math.Max(tsu.num, tb), h.num - st)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds the outline as a filled polygon: x from the centre line, z down from the top edge,
+    ''' both scaled by xyscale.
+    ''' </summary>
+    Public Sub Graphics(ByVal xstart As Integer, ByVal zstart As Integer, ByVal drawObjects As List(Of clsDrawObject))
+        Dim bt, tt, st, bb, tb, sb As Single
+        Flanges(bt, tt, st, bb, tb, sb)
+        Dim hh As Single = h.num
+        Dim px As New List(Of Single) From {bt / 2, bt / 2, bw.num / 2, bw.num / 2, bb / 2, bb / 2}
+        Dim pz As New List(Of Single) From {0, tt, st, hh - sb, hh - tb, hh}
+        Dim n As Integer = px.Count
+        Dim xy(1, 2 * n + 1) As Single
+        For k = 0 To n - 1
+            xy(0, k + 1) = px(k) : xy(1, k + 1) = pz(k)
+            xy(0, 2 * n - k) = -px(k) : xy(1, 2 * n - k) = pz(k)
+        Next
+        xy(0, 2 * n + 1) = xy(0, 1) : xy(1, 2 * n + 1) = xy(1, 1)
+        Dim dr As New clsDrawObject
+        dr.xstartpaper = xstart
+        dr.zstartpaper = zstart
+        dr.Geometri(1, m_xyscale, xy, 2 * n + 1, False)
+        dr.FillColour = enumFarg.eLGrey
+        dr.LineColour = enumFarg.eBlack
+        drawObjects.Add(dr)
+    End Sub
+
+    ''' <summary>
+    ''' Takes the dimensions of a path record (h = hok + huk).
+    ''' </summary>
+    Public Sub CopyFrom(ByVal rec As structGeomSection)
+        Typ = rec.Typ
+        h.num = rec.hok + rec.huk
+        bw.num = rec.bw
+        bfo.num = rec.bfo : tfo.num = rec.tfo : tso.num = rec.tso
+        bfu.num = rec.bfu : tfu.num = rec.tfu : tsu.num = rec.tsu
+    End Sub
+
+    Public Function Modifierad() As Boolean
+        Dim b As Boolean = h.Modifierad() Or bw.Modifierad() Or bfo.Modifierad() Or tfo.Modifierad() Or tso.Modifierad() Or
+                           bfu.Modifierad() Or tfu.Modifierad() Or tsu.Modifierad()
+        If Typ <> m_iOldTyp Then
+            m_iOldTyp = Typ
+            b = True
+        End If
+        Return b
+    End Function
+
+    Public Function Modifierad_SetIndataParam() As Boolean
+        Dim b As Boolean = Modifierad()
+        If b Then SetIndataParam()
+        Return b
+    End Function
+
+    Public Sub SetIndataParam()
+        With synolorApp.InputParam
+            .SetIndataParamInteger(enumInPar.eTvarsnitt_Typ, Typ, 0, 0)
+            .SetIndataParamSingle(enumInPar.eTvarsnitt_h, h.num, 0, 0)
+            .SetIndataParamSingle(enumInPar.eTvarsnitt_bw, bw.num, 0, 0)
+            .SetIndataParamSingle(enumInPar.eTvarsnitt_bfo, bfo.num, 0, 0)
+            .SetIndataParamSingle(enumInPar.eTvarsnitt_tfo, tfo.num, 0, 0)
+            .SetIndataParamSingle(enumInPar.eTvarsnitt_tso, tso.num, 0, 0)
+            .SetIndataParamSingle(enumInPar.eTvarsnitt_bfu, bfu.num, 0, 0)
+            .SetIndataParamSingle(enumInPar.eTvarsnitt_tfu, tfu.num, 0, 0)
+            .SetIndataParamSingle(enumInPar.eTvarsnitt_tsu, tsu.num, 0, 0)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Reads the section when the file has one; otherwise the values stay.
+    ''' </summary>
+    Public Sub GetIndataParam()
+        With synolorApp.InputParam
+            If Not .GetOmIndataDefinierat(enumInPar.eTvarsnitt_Typ, 0, 0) Then Exit Sub
+            Typ = Math.Max(1, Math.Min(10, .GetIndataParamInteger(enumInPar.eTvarsnitt_Typ, 0, 0)))
+            h.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_h, 0, 0)
+            bw.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_bw, 0, 0)
+            bfo.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_bfo, 0, 0)
+            tfo.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_tfo, 0, 0)
+            tso.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_tso, 0, 0)
+            bfu.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_bfu, 0, 0)
+            tfu.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_tfu, 0, 0)
+            tsu.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_tsu, 0, 0)
+        End With
+    End Sub
+End Class
