@@ -162,17 +162,17 @@ Public Class clsSectionCalc
         Dim xlim As Double = ecu3 / (ecu3 + fyd / Es) * d
         If lambda * xlim > h Then Return enumRebarStatusCode.SectionError
         Dim Cl As Double, al As Double
-        Block(Not bBottomT, xlim, fcd, lambda, eta, Cl, al)
+        Block(bBottomT, xlim, fcd, lambda, eta, Cl, al)
         Dim Mlim As Double = Cl * (d - al)
         If Ms <= Mlim Then
             Dim x0 As Double = 0, x1 As Double = xlim, C As Double, a As Double
             For it As Integer = 1 To 60
                 Dim xm As Double = (x0 + x1) / 2
-                Block(Not bBottomT, xm, fcd, lambda, eta, C, a)
+                Block(bBottomT, xm, fcd, lambda, eta, C, a)
                 If C * (d - a) < Ms Then x0 = xm Else x1 = xm
             Next
             xu = CSng((x0 + x1) / 2)
-            Block(Not bBottomT, xu, fcd, lambda, eta, C, a)
+            Block(bBottomT, xu, fcd, lambda, eta, C, a)
             AsT = CSng(Max(0, C - Nc) / fyd)
         Else
             If d2 >= xlim Then Return enumRebarStatusCode.SectionError
