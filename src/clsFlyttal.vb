@@ -38,6 +38,15 @@ Public Class clsFlyttal
         End Set
     End Property
 
+    ''' <summary>
+    ''' The value in millimetres (num is in metres).
+    ''' </summary>
+    Public ReadOnly Property nummm As Single
+        Get
+            Return m_num * 1000.0F
+        End Get
+    End Property
+
     Public Property txt As String
         Get
             Return (m_num * Math.Pow(10, base)).ToString(FormatTal, CultureInfo.InvariantCulture)

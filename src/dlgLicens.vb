@@ -20,6 +20,7 @@ Public Class dlgLicens
         ShowInTaskbar = False
         ClientSize = New Size(400, 130)
 
+        lblStatus.Name = "lblStatus"
         lblStatus.Location = New Point(12, 12)
         lblStatus.Size = New Size(376, 20)
         lblStatus.Text = If(sv, "Ingen giltig licens.", "No valid licence.")
@@ -28,13 +29,16 @@ Public Class dlgLicens
         lblKey.AutoSize = True
         lblKey.Text = If(sv, "Licensnyckel:", "Licence key:")
 
+        txtKey.Name = "txtKey"
         txtKey.Location = New Point(110, 45)
         txtKey.Size = New Size(278, 20)
 
+        btnActivate.Name = "btnActivate"
         btnActivate.Location = New Point(232, 92)
         btnActivate.Size = New Size(75, 23)
         btnActivate.Text = If(sv, "Aktivera", "Activate")
 
+        btnClose.Name = "btnClose"
         btnClose.Location = New Point(313, 92)
         btnClose.Size = New Size(75, 23)
         btnClose.Text = If(sv, "Stäng", "Close")
