@@ -45,10 +45,6 @@ Public Class clsConcreteDesigner
     Private m_szToolTip As String = Nothing
     Private m_fAsBendingMaxmm2 As Single = 1000
 
-    Public Sub New()
-        DimConcreteULS.Concrete = ConcreteMaterial
-    End Sub
-
     ''' <summary>
     ''' Result of the last recalculation; False on a new model.
     ''' </summary>
@@ -373,10 +369,8 @@ Public Class clsConcreteDesigner
     ''' Reads a result file (XML) into lines, path, holders and shapes, then recalculates.
     ''' </summary>
     Public Function ReadSectionForceFile(ByVal szFileName As String) As Boolean
-        If Not ReadBrigadeFile.ReadSectionForceFile(Me, szFileName) Then Return False
         m_bDirty = True
-        CheckModifierad(True)
-        Return True
+        Return ReadBrigadeFile.ReadSectionForceFile(Me, szFileName)
     End Function
 
     Public Sub SaveBrigadeFile(ByVal bSaveAs As Boolean)

@@ -68,18 +68,20 @@ Public Class clsGeometryPath
         gen.bfo = tv.bfo.num : gen.tfo = tv.tfo.num : gen.tso = tv.tso.num
         gen.bfu = tv.bfu.num : gen.tfu = tv.tfu.num : gen.tsu = tv.tsu.num
         m_Default = gen
+        ' Switching the table on starts it from the cross-section; only the user's table is kept.
+        Dim bKeep As Boolean = omGeometri AndAlso m_bEnabled
         m_bEnabled = omGeometri
         Dim bXml As Boolean = xml IsNot Nothing AndAlso xml.Input IsNot Nothing
         Dim nLines As Integer = If(bXml, xml.Input.Lines.Length, 1)
         Dim newRecords As New Dictionary(Of BufferKey, structGeomSection)
-        For l = 0 To nLines - 1
+        For iLine = 0 To nLines - 1
             For s = 0 To N - 1
                 Dim r As structGeomSection = gen
                 Dim old As structGeomSection
-                Dim bOld As Boolean = omGeometri AndAlso m_Records.TryGetValue(Key(l, s), old)
+                Dim bOld As Boolean = bKeep AndAlso m_Records.TryGetValue(Key(iLine, s), old)
                 If bOld Then r = old
                 If bXml Then
-                    Dim sec = xml.Input.Lines(l).Sections(s)
+                    Dim sec = xml.Input.Lines(iLine).Sections(s)
                     r.scrd = sec.Scrd : r.X = sec.X : r.Y = sec.Y : r.Z = sec.Z
                     r.Support = sec.Support
                 Else
@@ -90,7 +92,7 @@ Public Class clsGeometryPath
                     r.X = r.scrd : r.Y = 0 : r.Z = 0
                 End If
                 If r.Typ < 1 Or r.Typ > 10 Then r.Typ = gen.Typ
-                newRecords(Key(l, s)) = r
+                newRecords(Key(iLine, s)) = r
             Next
         Next
         m_Records = newRecords
@@ -259,6 +261,7 @@ Public Class clsGeometryPath
                 l += 1
             Loop
         End With
+        m_bEnabled = l > 0
         m_bModified = False
     End Sub
 End Class
