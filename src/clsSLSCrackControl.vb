@@ -52,7 +52,7 @@ Public Class clsSLSCrackControl
     Public Shared Function FaceA(ByVal sc As clsSectionCalc, ByVal line As Integer, ByVal i As Integer, ByVal env As enumEnvelope, ByVal uls As clsSectionConcreteULS) As Single
         Dim d As Single = synolorApp.Construction.ULSBending.AsCalc.GetD(line, i, env)
         If d > 0 Then Return sc.h - d
-        Return uls.Section.Cover(env = enumEnvelope.min) + uls.Stirrup.fi + uls.Bar(env).fi / 2
+        Return uls.Section.Cover(env = enumEnvelope.min) + uls.FiW() + uls.Bar(env).fi / 2
     End Function
 
     ''' <summary>Runs the stress checks for every line in Lines.SLSBending (clears the old results first).</summary>

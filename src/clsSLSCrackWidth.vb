@@ -116,7 +116,7 @@ Public Class clsSLSCrackWidth
         Dim bar As clsRebar_bas = uls.Bar(If(bBottomT, enumEnvelope.max, enumEnvelope.min))
         Dim opp As clsRebar_bas = uls.Bar(If(bBottomT, enumEnvelope.min, enumEnvelope.max))
         Dim sec As clsDesignSection = uls.Section
-        Dim fiw As Single = uls.Stirrup.fi
+        Dim fiw As Single = uls.FiW()
         Dim cT As Single = sec.Cover(Not bBottomT)
         w.nBars = clsSectionCalc.NoOfBars(As_, bar.fi)
         Dim a As Single = clsSectionCalc.BarCentre(cT, fiw, bar.fi, w.nBars, sec.BarsPerLayer(Not bBottomT, bSlab), sec.Gap(bar.fi), w.Layers)

@@ -26,6 +26,11 @@ Public Class clsSectionConcreteULS
         Return If(env = enumEnvelope.min, AsTop, AsBottom)
     End Function
 
+    ''' <summary>Stirrup diameter [m] between cover and bars; 0 when the stirrups are not in use (omBygel).</summary>
+    Public Function FiW() As Single
+        Return If(synolorApp.Construction.omBygel.Value, Stirrup.fi, 0)
+    End Function
+
     ''' <summary>Recomputes fyk/fyd of the three rebars for the current design situation.</summary>
     Public Sub Refresh()
         AsTop.Table() : AsBottom.Table() : Stirrup.Table()

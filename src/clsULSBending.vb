@@ -63,7 +63,7 @@ Public Class clsULSBending
         Dim bar As clsRebar_bas = uls.Bar(env)
         Dim opp As clsRebar_bas = uls.Bar(If(bBottomT, enumEnvelope.min, enumEnvelope.max))
         Dim sec As clsDesignSection = uls.Section
-        Dim fiw As Single = uls.Stirrup.fi
+        Dim fiw As Single = uls.FiW()
         Dim Mc As Single = M + N * sc.nexc
         Dim Mface As Single = If(bBottomT, Mc, -Mc)
         Dim nPer As Integer = sec.BarsPerLayer(Not bBottomT, bSlab)
