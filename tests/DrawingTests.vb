@@ -1,0 +1,154 @@
+''' <summary>
+''' Drawing: the hit test of the main view, the value axis scale, the print page list, the zoom and
+''' the curves plotted by clsDrawObject.
+''' </summary>
+Public Class DrawingTests
+
+    ''' <summary>Converts a window pixel to the object's local frame as frmMain's right-click does.</summary>
+    Private Shared Function Hit(ByVal d As clsDrawObject, ByVal px As Integer, ByVal py As Integer, ByVal zoom As Single) As Boolean
+        Dim x As Integer = CInt(px / zoom - d.lxstart)
+        Dim y As Integer = CInt(py / zoom - d.lzstart)
+        If d.bTransform Then d.TrnKrd.lTrnKrdGL(x, y)
+        Return d.Klickad(x, y)
+    End Function
+
+    <Fact>
+    Public Sub Klickad_FindsBarStirrupAndBeamThroughTheirOrigin_AndNothingElse()
+        ' A bar 4 m long at 50 units/m, starting 2 m in, lifted 30 units: O = (10 + 100, 200 - 30).
+        Dim bar As New clsDrawObject With {.xstartpaper = 10, .xstartgeom = 100, .zstartpaper = 200, .zstartgeom = -30, .TextSize = 10}
+        bar.ArmJarn(50, 4, "5 16 4000")
+        Assert.True(bar.bArmJarn)
+        Assert.False(bar.bBygel Or bar.bGeometri)
+        ' At zoom 2 the pixel (2*150, 2*165) is on the label above the bar, 5 units over it.
+        Assert.True(Hit(bar, 300, 330, 2))
+        Assert.True(Hit(bar, 2 * 310, 2 * 170, 2))   ' right end
+        Assert.False(Hit(bar, 2 * 320, 2 * 170, 2))  ' beyond the end
+        Assert.False(Hit(bar, 300, 2 * 180, 2))      ' below the bar
+        Assert.False(Hit(bar, 300, 2 * 150, 2))      ' above the label
+
+        Dim zone As New clsDrawObject With {.xstartpaper = 0, .zstartpaper = 100}
+        zone.Bygel(10, 3, "c200")
+        Assert.True(zone.bBygel)
+        Assert.True(Hit(zone, 15, 100, 1))
+
+        ' Beam polygon, z down: top at 0, bottom 1 m deep at 20 units/m, 10 m long.
+        Dim xy(1, 5) As Single
+        xy(0, 1) = 0 : xy(1, 1) = 0 : xy(0, 2) = 0 : xy(1, 2) = 1
+        xy(0, 3) = 10 : xy(1, 3) = 1 : xy(0, 4) = 10 : xy(1, 4) = 0
+        xy(0, 5) = 0 : xy(1, 5) = 0
+        Dim beam As New clsDrawObject With {.xstartpaper = 50, .zstartpaper = 100}
+        beam.Geometri(1, 20, xy, 5, False)
+        Assert.True(beam.bGeometri)
+        Assert.True(Hit(beam, 150, 110, 1))
+        Assert.False(Hit(beam, 150, 90, 1))
+        Assert.False(Hit(beam, 260, 110, 1))
+
+        ' Curves, crosses, axes, legends and text are never hit, so they cannot hide the beam.
+        Dim others As New List(Of clsDrawObject)
+        Dim o As clsDrawObject
+        o = New clsDrawObject : o.Kryss() : others.Add(o)
+        o = New clsDrawObject : o.Xaxel(1, 100) : others.Add(o)
+        o = New clsDrawObject : o.Diagram(enumDiagramTyp.eas2, 1, 1, New List(Of Single) From {0, 100}, New List(Of Single) From {0, 0}) : others.Add(o)
+        o = New clsDrawObject : o.Legend(0, "As ULS") : others.Add(o)
+        o = New clsDrawObject With {.text = "Rebars weight=0 kg"} : others.Add(o)
+        o = New clsDrawObject : others.Add(o)
+        For Each d In others
+            Assert.False(d.Klickad(0, 0))
+            Assert.False(d.Klickad(5, 0))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SetSkala_RoundTicksAndOneScaleForBothSides()
+        Dim s As New clsSkalan
+        ' Two-sided: -1500..2000 -> step 500, axes -1500 and 2000, 45 % of 400 for the larger side.
+        s.SetSkala(400, 2, {-1500, 2000})
+        Assert.Equal(500.0F, s.TicMax)
+        Assert.Equal(-500.0F, s.TicMin)
+        Assert.Equal(2000.0F, s.LengdMax)
+        Assert.Equal(-1500.0F, s.LengdMin)
+        Assert.Equal(0.09F, s.Skala, 5)
+        Assert.True(s.MinAxel And s.MaxAxel)
+
+        ' One-sided max only: 70 % of the length; 730 -> step 200 (730/4 rounds up to 200), axis 800.
+        s.SetSkala(1000, 1, {730})
+        Assert.Equal(200.0F, s.TicMax)
+        Assert.Equal(800.0F, s.LengdMax)
+        Assert.Equal(0.0F, s.LengdMin)
+        Assert.Equal(700.0F / 800.0F, s.Skala, 5)
+        Assert.True(s.MaxAxel)
+        Assert.False(s.MinAxel)
+
+        ' A step of 2.5 x 10^k: 9 / 4 = 2.25 -> 2.5, axis 10.
+        s.SetSkala(100, 2, {0, 9})
+        Assert.Equal(2.5F, s.TicMax)
+        Assert.Equal(10.0F, s.LengdMax)
+
+        ' No data: the sentinels (min above max) and NaN do not throw; NaN alone gives no axes.
+        s.SetSkala(500, 2, {99999000.0F, -99999000.0F})
+        Assert.True(s.MinAxel And s.MaxAxel)
+        s.SetSkala(500, 2, {Single.NaN, 0})
+        Assert.False(s.MinAxel Or s.MaxAxel)
+        Assert.False(Single.IsNaN(s.Skala) Or Single.IsInfinity(s.Skala))
+        Assert.True(s.Skala > 0)
+    End Sub
+
+    <Fact>
+    Public Sub Diagram_PlotsPositiveValuesUpward_EvenAfterTheCallerClearsItsLists()
+        Dim xs As New List(Of Single) From {0, 10}
+        Dim ys As New List(Of Single) From {50, 50}
+        Dim d As New clsDrawObject With {.xstartpaper = 10, .zstartpaper = 100, .LineColour = enumFarg.eRed, .LinjeTjocklek = enumLinjeTjocklek.etjock}
+        d.Diagram(enumDiagramTyp.eas2, 10, 1, xs, ys)
+        ' The callers refill the same lists straight after the call.
+        xs.Clear() : ys.Clear()
+        Using bmp As New Bitmap(200, 200), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            d.Plot(g, True, False)
+            ' y = 50 plots 50 units above the baseline z = 100.
+            Dim p As Color = bmp.GetPixel(60, 50)
+            Assert.True(p.R > 200 And p.G < 80 And p.B < 80, p.ToString())
+            Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(60, 150).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Wheel_ZoomKeepsThePointUnderThePointerFixed_ResetRestores()
+        Using pict As New PictureBox With {.Size = New Size(800, 600)}
+            Dim zoom As New clsZoomPictureBox(pict, Nothing, 1.0F, 0.07F)
+            zoom.Imgx = 30 : zoom.Imgy = -12
+            Dim c As New Point(500, 240)
+            ' The drawing point under c: pixel = zoom * (Imgx + u).
+            Dim ux As Single = c.X / zoom.zoom - zoom.Imgx
+            Dim uz As Single = c.Y / zoom.zoom - zoom.Imgy
+            zoom.ZoomAt(c, 3 * 120)
+            Assert.Equal(CSng(1.07 ^ 3), zoom.zoom, 4)
+            Assert.Equal(ux, c.X / zoom.zoom - zoom.Imgx, 3)
+            Assert.Equal(uz, c.Y / zoom.zoom - zoom.Imgy, 3)
+            zoom.ZoomAt(c, -100 * 120)
+            Assert.Equal(0.1F, zoom.zoom, 5)
+            zoom.reset(Single.MinValue)
+            Assert.Equal(1.0F, zoom.zoom)
+            Assert.Equal(0.0F, zoom.Imgx)
+            Assert.Equal(0.0F, zoom.Imgy)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InitDiagram_PageListFollowsThePrintFlags()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim gr As clsGraphics = synolorApp.Construction.Graphics
+        For Each f In {gr.ifBendingAmount_min, gr.ifBendingAmount_max, gr.ifShearAmount, gr.ifULS_MEd, gr.ifULSBendingDemand,
+                       gr.ifULSBendingSpecification, gr.ifULSShear, gr.ifULSShearDemand, gr.ifFatigueSst}
+            f.Value = False
+        Next
+        gr.InitDiagram()
+        Assert.Empty(gr.PageNumbers)
+        gr.ifULS_MEd.Value = True
+        gr.ifULSShearDemand.Value = True
+        gr.ifFatigueSst.Value = True
+        gr.InitDiagram()
+        Assert.Equal(New List(Of Integer) From {1, 2, 3}, gr.PageNumbers)
+        gr.SetOneDiagram(enumGraphics.eShearCurves)
+        Assert.Equal(New List(Of Integer) From {1}, gr.PageNumbers)
+    End Sub
+End Class
