@@ -1,0 +1,215 @@
+''' <summary>
+''' Reinforcement: the DXF sketch, bar and zone edits through their dialogs, the stirrup-zone CSV
+''' import and the zone search against xRef.
+''' </summary>
+Public Class ReinforcementTests
+
+    ''' <summary>A 20 m manual model of 11 sections, 1.2 m deep, with no bars or zones.</summary>
+    Private Shared Function NyModell() As clsConcreteDesigner
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        c.NoOfSections.num = 11
+        c.Length.num = 20
+        c.Tvarsnitt.h.num = 1.2
+        c.CheckModifierad(True)
+        c.CurrentReinforcment.AsBending.BendingList.Clear()
+        c.CurrentReinforcment.AsShear.Data.clear()
+        Return c
+    End Function
+
+    Private Shared Sub NyZon(ByVal data As clsAsShearBuffer, ByVal id As Integer, ByVal xb As Single, ByVal xe As Single, ByVal s As Short)
+        data.Littera = "A"
+        data.xBeg.num = xb : data.xEnd.num = xe
+        data.Diameter.num = 0.012F : data.AntalSkar.num = 2 : data.Alpha.num = 90
+        data.Delning = s
+        data.Save(id)
+    End Sub
+
+    ''' <summary>Shows a dialog so that Load and Shown run, as ShowDlgModal would.</summary>
+    Private Shared Sub Visa(ByVal dlg As Form)
+        dlg.Show()
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub SattText(ByVal dlg As Form, ByVal namn As String, ByVal text As String)
+        dlg.Controls.Find(namn, True)(0).Text = text
+    End Sub
+
+    Private Shared Sub Tryck(ByVal dlg As Form, ByVal namn As String)
+        DirectCast(dlg.Controls.Find(namn, True)(0), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Sketch_WritesR12SectionsLayersAndEntitiesOfBarZoneAndLength()
+        Dim c As clsConcreteDesigner = NyModell()
+        With c.CurrentReinforcment.AsBending.BendingList
+            .Antal.num = 5 : .Diam.num = 0.016F : .xBeg.num = 2 : .xEnd.num = 6 : .Kant = enumKant.euk
+            .Save(0)
+            .Antal.num = 3 : .Diam.num = 0.02F : .xBeg.num = 8 : .xEnd.num = 12 : .Kant = enumKant.eok
+            .Save(1)
+        End With
+        NyZon(c.CurrentReinforcment.AsShear.Data, 0, 0, 5, 200)
+        Dim fil As String = Path.Combine(Path.GetTempPath(), "reinforcementtests.dxf")
+        c.ArmeringsSkiss.FilePath = fil
+        c.ArmeringsSkiss.Draw()
+        c.ArmeringsSkiss.writefile()
+
+        ' Group code / value pairs.
+        Dim rader() As String = File.ReadAllLines(fil)
+        Assert.True(rader.Length Mod 2 = 0)
+        Dim par As New List(Of KeyValuePair(Of Integer, String))
+        For i As Integer = 0 To rader.Length - 1 Step 2
+            par.Add(New KeyValuePair(Of Integer, String)(CInt(rader(i).Trim()), rader(i + 1).Trim()))
+        Next
+        Dim sektioner = par.Where(Function(p) p.Key = 2).Select(Function(p) p.Value).Where(Function(v) v = "HEADER" Or v = "TABLES" Or v = "ENTITIES").ToList()
+        Assert.Equal({"HEADER", "TABLES", "ENTITIES"}, sektioner)
+        Assert.Equal("AC1009", par(par.FindIndex(Function(p) p.Value = "$ACADVER") + 1).Value)
+        Assert.Equal("EOF", par.Last().Value)
+        ' One LAYER entry per layer used: Geometri, Text and Armering.
+        Dim lager As New List(Of String)
+        For i As Integer = 0 To par.Count - 2
+            If par(i).Key = 0 And par(i).Value = "LAYER" Then lager.Add(par(i + 1).Value)
+        Next
+        Assert.Equal({"Geometri", "Text", "Armering"}.OrderBy(Function(s) s), lager.OrderBy(Function(s) s))
+
+        ' Entities as (type, layer, x1, y1, x2, y2, text).
+        Dim ent As New List(Of Dictionary(Of Integer, String))
+        Dim iEnt As Integer = par.FindIndex(Function(p) p.Value = "ENTITIES")
+        For i As Integer = iEnt + 1 To par.Count - 1
+            If par(i).Key = 0 Then
+                If par(i).Value = "ENDSEC" Then Exit For
+                ent.Add(New Dictionary(Of Integer, String) From {{0, par(i).Value}})
+            Else
+                ent.Last()(par(i).Key) = par(i).Value
+            End If
+        Next
+        Dim tal = Function(e As Dictionary(Of Integer, String), k As Integer) Double.Parse(e(k), Globalization.CultureInfo.InvariantCulture)
+        Assert.True(ent.All(Function(e) e(0) = "LINE" Or e(0) = "TEXT"))
+        Assert.True(ent.Where(Function(e) e(0) = "TEXT").All(Function(e) e(8) = "Text"))
+        ' The outline: the top edge at 1200 mm and the bottom at 0 over the 20 m.
+        Dim geo = ent.Where(Function(e) e(8) = "Geometri").ToList()
+        Assert.Contains(geo, Function(e) tal(e, 10) = 0 And tal(e, 20) = 1200 And tal(e, 11) = 2000 And tal(e, 21) = 1200)
+        Assert.Contains(geo, Function(e) tal(e, 10) = 18000 And tal(e, 20) = 0 And tal(e, 11) = 20000 And tal(e, 21) = 0)
+        ' The bottom bar 2..6 m below the beam, the top bar 8..12 m above it, with their labels.
+        Dim arm = ent.Where(Function(e) e(8) = "Armering").ToList()
+        Assert.Contains(arm, Function(e) tal(e, 10) = 2000 And tal(e, 11) = 6000 And tal(e, 20) < 0 And tal(e, 21) = tal(e, 20))
+        Assert.Contains(arm, Function(e) tal(e, 10) = 8000 And tal(e, 11) = 12000 And tal(e, 20) > 1200)
+        Dim texter = ent.Where(Function(e) e(0) = "TEXT").Select(Function(e) e(1)).ToList()
+        Assert.Contains("5 %%c16 4000", texter)
+        Assert.Contains("3 %%c20 4000", texter)
+        ' The zone 0..5 m, labelled as the main view labels it, and the length's dimension.
+        Dim zon = arm.Single(Function(e) tal(e, 10) = 0 And tal(e, 11) = 5000 And tal(e, 20) = tal(e, 21))
+        Assert.True(tal(zon, 20) < -250)
+        Assert.Contains("%%c12 2s200", texter)
+        Assert.Contains(geo, Function(e) tal(e, 10) = 0 And tal(e, 11) = 20000 And tal(e, 20) < tal(zon, 20) And tal(e, 21) = tal(e, 20))
+        Assert.Contains("20000", texter)
+    End Sub
+
+    <Fact>
+    Public Sub BarDialog_ChangeOfEndAndEdgeIsKeptInTheBendingList()
+        Dim c As clsConcreteDesigner = NyModell()
+        Dim asb As clsAsBending = c.CurrentReinforcment.AsBending
+        With asb.BendingList
+            .Antal.num = 5 : .Diam.num = 0.016F : .xBeg.num = 2 : .xEnd.num = 6 : .Kant = enumKant.euk
+            .Save(0)
+        End With
+        ' As frmMain's right-click: Load(Id), the dialog, Save(Id).
+        asb.BendingList.Load(0)
+        Using dlg As New dlgArmeringsJarn()
+            dlg.AsBending = asb
+            Visa(dlg)
+            Assert.Equal("16", dlg.Controls.Find("edtDiameter", True)(0).Text)
+            SattText(dlg, "edtxEnd", "7,5")
+            SattText(dlg, "edtDiameter", "20")
+            DirectCast(dlg.Controls.Find("cmbKant", True)(0), ComboBox).SelectedIndex = 0
+            Tryck(dlg, "OKButton")
+            Assert.False(dlg.Visible)
+        End Using
+        asb.BendingList.Save(0)
+        Dim b = asb.BendingList.Bar(0)
+        Assert.Equal(7.5F, b.xEnd)
+        Assert.Equal(0.02F, b.Diam)
+        Assert.Equal(enumKant.eok, b.Kant)
+        Assert.Equal(5, b.Antal)
+    End Sub
+
+    <Fact>
+    Public Sub ZoneDialogs_ChangeKeepsSpacingAndRemoveRenumbers()
+        Dim c As clsConcreteDesigner = NyModell()
+        Dim ash As clsAsShear = c.CurrentReinforcment.AsShear
+        NyZon(ash.Data, 0, 0, 5, 200)
+        NyZon(ash.Data, 1, 5, 15, 300)
+        NyZon(ash.Data, 2, 15, 20, 150)
+        ash.Data.omGeDelning.Value = True
+        ' Zone 2 gets Φ16 and ends at 19 m; the spacing stays 150 mm, so the area follows the bars.
+        ash.Data.Load(2)
+        Using dlg As New dlgBygel()
+            dlg.nr = 2
+            dlg.AsSkjuvning = ash
+            Visa(dlg)
+            Assert.Equal("150", dlg.Controls.Find("edtDelning", True)(0).Text)
+            SattText(dlg, "edtxEnd", "19")
+            SattText(dlg, "edtDiameter", "16")
+            Tryck(dlg, "OKButton")
+        End Using
+        ash.Data.Save(2)
+        ash.Data.Load(2)
+        Assert.Equal(19.0F, ash.Data.xEnd.num)
+        Assert.Equal(150, ash.Data.Delning)
+        Assert.Equal(2 * Math.PI * 0.008 ^ 2 * 1000 / 150, ash.Data.Area.num, 6)
+
+        ' Removing zone 1 moves zone 2 down to id 1.
+        Using dlg As New dlgAsSkjuvning()
+            dlg.AsSkjuvning = ash
+            Visa(dlg)
+            Dim lst As ListBox = DirectCast(dlg.Controls.Find("lstZoner", True)(0), ListBox)
+            Assert.Equal(3, lst.Items.Count)
+            lst.SelectedIndex = 1
+            Tryck(dlg, "btnTaBort")
+            Assert.Equal(2, lst.Items.Count)
+        End Using
+        Assert.Equal(2, ash.Data.count())
+        ash.Data.Load(1)
+        Assert.Equal(15.0F, ash.Data.xBeg.num)
+        Assert.Equal(19.0F, ash.Data.xEnd.num)
+    End Sub
+
+    <Fact>
+    Public Sub CsvImport_ReadsGoodRowsAndReportsTheRowWithABadNumber()
+        NyModell()
+        Dim data As New clsAsShearBuffer()
+        Dim fil As String = Path.Combine(Path.GetTempPath(), "reinforcementtests.csv")
+        File.WriteAllLines(fil, {"xStart;xSlut;Area;Diam;Beta;Teta;AntalSkar",
+                                 "0;4,5;0,001131;0,012;90;30;2",
+                                 "4,5;10;0,0008;0,01x;90;34;2",
+                                 "10;20;0,000754;0,012;45;40;2"})
+        data.GetValuesFromCsvFile(fil)
+        Assert.Equal(2, data.count())
+        Assert.Equal(1, data.CsvFel.Count)
+        Assert.Contains("Row 3", data.CsvFel(0))
+        Assert.Contains("Diam='0,01x'", data.CsvFel(0))
+        data.Load(1)
+        Assert.Equal(10.0F, data.xBeg.num)
+        Assert.Equal(45.0F, data.Alpha.num)
+        Dim asw As Single, teta As Single
+        Assert.True(data.GetAsShearTeta(2.0F, asw, teta))
+        Assert.Equal(0.001131F, asw)
+        Assert.Equal(30.0F, teta)
+    End Sub
+
+    <Fact>
+    Public Sub ZoneSearch_ComparesWithTheBoundsPlusXRef()
+        NyModell()
+        Dim data As New clsAsShearBuffer()
+        ' Stored relative to xRef 10: 2..4, i.e. 12..14 m along the beam.
+        data.Ref.xRef = 10
+        data.xBeg.num = 12 : data.xEnd.num = 14 : data.Area.num = 0.001F
+        data.Save(0)
+        Dim asw As Single, teta As Single, d As Single, b As Single, n As Single
+        Assert.True(data.GetAsShearTeta(13.0F, asw, teta))
+        Assert.Equal(0.001F, asw)
+        Assert.False(data.GetAsShearTeta(3.0F, asw, teta))
+        Assert.True(data.GetAsShearDiamBeta(12.0F, d, b, teta, n))
+        Assert.False(data.GetAsShearDiamBeta(15.0F, d, b, teta, n))
+    End Sub
+End Class
