@@ -151,4 +151,68 @@ Public Class DrawingTests
         gr.SetOneDiagram(enumGraphics.eShearCurves)
         Assert.Equal(New List(Of Integer) From {1}, gr.PageNumbers)
     End Sub
+
+    ''' <summary>A manual model: 5 sections over 20 m, 0.5 x 0.3, a sagging moment, generated bars, one stirrup zone.</summary>
+    Private Shared Function Model() As clsConcreteDesigner
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        c.NoOfSections.num = 5 : c.Length.num = 20
+        c.Tvarsnitt.Typ = 1 : c.Tvarsnitt.h.num = 0.5F : c.Tvarsnitt.bw.num = 0.3F
+        c.CheckModifierad(True)
+        Dim m As Single() = {0, 100, 200, 100, 0}
+        For Each f In {c.ULSBending.Force, c.SLSCrackWidth.Force, c.SLSCrackControl.Force}
+            f.Line = 0
+            For i = 0 To 4
+                f.Load(i) : f.MEdmax.num = m(i) : f.MEdmin.num = -20 : f.Save(i)
+            Next
+        Next
+        c.CheckModifierad(True)
+        c.CurrentReinforcment.AsBending.Generate()
+        With c.CurrentReinforcment.AsShear.Data
+            .xBeg.num = 2 : .xEnd.num = 5 : .Area.num = 0.001F : .Save(0)
+        End With
+        c.CheckModifierad(True)
+        Assert.True(c.Valid, c.ToolTipMsg)
+        Return c
+    End Function
+
+    ''' <summary>frmMain's right-click loop: the topmost object hit at the pixel, or Nothing.</summary>
+    Private Shared Function Topmost(ByVal objs As List(Of clsDrawObject), ByVal px As Integer, ByVal py As Integer) As clsDrawObject
+        For i As Integer = objs.Count - 1 To 0 Step -1
+            If Hit(objs(i), px, py, 1) Then Return objs(i)
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub MainView_RightClickFindsTheDrawnBarZoneAndBeam_DiagramsDraw()
+        Dim c = Model()
+        Dim objs As New List(Of clsDrawObject)
+        c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 1, objs)
+        Dim bars = objs.Where(Function(o) o.bArmJarn).ToList()
+        Assert.Equal(c.CurrentReinforcment.AsBending.BendingList.Count, bars.Count)
+        Assert.True(bars.Count > 0)
+        ' A point just above the middle of the last bar is that bar, with its list index.
+        Dim b = bars.Last()
+        Dim hitBar = Topmost(objs, CInt(b.lxstart + 5), CInt(b.lzstart - 2))
+        Assert.NotNull(hitBar)
+        Assert.True(hitBar.bArmJarn)
+        Assert.Equal(b.Id, hitBar.Id)
+        ' The stirrup zone from 2 to 5 m, and the beam at 10 m just under its top line.
+        Dim z = objs.Single(Function(o) o.bBygel)
+        Assert.Equal(0, Topmost(objs, CInt(z.lxstart + 10), CInt(z.lzstart)).Id)
+        Dim s As Single = c.Graphics.XYScaleMain
+        Dim beam = objs.Single(Function(o) o.bGeometri)
+        Dim hitBeam = Topmost(objs, CInt(beam.lxstart + 10 * s), CInt(beam.lzstart + 3))
+        Assert.True(hitBeam IsNot Nothing AndAlso hitBeam.bGeometri)
+
+        ' Each diagram window's kind gives a drawing of a valid model.
+        For Each k In {enumGraphics.eMomentGraph, enumGraphics.eBendingDemand, enumGraphics.eBendingSpecification,
+                       enumGraphics.eShearCurves, enumGraphics.eShearDemand}
+            objs.Clear()
+            c.Graphics.Diagram = k
+            c.Graphics.Create(800, 500, objs)
+            Assert.True(objs.Count > 10, k.ToString())
+        Next
+    End Sub
 End Class
