@@ -79,16 +79,3 @@ Public Class clsReadCsvValues
     End Function
 End Class
 
-''' <summary>
-''' Columns of the stirrup-zone CSV file (clsAsShearBuffer.GetValuesFromCsvFile).
-''' </summary>
-Public Enum enumAsSkjuvningReadCsv
-    eLittera
-    exBeg
-    exend
-    eArea
-    ediam
-    eBeta
-    eTeta
-    eAntalSkar
-End Enum
