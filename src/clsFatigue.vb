@@ -416,7 +416,7 @@ Public Class clsFatigue
                     If synolorApp.Construction.Reportstd.omUtSnitt(i) AndAlso TryGet(line, i, env, r) Then
                         If doc.PrintHeading(1) Then
                             doc.AddRows(1)
-                            doc.AddText(clsULSShear.HeadRow(If(sv, {"Linj", "Snit", "Kant", "ss,lo", "ss,hi", "Dss", "ls*Dss", "Dfst", "St"}, {"Line", "Sect", "Edge", "ss,lo", "ss,hi", "Dss", "ls*Dss", "Dfst", "St"}), e1))
+                            doc.AddText(clsULSShear.HeadRow(If(sv, {"Linj", "Snt", "Knt", "ss,lo", "ss,hi", "Dss", "ls*Dss", "Dfst", "St"}, {"Line", "Sec", "Edg", "ss,lo", "ss,hi", "Dss", "ls*Dss", "Dfst", "St"}), e1))
                             doc.AddText(clsULSShear.HeadRow(If(sv, {" nr", " nr", "", "MPa", "MPa", "MPa", "MPa", "MPa", ""}, {" no", " no", "", "MPa", "MPa", "MPa", "MPa", "MPa", ""}), e1))
                         End If
                         doc.AddWrite({"A", "I4", "1X", "A", "F8.1", "F8.1", "F8.1", "F8.1", "F8.1", "1X", "A"},
@@ -438,11 +438,11 @@ Public Class clsFatigue
                     If synolorApp.Construction.Reportstd.omUtSnitt(i) AndAlso TryGet(line, i, env, r) Then
                         If doc.PrintHeading(1) Then
                             doc.AddRows(1)
-                            doc.AddText(clsULSShear.HeadRow(If(sv, {"Linj", "Snit", "Kant", "sc,min", "sc,max", "s/fcd", "gräns", "NN.112", "677", "112"}, {"Line", "Sect", "Edge", "sc,min", "sc,max", "s/fcd", "limit", "NN.112", "677", "112"}), e2))
+                            doc.AddText(clsULSShear.HeadRow(If(sv, {"Linj", "Snt", "Knt", "sc,min", "sc,max", "s/fcd", "gräns", "NN.112", "677", "112"}, {"Line", "Sec", "Edg", "sc,min", "sc,max", "s/fcd", "limit", "NN.112", "677", "112"}), e2))
                             doc.AddText(clsULSShear.HeadRow(If(sv, {" nr", " nr", "", "MPa", "MPa", "", "", ">=6", "", ""}, {" no", " no", "", "MPa", "MPa", "", "", ">=6", "", ""}), e2))
                         End If
                         doc.AddWrite({"A", "I4", "1X", "A", "F8.1", "F8.1", "F7.3", "F7.3", "F8.2", "1X", "A", "1X", "A"},
-                                     New Object() {clsLines.desc4(line), i + 1, edges(1 - CInt(env)), r.scmin, r.scmax, r.Ratio, r.Limit, Math.Min(r.NN112, 99.0F), OkText(r.Status687), OkText(r.Status112)})
+                                     New Object() {clsLines.desc4(line), i + 1, edges(1 - CInt(env)), r.scmin, r.scmax, r.Ratio, r.Limit, Math.Max(Math.Min(r.NN112, 99.0F), -99.0F), OkText(r.Status687), OkText(r.Status112)})
                     End If
                 Next
             Next
@@ -461,7 +461,7 @@ Public Class clsFatigue
                     If synolorApp.Construction.Reportstd.omUtSnitt(i) AndAlso Shear.TryGet(line, i, rs) Then
                         If doc.PrintHeading(1) Then
                             doc.AddRows(1)
-                            doc.AddText(clsULSShear.HeadRow(If(sv, {"Linj", "Snit", "Vmin", "Vmax", "DV", "VRd,c", "värde", "gräns", "cotf", "Aswfat", "inl.", "V", "Asw"}, {"Line", "Sect", "Vmin", "Vmax", "DV", "VRd,c", "value", "limit", "cotf", "Aswfat", "prov", "V", "Asw"}), e3))
+                            doc.AddText(clsULSShear.HeadRow(If(sv, {"Linj", "Snt", "Vmin", "Vmax", "DV", "VRd,c", "värde", "gräns", "cotf", "Asw,f", "inl.", "V", "Asw"}, {"Line", "Sec", "Vmin", "Vmax", "DV", "VRd,c", "value", "limit", "cotf", "Asw,f", "prov", "V", "Asw"}), e3))
                             doc.AddText(clsULSShear.HeadRow(If(sv, {" nr", " nr", "kN", "kN", "kN", "kN", "", "", "", "mm2/m", "mm2/m", "", ""}, {" no", " no", "kN", "kN", "kN", "kN", "", "", "", "mm2/m", "mm2/m", "", ""}), e3))
                         End If
                         doc.AddWrite({"A", "I4", "F8.1", "F8.1", "F7.1", "F8.1", "F6.3", "F6.3", "F5.2", "I6", "I6", "1X", "A", "1X", "A"},

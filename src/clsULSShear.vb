@@ -238,8 +238,8 @@ Public Class clsULSShear
         Dim buffer As clsShearBuffer = synolorApp.Construction.CurrentReinforcment.ShearBuffer
         Dim ends() As Integer = {4, 8, 14, 19, 24, 30, 37, 44, 51, 56, 62, 68, 75, 82, 86}
         Dim h1() As String = If(sv,
-            {"Linj", "Snit", "x", "d", "rhol", "scp", "VEd", "VpEd", "VRd,c", "cot", "Asw/s", "inl.", "VRd,s", "VRdmax", "St"},
-            {"Line", "Sect", "x", "d", "rhol", "scp", "VEd", "VpEd", "VRd,c", "cot", "Asw/s", "prov", "VRd,s", "VRdmax", "St"})
+            {"Linj", "Snt", "x", "d", "rhol", "scp", "VEd", "VpEd", "VRd,c", "cot", "Asw/s", "inl.", "VRd,s", "VRdmax", "St"},
+            {"Line", "Sec", "x", "d", "rhol", "scp", "VEd", "VpEd", "VRd,c", "cot", "Asw/s", "prov", "VRd,s", "VRdmax", "St"})
         Dim h2() As String = If(sv,
             {" nr", " nr", "m", "mm", "%", "MPa", "kN", "kN", "kN", "θ", "mm2/m", "mm2/m", "kN", "kN", ""},
             {" no", " no", "m", "mm", "%", "MPa", "kN", "kN", "kN", "θ", "mm2/m", "mm2/m", "kN", "kN", ""})
