@@ -211,4 +211,49 @@ Public Class CalcBendingTests
         c.ULSBending.AsCalc.ReportLayer(lines, 5, c.DimConcreteULS.Section)
         c.SLSCrackWidth.AsCalc.ReportLayer(lines, 5, c.DimConcreteULS.Section)
     End Sub
+    <Fact>
+    Public Sub Inputs_RoundTripThroughTheInputFile_AndChangesAreNoticed()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = synolorApp.Construction
+        With c.ConcreteMaterial
+            .Betongklass.text = "C45/55" : .Exponeringsklass_ok = eExponeringsklass.eXD3 : .EcNad = enumEcNad.eNorway
+            .alfacc.num = 1.0F : .Designsituation.Value = enumDesignsituation.Accidental
+        End With
+        c.DimConcreteULS.AsBottom.Desc = "K500C-T" : c.DimConcreteULS.AsBottom.fi = 0.025F
+        c.DimConcreteULS.Section.cBottom.num = 0.05F : c.DimConcreteULS.Section.nPerLayerBottom.num = 7
+        c.DimConcreteSLS.wkmaxbottom = 0.0002F : c.DimConcreteSLS.Zetatop = 1.2F
+        c.SLSCrackWidth.Fieff.num = 1.5F
+        Dim f As String = Path.GetTempFileName()
+        c.SetIndataParam()
+        synolorApp.InputParam.Save(f)
+        ' Accidental: γc = 1.2, fcd = 1.0·45/1.2 = 37.5 MPa; γs = 1.0 → fyd = fyk = 500.
+        Assert.Equal(37.5F, c.ConcreteMaterial.fcd)
+        c.DimConcreteULS.Refresh()
+        Assert.Equal(500.0F, c.DimConcreteULS.AsBottom.fyd)
+
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c2 As clsConcreteDesigner = synolorApp.Construction
+        c2.ConcreteMaterial.Designsituation.Value = enumDesignsituation.Persistanttransientsituations
+        synolorApp.InputParam.Load(f)
+        c2.GetIndataParam()
+        File.Delete(f)
+        Assert.Equal(45.0F, c2.ConcreteMaterial.fck)
+        Assert.Equal(eExponeringsklass.eXD3, c2.ConcreteMaterial.Exponeringsklass_ok)
+        Assert.Equal(enumEcNad.eNorway, c2.ConcreteMaterial.EcNad)
+        Assert.Equal(enumDesignsituation.Accidental, c2.ConcreteMaterial.Designsituation.Value)
+        Assert.Equal("K500C-T", c2.DimConcreteULS.AsBottom.Desc)
+        Assert.Equal(0.025F, c2.DimConcreteULS.AsBottom.fi)
+        Assert.Equal(0.05F, c2.DimConcreteULS.Section.cBottom.num)
+        Assert.Equal(7, c2.DimConcreteULS.Section.nPerLayerBottom.num)
+        Assert.Equal(0.0002F, c2.DimConcreteSLS.wkmaxbottom)
+        Assert.Equal(1.2F, c2.DimConcreteSLS.Zetatop)
+        Assert.Equal(1.5F, c2.SLSCrackWidth.Fieff.num)
+        ' Nothing changed since reading; a plain field edited by a dialog counts as a change.
+        Assert.False(c2.DimConcreteSLS.Modifierad_SetIndataParam())
+        c2.DimConcreteSLS.wkmaxtop = 0.0004F
+        Assert.True(c2.DimConcreteSLS.Modifierad_SetIndataParam())
+        Assert.False(c2.ConcreteMaterial.Modifierad_SetIndataParam())
+        c2.ConcreteMaterial.Designsituation.Value = enumDesignsituation.Persistanttransientsituations
+        Assert.True(c2.ConcreteMaterial.Modifierad_SetIndataParam())
+    End Sub
 End Class
