@@ -41,9 +41,9 @@ Partial Class dlgInformation
         '
         Me.lblInputFil.AutoEllipsis = True
         Me.lblInputFil.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.lblInputFil.Location = New System.Drawing.Point(130, 12)
+        Me.lblInputFil.Location = New System.Drawing.Point(142, 12)
         Me.lblInputFil.Name = "lblInputFil"
-        Me.lblInputFil.Size = New System.Drawing.Size(338, 20)
+        Me.lblInputFil.Size = New System.Drawing.Size(326, 20)
         '
         'lblBrigadeFilRubrik
         '
@@ -56,9 +56,9 @@ Partial Class dlgInformation
         '
         Me.lblBrigadeFil.AutoEllipsis = True
         Me.lblBrigadeFil.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.lblBrigadeFil.Location = New System.Drawing.Point(130, 38)
+        Me.lblBrigadeFil.Location = New System.Drawing.Point(142, 38)
         Me.lblBrigadeFil.Name = "lblBrigadeFil"
-        Me.lblBrigadeFil.Size = New System.Drawing.Size(338, 20)
+        Me.lblBrigadeFil.Size = New System.Drawing.Size(326, 20)
         '
         'lblLangdRubrik
         '
@@ -71,9 +71,9 @@ Partial Class dlgInformation
         '
         Me.lblLangd.AutoEllipsis = True
         Me.lblLangd.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.lblLangd.Location = New System.Drawing.Point(130, 64)
+        Me.lblLangd.Location = New System.Drawing.Point(142, 64)
         Me.lblLangd.Name = "lblLangd"
-        Me.lblLangd.Size = New System.Drawing.Size(338, 20)
+        Me.lblLangd.Size = New System.Drawing.Size(326, 20)
         '
         'lblAntalSnittRubrik
         '
@@ -86,9 +86,9 @@ Partial Class dlgInformation
         '
         Me.lblAntalSnitt.AutoEllipsis = True
         Me.lblAntalSnitt.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.lblAntalSnitt.Location = New System.Drawing.Point(130, 90)
+        Me.lblAntalSnitt.Location = New System.Drawing.Point(142, 90)
         Me.lblAntalSnitt.Name = "lblAntalSnitt"
-        Me.lblAntalSnitt.Size = New System.Drawing.Size(338, 20)
+        Me.lblAntalSnitt.Size = New System.Drawing.Size(326, 20)
         '
         'lblAntalLinjerRubrik
         '
@@ -101,9 +101,9 @@ Partial Class dlgInformation
         '
         Me.lblAntalLinjer.AutoEllipsis = True
         Me.lblAntalLinjer.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.lblAntalLinjer.Location = New System.Drawing.Point(130, 116)
+        Me.lblAntalLinjer.Location = New System.Drawing.Point(142, 116)
         Me.lblAntalLinjer.Name = "lblAntalLinjer"
-        Me.lblAntalLinjer.Size = New System.Drawing.Size(338, 20)
+        Me.lblAntalLinjer.Size = New System.Drawing.Size(326, 20)
         '
         'OKButton
         '

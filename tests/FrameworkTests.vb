@@ -1,0 +1,185 @@
+Imports System.Reflection
+
+''' <summary>
+''' Framework: value fields, input file, angle helpers, the grid and the Basic data dialog, through the
+''' program's own objects (never frmMain: its licence check ends the process).
+''' </summary>
+Public Class FrameworkTests
+
+    ''' <summary>
+    ''' Closes the message boxes that refusals show, and counts them.
+    ''' </summary>
+    Private Class MessageCloser
+        Implements IDisposable
+        Private WithEvents m_Timer As New Timer With {.Interval = 100}
+        Public Closed As Integer
+        Public Sub New()
+            m_Timer.Start()
+        End Sub
+        Private Sub Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If f.Modal Then f.Close() : Closed += 1
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            m_Timer.Dispose()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub Flyttal_ValidateKeepsLimits_AndScalesDisplayUnits()
+        Dim f As New clsFlyttal(0.001, 0.05, "0", 0.016) With {.base = 3}
+        Dim cancel As Boolean
+        Using mc As New MessageCloser()
+            Assert.Equal("20", f.Validate("20,0", cancel))
+            Assert.False(cancel)
+            Assert.Equal(0.02F, f.num, 6)
+            Assert.Equal("60", f.Validate("60", cancel))
+            Assert.True(cancel)
+            cancel = False
+            Assert.Equal("abc", f.Validate("abc", cancel))
+            Assert.True(cancel)
+            Assert.Equal(2, mc.Closed)
+        End Using
+        Assert.Equal(0.02F, f.num, 6)
+        Assert.True(f.Modifierad())
+        Assert.False(f.Modifierad())
+        f.txt = "x"
+        Assert.Equal(0.0F, f.num)
+    End Sub
+
+    <Fact>
+    Public Sub HelTal_ValidateRefusesOutOfRangeEmptyAndFractions()
+        Dim h As New clsHelTal(2, 999, 11)
+        Using mc As New MessageCloser()
+            For Each s As String In {"1", "1000", "", "5.5"}
+                Dim cancel As Boolean = False
+                Assert.Equal(s, h.Validate(s, cancel))
+                Assert.True(cancel)
+            Next
+            Dim ok As Boolean = False
+            Assert.Equal("21", h.Validate(" 21 ", ok))
+            Assert.False(ok)
+            Assert.Equal(4, mc.Closed)
+        End Using
+        Assert.Equal(21, h.num)
+    End Sub
+
+    <Fact>
+    Public Sub InputParam_RoundTrip_TextWithTabs_AndIntegerSingleInterchange()
+        Dim p As New clsInputParam()
+        p.SetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, "a" & vbTab & "b\c" & vbLf & "d", 3, 2)
+        p.SetIndataParamInteger(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_eRef, 2, 3, 2)
+        p.SetIndataParamSingle(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_xBeg, 0.1F, 3, 2)
+        Dim file As String = Path.GetTempFileName()
+        Try
+            Assert.True(p.Save(file))
+            IO.File.AppendAllText(file, "eNoSuchName" & vbTab & "0" & vbTab & "0" & vbTab & "1" & vbLf & "garbage line" & vbLf)
+            Dim q As New clsInputParam()
+            Assert.True(q.Load(file))
+            Assert.Equal("a" & vbTab & "b\c" & vbLf & "d", q.GetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, 3, 2))
+            Assert.Equal(2.0F, q.GetIndataParamSingle(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_eRef, 3, 2))
+            Assert.Equal(0.1F, q.GetIndataParamSingle(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_xBeg, 3, 2))
+            Assert.Equal(0, q.GetIndataParamInteger(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_xBeg, 3, 2))
+            Assert.False(q.GetOmIndataDefinierat(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_xBeg, 3, 3))
+            Assert.Equal("", q.GetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, 0, 0))
+            IO.File.WriteAllText(file, "not an input file" & vbLf)
+            Assert.False(q.Load(file))
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaveAs_ThenOpen_BringsBasicDataBack()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c = synolorApp.Construction
+        c.NoOfSections.num = 15
+        c.Length.num = 32.5F
+        c.omFatigue.Value = False
+        Dim file As String = Path.Combine(Path.GetTempPath(), "synolor-fw-" & Guid.NewGuid().ToString("N") & ".syn")
+        Try
+            Assert.True(synolorApp.SaveAsInputfile(file))
+            Assert.Equal(file, synolorApp.CurrentInputFile)
+            Assert.StartsWith("#synolor-input 1", IO.File.ReadAllText(file))
+            basSynolorApp.synolorApp = New clscaeApp()
+            Assert.True(synolorApp.ReadInputfile(file))
+            Assert.Equal(15, synolorApp.Construction.NoOfSections.num)
+            Assert.Equal(32.5F, synolorApp.Construction.Length.num)
+            Assert.False(synolorApp.Construction.omFatigue.Value)
+            Assert.Equal(file, synolorApp.CurrentInputFile)
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Acot_IsVb6Style_So180MinusAcotOfCotGivesTheAngleBack()
+        For Each deg As Double In {21.8, 30.0, 34.0, 45.0}
+            Assert.Equal(deg, 180.0 - acot(cot(deg)), 6)
+        Next
+        Assert.Equal(1.4826, cot(34.0), 4)
+        Assert.Equal(15.0F, YIntp(1, 10, 3, 20, 2))
+        Assert.Equal(10.0F, YIntp(1, 10, 1, 20, 2))
+    End Sub
+
+    <Fact>
+    Public Sub Grid_EofSelectsTheRow_AndSettersIgnoreMissingCells()
+        Dim g As New clsGridViewEdit()
+        g.ColLabel = "before columns"
+        g.Num = 1
+        g.NumberOfCols = 2
+        g.NumberOfRows = 3
+        g.CurrentCol = 1
+        g.ColFormat = "0.0"
+        For r As Integer = 0 To 2
+            g.CurrentRow = r
+            g.Num = r * 1.5F
+        Next
+        Assert.Equal("3.0", g.Txt)
+        Dim got As New List(Of Single)
+        Dim i As Integer = 0
+        Do While Not g.eof(i)
+            got.Add(g.Num)
+            i += 1
+        Loop
+        Assert.Equal({0.0F, 1.5F, 3.0F}, got.ToArray())
+        g.Clear()
+        g.CurrentRow = 1
+        Assert.Equal(0.0F, g.Num)
+        Assert.Equal(3, g.NumberOfRows)
+    End Sub
+
+    <Fact>
+    Public Sub BasicData_RefusesBadSectionCount_AndKeepsValidChangeAfterNext()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c = synolorApp.Construction
+        Dim dlg As New dlgGrunddata()
+        synolorApp.frm.BeginGuide()
+        Try
+            dlg.Show()
+            Application.DoEvents()
+            Dim edt = CType(dlg.Controls.Find("edtNoOfSections", True)(0), TextBox)
+            Dim ok = CType(dlg.Controls.Find("OKButton", True)(0), Button)
+            Assert.Equal(c.NoOfSections.txt, edt.Text)
+            Assert.Equal("Next >", ok.Text)
+            Using mc As New MessageCloser()
+                For Each bad As String In {"", "1"}
+                    edt.Text = bad
+                    Assert.False(dlg.ValidateChildren())
+                Next
+                Assert.Equal(2, mc.Closed)
+            End Using
+            edt.Text = "25"
+            CType(dlg.Controls.Find("chkFatigue", True)(0), CheckBox).Checked = False
+            Assert.True(dlg.ValidateChildren())
+            ok.PerformClick()
+            Assert.Equal(enumDialogStatus.eNext, dlg.Status)
+            Assert.Equal(25, c.NoOfSections.num)
+            Assert.False(c.omFatigue.Value)
+        Finally
+            synolorApp.frm.EndGuide()
+            dlg.Dispose()
+        End Try
+    End Sub
+End Class
