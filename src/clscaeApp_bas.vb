@@ -45,8 +45,9 @@ Public Class clscaeApp_bas
                    MsgBoxStyle.Exclamation, Application.ProductName)
             Return False
         End If
-        DirectCast(Me, clscaeApp).Construction.GetIndataParam()
+        ' Set first: the construction reads the section-force file beside the input file.
         m_CurrentInputFile = szFileName
+        DirectCast(Me, clscaeApp).Construction.GetIndataParam()
         Return True
     End Function
 
