@@ -162,6 +162,7 @@ Public Class clsSectionCalc
         Dim xlim As Double = ecu3 / (ecu3 + fyd / Es) * d
         If lambda * xlim > h Then Return enumRebarStatusCode.SectionError
         Dim Cl As Double, al As Double
+        ' T at the bottom means the compressed edge is the top.
         Block(bBottomT, xlim, fcd, lambda, eta, Cl, al)
         Dim Mlim As Double = Cl * (d - al)
         If Ms <= Mlim Then
