@@ -3,6 +3,7 @@
 ''' Graphics; the pan (Imgx, Imgy) is in drawing units and reaches the drawing as xstart/zstart.
 ''' </summary>
 Public Class clsZoomPictureBox
+    Implements IMessageFilter
     Private Const ZoomMin As Single = 0.1F
     Private Const ZoomMax As Single = 50.0F
 
@@ -54,11 +55,14 @@ Public Class clsZoomPictureBox
         If m_pict IsNot Nothing Then m_pict.Invalidate()
     End Sub
 
-    ''' <summary>Hooks the wheel (on the form, where it arrives) and left-button drag on the picture box.</summary>
+    ''' <summary>
+    ''' Hooks the wheel and left-button drag on the picture box. The wheel is taken from the message
+    ''' loop: Mono sends it to the focused window, which after a closed dialog need not be this form.
+    ''' </summary>
     Public Sub InitializeMouseHandlers()
         If m_pict Is Nothing Then Return
         m_form = m_pict.FindForm()
-        If m_form IsNot Nothing Then AddHandler m_form.MouseWheel, AddressOf OnMouseWheel
+        Application.AddMessageFilter(Me)
         AddHandler m_pict.MouseDown, AddressOf OnMouseDown
         AddHandler m_pict.MouseMove, AddressOf OnMouseMove
         AddHandler m_pict.MouseUp, AddressOf OnMouseUp
@@ -75,10 +79,20 @@ Public Class clsZoomPictureBox
         m_pict.Invalidate()
     End Sub
 
-    Private Sub OnMouseWheel(sender As Object, e As MouseEventArgs)
+    ''' <summary>Zooms on a wheel message while the pointer is over the picture and no modal window is open.</summary>
+    Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        Const WM_MOUSEWHEEL As Integer = &H20A
+        If m.Msg <> WM_MOUSEWHEEL OrElse m_pict.IsDisposed OrElse Not m_pict.Visible Then Return False
         Dim c As Point = m_pict.PointToClient(Control.MousePosition)
-        If m_pict.ClientRectangle.Contains(c) Then ZoomAt(c, e.Delta)
-    End Sub
+        If Not m_pict.ClientRectangle.Contains(c) Then Return False
+        For Each f As Form In Application.OpenForms
+            If f IsNot m_form AndAlso f.Visible AndAlso f.Modal Then Return False
+        Next
+        Dim delta As Integer = CInt((m.WParam.ToInt64() >> 16) And &HFFFFL)
+        If delta >= 32768 Then delta -= 65536
+        ZoomAt(c, delta)
+        Return True
+    End Function
 
     Private Sub OnMouseDown(sender As Object, e As MouseEventArgs)
         If e.Button = MouseButtons.Left Then
