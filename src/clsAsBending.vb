@@ -224,7 +224,9 @@ Public Class clsAsBending
     End Sub
 
     ''' <summary>
-    ''' Bar groups of one edge covering max(|D|, |S|) (two demand curves, mm²) on line.
+    ''' Bar groups of one edge covering max(|D|, |S|) (two demand curves, mm²) on line: each round
+    ''' adds, over every stretch still short, a group of half the bars the stretch lacks at most
+    ''' (at most nLayer), reaching lbd past the stretch, so that the groups step with the demand.
     ''' </summary>
     Public Function Cover(ByVal line As Integer, ByVal kant As enumKant, ByVal diam As Single, ByVal nLayer As Integer,
                           ByVal DX As List(Of Single), ByVal DY As List(Of Single), ByVal SX As List(Of Single), ByVal SY As List(Of Single)) As List(Of clsBendingList.structBar)
@@ -261,7 +263,7 @@ Public Class clsAsBending
                     End While
                     Dim a As Single = pts(Math.Max(k1 - 1, 0)), b As Single = pts(Math.Min(k, pts.Count - 1))
                     Dim bar As clsBendingList.structBar = unit
-                    If bBalk Then bar.Antal = Math.Min(nLayer, Math.Max(1, CInt(Math.Ceiling(maxdef / aBar))))
+                    If bBalk Then bar.Antal = Math.Min(nLayer, Math.Max(1, CInt(Math.Ceiling(maxdef / aBar / 2))))
                     bar.xBeg = Math.Max(x0, CSng(Math.Floor((a - lb) * 20.0F) / 20.0F))
                     bar.xEnd = Math.Min(xn, CSng(Math.Ceiling((b + lb) * 20.0F) / 20.0F))
                     newBars.Add(bar)
