@@ -192,8 +192,8 @@ Public Class DrawingTests
         Dim bars = objs.Where(Function(o) o.bArmJarn).ToList()
         Assert.Equal(c.CurrentReinforcment.AsBending.BendingList.Count, bars.Count)
         Assert.True(bars.Count > 0)
-        ' A point just above the middle of the last bar is that bar, with its list index.
-        Dim b = bars.Last()
+        ' A point just above the start of the first (top) bar is that bar, with its list index.
+        Dim b = bars.First()
         Dim hitBar = Topmost(objs, CInt(b.lxstart + 5), CInt(b.lzstart - 2))
         Assert.NotNull(hitBar)
         Assert.True(hitBar.bArmJarn)
