@@ -186,9 +186,9 @@ Partial Class dlgBetong
         'cmbKvalitetOk
         '
         Me.cmbKvalitetOk.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbKvalitetOk.Location = New System.Drawing.Point(80, 46)
+        Me.cmbKvalitetOk.Location = New System.Drawing.Point(88, 46)
         Me.cmbKvalitetOk.Name = "cmbKvalitetOk"
-        Me.cmbKvalitetOk.Size = New System.Drawing.Size(80, 21)
+        Me.cmbKvalitetOk.Size = New System.Drawing.Size(72, 21)
         Me.cmbKvalitetOk.TabIndex = 12
         '
         'lblDiameterOk
@@ -202,9 +202,9 @@ Partial Class dlgBetong
         '
         'edtDiameterOk
         '
-        Me.edtDiameterOk.Location = New System.Drawing.Point(80, 76)
+        Me.edtDiameterOk.Location = New System.Drawing.Point(88, 76)
         Me.edtDiameterOk.Name = "edtDiameterOk"
-        Me.edtDiameterOk.Size = New System.Drawing.Size(80, 20)
+        Me.edtDiameterOk.Size = New System.Drawing.Size(72, 20)
         Me.edtDiameterOk.TabIndex = 14
         '
         'lblTackskiktOk
@@ -218,9 +218,9 @@ Partial Class dlgBetong
         '
         'edtTackskiktOk
         '
-        Me.edtTackskiktOk.Location = New System.Drawing.Point(80, 106)
+        Me.edtTackskiktOk.Location = New System.Drawing.Point(88, 106)
         Me.edtTackskiktOk.Name = "edtTackskiktOk"
-        Me.edtTackskiktOk.Size = New System.Drawing.Size(80, 20)
+        Me.edtTackskiktOk.Size = New System.Drawing.Size(72, 20)
         Me.edtTackskiktOk.TabIndex = 16
         '
         'grpArmeringUk
@@ -263,9 +263,9 @@ Partial Class dlgBetong
         'cmbKvalitetUk
         '
         Me.cmbKvalitetUk.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbKvalitetUk.Location = New System.Drawing.Point(80, 46)
+        Me.cmbKvalitetUk.Location = New System.Drawing.Point(88, 46)
         Me.cmbKvalitetUk.Name = "cmbKvalitetUk"
-        Me.cmbKvalitetUk.Size = New System.Drawing.Size(80, 21)
+        Me.cmbKvalitetUk.Size = New System.Drawing.Size(72, 21)
         Me.cmbKvalitetUk.TabIndex = 20
         '
         'lblDiameterUk
@@ -279,9 +279,9 @@ Partial Class dlgBetong
         '
         'edtDiameterUk
         '
-        Me.edtDiameterUk.Location = New System.Drawing.Point(80, 76)
+        Me.edtDiameterUk.Location = New System.Drawing.Point(88, 76)
         Me.edtDiameterUk.Name = "edtDiameterUk"
-        Me.edtDiameterUk.Size = New System.Drawing.Size(80, 20)
+        Me.edtDiameterUk.Size = New System.Drawing.Size(72, 20)
         Me.edtDiameterUk.TabIndex = 22
         '
         'lblTackskiktUk
@@ -295,9 +295,9 @@ Partial Class dlgBetong
         '
         'edtTackskiktUk
         '
-        Me.edtTackskiktUk.Location = New System.Drawing.Point(80, 106)
+        Me.edtTackskiktUk.Location = New System.Drawing.Point(88, 106)
         Me.edtTackskiktUk.Name = "edtTackskiktUk"
-        Me.edtTackskiktUk.Size = New System.Drawing.Size(80, 20)
+        Me.edtTackskiktUk.Size = New System.Drawing.Size(72, 20)
         Me.edtTackskiktUk.TabIndex = 24
         '
         'grpBygel
@@ -340,9 +340,9 @@ Partial Class dlgBetong
         'cmbKvalitetByg
         '
         Me.cmbKvalitetByg.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbKvalitetByg.Location = New System.Drawing.Point(80, 46)
+        Me.cmbKvalitetByg.Location = New System.Drawing.Point(88, 46)
         Me.cmbKvalitetByg.Name = "cmbKvalitetByg"
-        Me.cmbKvalitetByg.Size = New System.Drawing.Size(80, 21)
+        Me.cmbKvalitetByg.Size = New System.Drawing.Size(72, 21)
         Me.cmbKvalitetByg.TabIndex = 28
         '
         'lblDiameterByg
@@ -356,9 +356,9 @@ Partial Class dlgBetong
         '
         'edtDiameterByg
         '
-        Me.edtDiameterByg.Location = New System.Drawing.Point(80, 76)
+        Me.edtDiameterByg.Location = New System.Drawing.Point(88, 76)
         Me.edtDiameterByg.Name = "edtDiameterByg"
-        Me.edtDiameterByg.Size = New System.Drawing.Size(80, 20)
+        Me.edtDiameterByg.Size = New System.Drawing.Size(72, 20)
         Me.edtDiameterByg.TabIndex = 30
         '
         'lblTackskiktByg
@@ -372,9 +372,9 @@ Partial Class dlgBetong
         '
         'edtTackskiktByg
         '
-        Me.edtTackskiktByg.Location = New System.Drawing.Point(80, 106)
+        Me.edtTackskiktByg.Location = New System.Drawing.Point(88, 106)
         Me.edtTackskiktByg.Name = "edtTackskiktByg"
-        Me.edtTackskiktByg.Size = New System.Drawing.Size(80, 20)
+        Me.edtTackskiktByg.Size = New System.Drawing.Size(72, 20)
         Me.edtTackskiktByg.TabIndex = 32
         '
         'btnBacka

@@ -61,8 +61,8 @@ Public Class dlgBetong
 
     Private Sub SkrivKant(ByVal rebar As clsRebar_bas, ByVal cover As clsFlyttal, ByVal cmb As ComboBox, ByVal edtDiameter As TextBox, ByVal edtTackskikt As TextBox)
         cmb.SelectedIndex = Array.IndexOf(m_Kvaliteter, rebar.Desc)
-        edtDiameter.Text = TextMm(rebar.fi, "0")
-        edtTackskikt.Text = TextMm(cover.num, "0")
+        edtDiameter.Text = TextMm(rebar.fi, "0.#")
+        edtTackskikt.Text = TextMm(cover.num, "0.#")
     End Sub
 
     ''' <summary>
@@ -84,7 +84,7 @@ Public Class dlgBetong
         Dim edt As TextBox = CType(sender, TextBox)
         With synolorApp.Construction.DimConcreteULS
             Dim rebar As clsRebar_bas = If(edt Is edtDiameterOk, .AsTop, If(edt Is edtDiameterUk, .AsBottom, .Stirrup))
-            edt.Text = ValidateMm(edt.Text, 0.004, 0.05, "0", rebar.fi, e.Cancel)
+            edt.Text = ValidateMm(edt.Text, 0.004, 0.05, "0.#", rebar.fi, e.Cancel)
         End With
     End Sub
 
@@ -92,9 +92,18 @@ Public Class dlgBetong
         Dim edt As TextBox = CType(sender, TextBox)
         With synolorApp.Construction.DimConcreteULS.Section
             Dim cover As clsFlyttal = If(edt Is edtTackskiktOk, .cTop, If(edt Is edtTackskiktUk, .cBottom, .cStirrup))
-            edt.Text = ValidateMm(edt.Text, cover.MinTal, cover.MaxTal, "0", cover.num, e.Cancel)
+            edt.Text = ValidateMm(edt.Text, cover.MinTal, cover.MaxTal, "0.#", cover.num, e.Cancel)
         End With
     End Sub
+
+    ''' <summary>
+    ''' Esc presses OK (the CancelButton) without leaving the box being typed in, so the boxes are
+    ''' checked first; a refused value keeps the dialog open.
+    ''' </summary>
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        If keyData = Keys.Escape AndAlso Not Me.ValidateChildren() Then Return True
+        Return MyBase.ProcessDialogKey(keyData)
+    End Function
 
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
         GetGUIValues()

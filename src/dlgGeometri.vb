@@ -141,12 +141,14 @@ Public Class dlgGeometri
     End Sub
 
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
+        GridEdit.EndEdit()
         GetDataFromGrid()
         Me.Hide()
         m_Status = enumDialogStatus.eNext
     End Sub
 
     Private Sub btnBacka_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBacka.Click
+        GridEdit.EndEdit()
         GetDataFromGrid()
         Me.Hide()
         m_Status = enumDialogStatus.ePrevious

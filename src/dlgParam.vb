@@ -101,6 +101,15 @@ Public Class dlgParam
         edtK1fat.Text = synolorApp.Construction.ConcreteMaterial.k1fat.Validate(edtK1fat.Text, e.Cancel)
     End Sub
 
+    ''' <summary>
+    ''' Esc presses OK (the CancelButton) without leaving the box being typed in, so the boxes are
+    ''' checked first; a refused value keeps the dialog open.
+    ''' </summary>
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        If keyData = Keys.Escape AndAlso Not Me.ValidateChildren() Then Return True
+        Return MyBase.ProcessDialogKey(keyData)
+    End Function
+
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
         GetGUIValues()
         Me.Hide()

@@ -128,11 +128,13 @@ Public Class dlgSectionForces
     End Sub
 
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
+        GridEdit.EndEdit()
         GetDataFromGrid()
         Me.Hide()
     End Sub
 
     Private Sub btnBacka_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBacka.Click
+        GridEdit.EndEdit()
         GetDataFromGrid()
         Me.Hide()
     End Sub

@@ -36,7 +36,7 @@ Public Class dlgTvarsnitt
     Private Sub skriv()
         cmbTyp.SelectedIndex = Math.Max(0, Math.Min(m_Typer.Length, m_Tvarsnitt.Typ) - 1)
         For Each edt As TextBox In Rutor()
-            edt.Text = TextMm(Falt(edt).num, "0")
+            edt.Text = TextMm(Falt(edt).num, "0.#")
         Next
         pictTvarsnitt.Invalidate()
     End Sub
@@ -62,7 +62,7 @@ Public Class dlgTvarsnitt
     Private Sub edt_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles edtBw.Validating, edtH.Validating, edtBfOk.Validating, edtTOk.Validating, edtTsOk.Validating, edtBfUk.Validating, edtTUk.Validating, edtTsUk.Validating
         Dim edt As TextBox = CType(sender, TextBox)
         Dim f As clsFlyttal = Falt(edt)
-        edt.Text = ValidateMm(edt.Text, f.MinTal, f.MaxTal, "0", f.num, e.Cancel)
+        edt.Text = ValidateMm(edt.Text, f.MinTal, f.MaxTal, "0.#", f.num, e.Cancel)
         pictTvarsnitt.Invalidate()
     End Sub
 
@@ -92,6 +92,15 @@ Public Class dlgTvarsnitt
             End Try
         End With
     End Sub
+
+    ''' <summary>
+    ''' Esc presses OK (the CancelButton) without leaving the box being typed in, so the boxes are
+    ''' checked first; a refused value keeps the dialog open.
+    ''' </summary>
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        If keyData = Keys.Escape AndAlso Not Me.ValidateChildren() Then Return True
+        Return MyBase.ProcessDialogKey(keyData)
+    End Function
 
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
         Me.Hide()
