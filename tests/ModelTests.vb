@@ -248,4 +248,33 @@ Public Class ModelTests
         Assert.Equal(1234.0F, r.ULSBending.Force.GetForce(0, 2).MEdmax)
         File.Delete(f)
     End Sub
+    <Fact>
+    Public Sub PlanView_ColoursEachSegmentByItsClass()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        Dim f As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "twolines.xml")
+        Assert.True(c.ReadSectionForceFile(Path.GetFullPath(f)))
+        Assert.True(c.Valid, c.ToolTipMsg)
+        Assert.True(c.Geometry.Valid)
+        ' The path follows the file: 5 sections per line, supports as given.
+        Assert.Equal(20.0F, c.CurrentReinforcment.Lengd)
+        Assert.True(c.Geometry.path.isSupport(2))
+        Dim g = c.Geometry
+        g.as_init()
+        Assert.Equal(8, g.Legend.Count)
+        Assert.Equal(Math.Ceiling(c.AsBendingMaxmm2 / 100) * 100, g.Legend(7), 1)
+        Dim objs As New List(Of clsDrawObject)
+        g.Shapes.Scale(800, 600)
+        g.amount_as(c.ULSBending.AsCalc, c.SLSCrackWidth.AsCalc, 800, 600, 0, 0, 10, objs)
+        ' One segment per section gap of every ULS line.
+        Assert.Equal(c.CurrentReinforcment.Lines.ULSBending.Count * 4, objs.Count)
+        ' Segment 2 of line 0 takes the class of the larger ULS |As| (both envelopes shown).
+        Dim v As Single = Math.Max(c.ULSBending.AsCalc.GetAsmm2(0, 2, enumEnvelope.min), c.ULSBending.AsCalc.GetAsmm2(0, 2, enumEnvelope.max))
+        Dim k As Integer = Enumerable.Range(0, 8).First(Function(i) v <= g.Legend(i) Or i = 7)
+        Assert.Equal(g.Colourmap(k), objs(2).LineColour)
+        objs.Clear()
+        g.linno(800, 600, 0, 0, 10, objs)
+        g.path_selected(800, 600, 0, 0, 10, 1, objs)
+        Assert.Equal(clsLines.Count + 1, objs.Count)
+    End Sub
 End Class
