@@ -199,11 +199,15 @@ Public Class clsReadBrigadeFile
 
     ''' <summary>
     ''' On File > Open, after the holders have read their own input: the sibling .xml, if there
-    ''' is one, fills the model as a read does (without recalculating); else manual mode.
+    ''' is one, fills the model as a read does (without recalculating); else manual mode (one
+    ''' line, no plan shapes).
     ''' </summary>
     Public Sub GetIndataParam(ByVal c As clsConcreteDesigner)
         Dim szXml As String = SiblingXml()
         If szXml <> "" AndAlso File.Exists(szXml) AndAlso ReadAndDistribute(c, szXml) Then Exit Sub
         Clear()
+        clsLines.Init({"Line 1"})
+        c.Geometry.Shapes.List.Clear()
+        c.Geometry.Shapes.NodeRepresentations.Clear()
     End Sub
 End Class

@@ -157,6 +157,13 @@ Public Class ModelIOTests
             Dim row = c2.ForceReduction.list.Single(Function(r) r.Section = 2)
             Assert.Equal(enumForceRowReduction.SupportEdge, row.eMoment)
             Assert.Equal(0.5F, row.UpplagsBredd.num)
+
+            ' Without the sibling the input file opens in manual mode: one line, no plan shapes.
+            File.Delete(xml)
+            Assert.True(basSynolorApp.synolorApp.ReadInputfile(syn))
+            Assert.Null(c2.ReadBrigadeFile.Input)
+            Assert.Equal(1, clsLines.Count)
+            Assert.Empty(c2.Geometry.Shapes.List)
         Finally
             File.Delete(syn)
             File.Delete(xml)
