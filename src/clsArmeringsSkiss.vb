@@ -21,8 +21,8 @@ Public Class clsArmeringsSkiss
     Private m_Entities As New List(Of DxfEntity)
 
     ''' <summary>
-    ''' Builds the sketch from the model. Top bars are stacked above the top edge, bottom bars
-    ''' below the bottom edge, the stirrup zones below them and the dimension line at the bottom.
+    ''' Builds the sketch from the model. Top bars are stacked in rows above the top edge, bottom
+    ''' bars below the bottom edge, the stirrup zones below them and the dimension line at the bottom.
     ''' </summary>
     Public Sub Draw()
         m_Entities.Clear()
@@ -57,16 +57,18 @@ Public Class clsArmeringsSkiss
         Dim lstAntal As New List(Of Integer), lstAs As New List(Of Single), lstXBeg As New List(Of Single)
         Dim lstXEnd As New List(Of Single), lstDiam As New List(Of Single)
         reinf.AsBending.GetBendingList(lstAntal, lstAs, lstXBeg, lstXEnd, lstDiam)
-        Dim nTop As Integer = 0, nBot As Integer = 0
+        ' Each bar goes in the first row of its edge where it overlaps no other bar.
+        Dim radTop As New List(Of List(Of Single())), radBot As New List(Of List(Of Single()))
         For i As Integer = 0 To lstAntal.Count - 1
-            Dim z As Double
-            If lstAs(i) > 0 Then
-                nTop += 1
-                z = zTop + nTop * gap
-            Else
-                nBot += 1
-                z = zBot - nBot * gap
-            End If
+            Dim rader As List(Of List(Of Single())) = If(lstAs(i) > 0, radTop, radBot)
+            Dim xb As Single = lstXBeg(i), xe As Single = lstXEnd(i)
+            Dim k As Integer = 0
+            Do While k < rader.Count AndAlso rader(k).Any(Function(r) xb < r(1) + 0.2F And xe > r(0) - 0.2F)
+                k += 1
+            Loop
+            If k = rader.Count Then rader.Add(New List(Of Single()))
+            rader(k).Add({xb, xe})
+            Dim z As Double = If(lstAs(i) > 0, zTop + (k + 1) * gap, zBot - (k + 1) * gap)
             Dim length As String = Format((lstXEnd(i) - lstXBeg(i)) * 1000, "#")
             Dim text As String
             If path.omBalk Then
@@ -79,7 +81,7 @@ Public Class clsArmeringsSkiss
         Next
 
         ' Stirrup zones, one row below the bottom bars, with end ticks.
-        Dim zZon As Double = zBot - (nBot + 1) * gap
+        Dim zZon As Double = zBot - (radBot.Count + 1) * gap
         With reinf.AsShear.Data
             For i As Integer = 0 To .count() - 1
                 .Load(i)

@@ -66,6 +66,7 @@ Public Class dlgAsSkjuvning
             End If
             .xEnd.num = lengd
             .Littera = ""
+            .Save(n)
             Redigera(n)
         End With
     End Sub

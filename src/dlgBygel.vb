@@ -1,6 +1,6 @@
 ''' <summary>
-''' One stirrup zone of AsSkjuvning.Data, the zone loaded before the dialog opens (right-click on a
-''' zone, or Add/Change in dlgAsSkjuvning). OK writes the fields back; the caller saves them under nr.
+''' Stirrup zone nr of AsSkjuvning.Data (right-click on a zone, or Add/Change in dlgAsSkjuvning).
+''' OK writes the fields back; the caller saves them under nr.
 ''' </summary>
 Public Class dlgBygel
 
@@ -44,6 +44,9 @@ Public Class dlgBygel
     End Sub
 
     Private Sub dlgBygel_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+        ' The main view loads every zone when it paints (also while this dialog opens), so zone nr
+        ' is loaded again here and in Spara.
+        m_AsSkjuvning.Data.Load(m_nr)
         With m_AsSkjuvning.Data
             lblNr.Text = "Zone " & (m_nr + 1).ToString()
             edtLittera.Text = .Littera
@@ -95,6 +98,7 @@ Public Class dlgBygel
     Friend Function Spara() As Boolean
         Dim bCancel As Boolean = False
         Dim v As Double
+        m_AsSkjuvning.Data.Load(m_nr)
         With m_AsSkjuvning.Data
             Dim diam As Single = .Diameter.num
             Dim skar As Single = .AntalSkar.num

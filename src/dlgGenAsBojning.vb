@@ -29,11 +29,10 @@ Public Class dlgGenAsBojning
     Private Sub btnGenerera_Click(sender As Object, e As EventArgs) Handles btnGenerera.Click
         m_AsBojning.Generate()
         m_Generated = True
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub btnAvbryt_Click(sender As Object, e As EventArgs) Handles btnAvbryt.Click
         m_Generated = False
-        Me.Hide()
     End Sub
 End Class

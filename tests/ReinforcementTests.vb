@@ -143,6 +143,8 @@ Public Class ReinforcementTests
         ash.Data.omGeDelning.Value = True
         ' Zone 2 gets Φ16 and ends at 19 m; the spacing stays 150 mm, so the area follows the bars.
         ash.Data.Load(2)
+        ' A paint of the main view meanwhile loads the other zones.
+        ash.Data.Load(0)
         Using dlg As New dlgBygel()
             dlg.nr = 2
             dlg.AsSkjuvning = ash
