@@ -50,11 +50,11 @@ Public Class clsAsActual
             If doc.PrintHeading(1) Then
                 doc.AddRows(1)
                 If sv Then
-                    doc.AddText("Snitt      x  Ök: erf   inlagd     Uk: erf   inlagd")
+                    doc.AddText("Snr       x  Ök erf  inlagd      Uk erf  inlagd")
                 Else
-                    doc.AddText("Sect       x Top: req     prov     Bot: req     prov")
+                    doc.AddText("Sect      x Top req    prov     Bot req    prov")
                 End If
-                doc.AddText(" no        m      mm2      mm2          mm2      mm2")
+                doc.AddText(" no       m     mm2     mm2         mm2     mm2")
             End If
             doc.AddWrite(New String() {"I4", "F7.2", "I8", "I8", "1X", "A", "I8", "I8", "1X", "A"},
                          New Object() {i + 1, x, r(0), p(0), ok(0), r(1), p(1), ok(1)})

@@ -221,6 +221,7 @@ Public Class clsAsBending
                 BendingList.Add(b)
             Next
         Next
+        c.UpdateAsBendingMaxmm2()
     End Sub
 
     ''' <summary>
@@ -273,7 +274,17 @@ Public Class clsAsBending
                 End If
             End While
             If Not added Then Exit For
-            result.AddRange(newBars)
+            For Each nb In newBars
+                ' A group over the same stretch as an earlier one joins it while a layer holds both.
+                Dim j As Integer = result.FindIndex(Function(r) bBalk AndAlso r.xBeg = nb.xBeg AndAlso r.xEnd = nb.xEnd AndAlso r.Antal + nb.Antal <= nLayer)
+                If j >= 0 Then
+                    Dim m As clsBendingList.structBar = result(j)
+                    m.Antal += nb.Antal
+                    result(j) = m
+                Else
+                    result.Add(nb)
+                End If
+            Next
         Next
         Return result
     End Function

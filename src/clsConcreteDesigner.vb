@@ -237,6 +237,13 @@ Public Class clsConcreteDesigner
         Next
     End Sub
 
+    ''' <summary>
+    ''' Refreshes AsBendingMaxmm2 after the bars changed outside a recalculation.
+    ''' </summary>
+    Friend Sub UpdateAsBendingMaxmm2()
+        m_fAsBendingMaxmm2 = ComputeAsBendingMaxmm2()
+    End Sub
+
     Private Function ComputeAsBendingMaxmm2() As Single
         Dim m As Single = 0
         Dim N As Integer = CurrentReinforcment.NoOfSections
