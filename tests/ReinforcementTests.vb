@@ -106,6 +106,32 @@ Public Class ReinforcementTests
     End Sub
 
     <Fact>
+    Public Sub GenerateDialog_CancelKeepsTheBars_GenerateReplacesThem()
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(dir, "tests", "data", "twolines.xml"))
+            dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        Assert.True(c.ReadSectionForceFile(Path.Combine(dir, "tests", "data", "twolines.xml")))
+        Dim lista As clsBendingList = c.CurrentReinforcment.AsBending.BendingList
+        lista.Clear()
+        lista.Antal.num = 1 : lista.Diam.num = 0.01F : lista.xBeg.num = 0 : lista.xEnd.num = 1
+        lista.Save(0)
+        For Each knapp As String In {"btnAvbryt", "btnGenerera"}
+            Using dlg As New dlgGenAsBojning()
+                dlg.AsBojning = c.CurrentReinforcment.AsBending
+                Visa(dlg)
+                Tryck(dlg, knapp)
+                Assert.Equal(knapp = "btnGenerera", dlg.Generated)
+            End Using
+            If knapp = "btnAvbryt" Then Assert.Equal(1, lista.Count)
+        Next
+        Assert.True(lista.Count > 1)
+        Assert.DoesNotContain(Enumerable.Range(0, lista.Count), Function(i) lista.Bar(i).Diam = 0.01F)
+    End Sub
+
+    <Fact>
     Public Sub BarDialog_ChangeOfEndAndEdgeIsKeptInTheBendingList()
         Dim c As clsConcreteDesigner = NyModell()
         Dim asb As clsAsBending = c.CurrentReinforcment.AsBending
