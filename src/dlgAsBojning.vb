@@ -41,7 +41,7 @@ Public Class dlgAsBojning
     End Sub
 
     ''' <summary>
-    ''' A new bar starts as a copy of the selected (or last) bar.
+    ''' A new bar starts as a copy of the selected (or last) bar, the first one over the whole beam.
     ''' </summary>
     Private Sub btnNy_Click(sender As Object, e As EventArgs) Handles btnNy.Click
         Dim n As Integer = m_AsBending.BendingList.Count
@@ -49,6 +49,9 @@ Public Class dlgAsBojning
             m_AsBending.BendingList.Load(lstJarn.SelectedIndex)
         ElseIf n > 0 Then
             m_AsBending.BendingList.Load(n - 1)
+        Else
+            m_AsBending.BendingList.xBeg.num = 0
+            m_AsBending.BendingList.xEnd.num = synolorApp.Construction.CurrentReinforcment.Lengd
         End If
         Redigera(n)
     End Sub
