@@ -279,17 +279,31 @@ Public Class clsFatigue
 
     ''' <summary>
     ''' State II of (line, section) for N, M [MN, MNm] (§4.4): As_check of both faces (§4.6) at their
-    ''' bar centroids, Ec = Ecm (short-term stress range), Mc = M + N·nexc.
+    ''' bar centroids, Ec = Ecm (short-term stress range), Mc = M + N·nexc. A face in tension
+    ''' without bars cannot crack into equilibrium: then the gross section (state I) is used. A
+    ''' face without bars has no steel stress.
     ''' </summary>
     Private Function StateIIFatigue(ByVal line As Integer, ByVal i As Integer, ByVal N As Single, ByVal M As Single) As structStateII
         Dim cd As clsConcreteDesigner = synolorApp.Construction
         Dim r As New structStateII
         Dim sc As clsSectionCalc = clsSectionCalc.Load(line, i)
-        Dim xn As Single
-        sc.StateII(N, M + N * sc.nexc,
-                   clsSectionCalc.AsCheck(line, i, enumEnvelope.min), clsULSShear.FaceDistance(line, i, enumEnvelope.min, sc),
-                   clsSectionCalc.AsCheck(line, i, enumEnvelope.max), clsULSShear.FaceDistance(line, i, enumEnvelope.max, sc),
-                   cd.ConcreteMaterial.Ecm, cd.DimConcreteULS.AsBottom.Es, xn, r.sigmasTop, r.sigmasBottom, r.sigmacTop, r.sigmacBottom)
+        Dim AsT As Single = clsSectionCalc.AsCheck(line, i, enumEnvelope.min), aT As Single = clsULSShear.FaceDistance(line, i, enumEnvelope.min, sc)
+        Dim AsB As Single = clsSectionCalc.AsCheck(line, i, enumEnvelope.max), aB As Single = clsULSShear.FaceDistance(line, i, enumEnvelope.max, sc)
+        Dim Ec As Single = cd.ConcreteMaterial.Ecm, Es As Single = cd.DimConcreteULS.AsBottom.Es
+        Dim Mc As Single = M + N * sc.nexc
+        Dim sT, sB, xn As Single
+        sc.StateI(N, Mc, sT, sB)
+        If (sT > 0 And AsT <= 0) Or (sB > 0 And AsB <= 0) Then
+            r.sigmacTop = sT : r.sigmacBottom = sB
+            If sc.h > 0 And Ec > 0 Then
+                r.sigmasTop = Es / Ec * (sT + (sB - sT) * aT / sc.h)
+                r.sigmasBottom = Es / Ec * (sB + (sT - sB) * aB / sc.h)
+            End If
+        Else
+            sc.StateII(N, Mc, AsT, aT, AsB, aB, Ec, Es, xn, r.sigmasTop, r.sigmasBottom, r.sigmacTop, r.sigmacBottom)
+        End If
+        If AsT <= 0 Then r.sigmasTop = 0
+        If AsB <= 0 Then r.sigmasBottom = 0
         Return r
     End Function
 

@@ -214,6 +214,11 @@ Public Class CalcShearFatigueTests
         Assert.Equal(5, c.Fatigue.StatusList.Count)
         Assert.Contains(enumFatStatus.Status_Fat_NN106_NOK, c.Fatigue.StatusList(1))
         Assert.Empty(c.Fatigue.StatusList(3))
+        ' Line 1, section 2: variable M +120 kNm sags a section whose bottom needs no bars (ULS and
+        ' SLS hog there): no bottom bars → no bottom steel stress, the concrete by state I.
+        Assert.True(c.Fatigue.TryGet(1, 2, enumEnvelope.max, fb))
+        Assert.Equal(0.0F, fb.sshi)
+        Assert.True(fb.scmax < 5)
         Dim X As New List(Of Single), Y As New List(Of Single), fst As Single
         c.Fatigue.KurvaSst = enumKurvaSst.eDeltaSst
         c.Fatigue.GetPunkterSst(0, 5, enumEnvelope.max, fst, X, Y)
