@@ -216,9 +216,10 @@ Public Class CalcShearFatigueTests
         Assert.Empty(c.Fatigue.StatusList(3))
         ' Line 1, section 2: variable M +120 kNm sags a section whose bottom needs no bars (ULS and
         ' SLS hog there): no bottom bars → no bottom steel stress, the concrete by state I.
-        Assert.True(c.Fatigue.TryGet(1, 2, enumEnvelope.max, fb))
-        Assert.Equal(0.0F, fb.sshi)
-        Assert.True(fb.scmax < 5)
+        Dim fb2 As clsFatigue.structFatBend
+        Assert.True(c.Fatigue.TryGet(1, 2, enumEnvelope.max, fb2))
+        Assert.Equal(0.0F, fb2.sshi)
+        Assert.True(fb2.scmax < 5)
         Dim X As New List(Of Single), Y As New List(Of Single), fst As Single
         c.Fatigue.KurvaSst = enumKurvaSst.eDeltaSst
         c.Fatigue.GetPunkterSst(0, 5, enumEnvelope.max, fst, X, Y)
