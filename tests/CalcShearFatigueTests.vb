@@ -203,6 +203,15 @@ Public Class CalcShearFatigueTests
         Assert.Equal(0.5 / (0.9 * r.d * c.DimConcreteULS.Stirrup.fyd * 2.5), r.Aswreq, 6)
         Assert.Equal(clsShearBuffer.enumShearStatus.AswProvTooSmall, r.Status)
         Assert.False(c.ShearBuffer.TryGet(1, 2, r))
+        ' A ShearDim row "Aso = 3000 mm2" for sections 1-5 (1-based) gives ρl = 0.003/(bw·d).
+        Dim row As New clsShearDim
+        row.SectionFrom.num = 1 : row.SectionToo.num = 5 : row.Aso.num = 0.003F
+        c.CurrentReinforcment.ShearDimList.Add(row)
+        c.ULSShear.Calc()
+        Assert.True(c.ShearBuffer.TryGet(0, 2, r))
+        Assert.Equal(0.003 / (r.bw * r.d), r.rhol, 5)
+        c.CurrentReinforcment.ShearDimList.Clear()
+        c.ULSShear.Calc()
 
         ' Fatigue, line 0, section 1, bottom (env max): cyclic M −50 → 300 kNm on zero permanent
         ' forces; λs = 1: λsΔσs = |σs,hi − σs,lo| > 141.3 MPa → NOK, and the section is marked.
