@@ -319,10 +319,10 @@ Partial Public Class clsGraphics
         MainWindowFatigue(xwindow, zwindow, xstart, zstart, m_mainxyscalegeom, drawObjects) 'Stber nya koordinater i PaintMain 171115
         weight(xwindow, zwindow, scale, drawObjects)
         ' The bars and stirrups below get zdh, the beam height in pixels, so their max-envelope
-        ' parts are offset by one beam height.
+        ' parts are offset by one beam height. They are drawn as the main view whatever Diagram holds.
         BendingReinforcementReqGraphMain(xwindow, zwindow, xstart, zstart, zdh, scale, m_mainxyscalegeom, drawObjects)
-        BendingReinforcementGraph(xwindow, zwindow, xstart, zstart, zdh, 0.5, m_diagram, m_mainxyscalegeom, drawObjects)
-        StirrupsGraph(xwindow, zwindow, xstart, zstart, 0.5, m_diagram, m_mainxyscalegeom, drawObjects)
+        BendingReinforcementGraph(xwindow, zwindow, xstart, zstart, zdh, 0.5, enumGraphics.ePaintMain_std, m_mainxyscalegeom, drawObjects)
+        StirrupsGraph(xwindow, zwindow, xstart, zstart, 0.5, enumGraphics.ePaintMain_std, m_mainxyscalegeom, drawObjects)
     End Sub
     ''' <summary>
     ''' Draws the beam outline as a filled polygon, a dimension line, the huk line in blue and the

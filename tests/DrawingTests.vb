@@ -214,5 +214,9 @@ Public Class DrawingTests
             c.Graphics.Create(800, 500, objs)
             Assert.True(objs.Count > 10, k.ToString())
         Next
+        ' After a diagram the main view still puts the bars by the sign of their area.
+        objs.Clear()
+        c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 1, objs)
+        Assert.Equal(bars.Select(Function(o) o.lzstart), objs.Where(Function(o) o.bArmJarn).Select(Function(o) o.lzstart))
     End Sub
 End Class
