@@ -37,7 +37,13 @@ Public Class synolorPrintPreviewDialog
         AddHandler doc.BeginPrint, Sub(s, e) m_page = 0
         AddHandler doc.PrintPage, AddressOf PrintPage
         Me.Document = doc
-        Me.StartPosition = FormStartPosition.CenterParent
+        ' Mono's preview shows its print button but does not print: the first button of its tool bar prints here.
+        For Each tb As ToolBar In Me.Controls.OfType(Of ToolBar)()
+            RemoveHandler tb.MouseUp, AddressOf ToolBar_MouseUp
+            AddHandler tb.MouseUp, AddressOf ToolBar_MouseUp
+        Next
+        Me.StartPosition = FormStartPosition.Manual
+        Me.Bounds = owner.Bounds
         Me.WindowState = FormWindowState.Maximized
         Try
             Me.ShowDialog(owner)
@@ -46,6 +52,13 @@ Public Class synolorPrintPreviewDialog
         Finally
             synolorApp.Construction.Graphics.Diagram = enumGraphics.ePaintMain_std
         End Try
+    End Sub
+
+    Private Sub ToolBar_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If DirectCast(sender, ToolBar).Buttons(0).Rectangle.Contains(e.Location) Then
+            Me.Document.PrintController = New StandardPrintController
+            Me.Document.Print()
+        End If
     End Sub
 
     Private Sub PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
