@@ -1,13 +1,14 @@
 ''' <summary>
 ''' Common part of the six diagram windows: a white picture box that draws one clsGraphics
 ''' diagram over its whole client area, and a menu with Settings (where the diagram has a settings
-''' dialog), Copy and Close. The controls are made by each window's InitializeComponent.
+''' dialog), Edit (where the window arranges bars or stirrups), Copy and Close. The controls are made by each window's InitializeComponent.
 ''' </summary>
 Public MustInherit Class frmDiagram_bas
     Inherits Form
 
     Protected WithEvents pict As PictureBox
     Protected WithEvents mnuSettings As ToolStripMenuItem
+    Protected WithEvents mnuEdit As ToolStripMenuItem
     Protected WithEvents mnuCopy As ToolStripMenuItem
     Protected WithEvents mnuClose As ToolStripMenuItem
     Private drawObjects As New List(Of clsDrawObject)
@@ -47,6 +48,17 @@ Public MustInherit Class frmDiagram_bas
 
     Private Sub mnuSettings_Click(sender As Object, e As EventArgs) Handles mnuSettings.Click
         ShowSettings()
+        pict.Invalidate()
+    End Sub
+
+    ''' <summary>Opens the dialog that edits what the window arranges (bars or stirrup zones).</summary>
+    Protected Overridable Sub EditData()
+    End Sub
+
+    ''' <summary>After the edit the model is recalculated and the diagram redrawn.</summary>
+    Private Sub mnuEdit_Click(sender As Object, e As EventArgs) Handles mnuEdit.Click
+        EditData()
+        synolorApp.Construction.CheckModifierad(False)
         pict.Invalidate()
     End Sub
 

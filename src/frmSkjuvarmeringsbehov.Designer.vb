@@ -15,6 +15,7 @@ Partial Class frmSkjuvarmeringsbehov
     Private Sub InitializeComponent()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.mnuSettings = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuEdit = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuCopy = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuClose = New System.Windows.Forms.ToolStripMenuItem()
         Me.pict = New System.Windows.Forms.PictureBox()
@@ -24,12 +25,14 @@ Partial Class frmSkjuvarmeringsbehov
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSettings, Me.mnuCopy, Me.mnuClose})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSettings, Me.mnuEdit, Me.mnuCopy, Me.mnuClose})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(984, 24)
         Me.mnuSettings.Name = "mnuSettings"
         Me.mnuSettings.Text = "Settings..."
+        Me.mnuEdit.Name = "mnuEdit"
+        Me.mnuEdit.Text = "Edit stirrups..."
         Me.mnuCopy.Name = "mnuCopy"
         Me.mnuCopy.Text = "Copy"
         Me.mnuClose.Name = "mnuClose"
