@@ -44,3 +44,43 @@ Public Class ReportWriterTests
     End Sub
 
 End Class
+
+''' <summary>
+''' The whole report of a model read from an XML result file, in English and in Swedish.
+''' </summary>
+Public Class ReportContentTests
+
+    Private Shared Function Rapport() As String
+        synolorApp.Doc.Clear()
+        synolorApp.Construction.WriteReport()
+        Return String.Join(vbLf, synolorApp.Doc.Pages.SelectMany(Function(p) p).Select(Function(r) r.Text))
+    End Function
+
+    <Fact>
+    Public Sub Report_HoldsEveryTable_InBothLanguages()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = synolorApp.Construction
+        c.omFatigue.Value = True
+        Assert.True(c.ReadSectionForceFile(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "data", "twolines.xml")))
+        c.CheckModifierad(True)
+        Assert.True(c.Valid, c.ToolTipMsg)
+        Dim en As String = Rapport()
+        For Each rubrik As String In {"Materials", "SLS, concrete", "ULS, Applied forces for bending design", "ULS, Applied forces for shear design",
+                                      "SLS, Applied forces for crack control", "ULS, Bending reinforcement", "Provided bending reinforcement",
+                                      "ULS, Shear design", "SLS, Stress limitation", "SLS, Crack width", "Fatigue, reinforcement"}
+            Assert.Contains(rubrik, en)
+        Next
+        ' The SLS force tables carry their own caption, not the ULS one.
+        Assert.Equal(1, (en.Length - en.Replace("ULS, Applied forces for bending design", "").Length) \ "ULS, Applied forces for bending design".Length)
+        Assert.Contains("C35/45", en)
+        clsfrm.CurrentLanguage = enumLanguage.Sv
+        Try
+            Dim sv As String = Rapport()
+            Assert.Contains("Armering", sv)
+            Assert.DoesNotContain("Provided bending reinforcement", sv)
+        Finally
+            clsfrm.CurrentLanguage = enumLanguage.En
+        End Try
+    End Sub
+
+End Class
