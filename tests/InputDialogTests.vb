@@ -254,6 +254,8 @@ Public Class InputDialogTests
         f.GetDimMd(0, 10, n, m, v, n2, m2, v2)
         Assert.Equal(-1.0F + 0.5F * 0.4F / 4, m, 4)
         Assert.Equal(0.2F - 0.5F * 0.4F / 4, m2, 4)
+        ' The index is Shared; later tests start without this reduction.
+        clsForceReduction.IndexMEdRed.Clear()
         dlg.Dispose()
     End Sub
 
