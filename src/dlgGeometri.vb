@@ -63,6 +63,7 @@ Public Class dlgGeometri
                 .ColFormat = FormatTal(c)
             Next c
             .SetRowLabels()
+            .RowLabelWidth = 60
             .SetRowHeight(18)
             .Adjust(20)
             .SetFrmSize(Me, btnBacka, OKButton, 12)

@@ -48,6 +48,7 @@ Public Class dlgSectionForces
                 .ColFormat = Falt(c).FormatTal
             Next c
             .SetRowLabels()
+            .RowLabelWidth = 60
             .SetRowHeight(18)
             .Adjust(20)
             .SetFrmSize(Me, btnBacka, OKButton, 12)
