@@ -37,6 +37,8 @@ Public Class clsDrawObject
     Private m_skala As Single
     Private m_textSide As Integer
     Private m_trnKrd As New clsTrnKrd
+    ''' <summary>Text as filled outlines (printing: Mono's printer places DrawString text off the drawing).</summary>
+    Private m_bTextPath As Boolean
 
     Public Property xstartpaper As Single = 0
     Public Property zstartpaper As Single = 0
@@ -260,9 +262,13 @@ Public Class clsDrawObject
         If p.Length >= 2 Then g.DrawLines(pen, p)
     End Sub
 
-    ''' <summary>Draws the object. The two flags (screen, printer) make no difference.</summary>
+    ''' <summary>
+    ''' Draws the object. For the printer (bPrinter) text is drawn as outlines, which follow the page
+    ''' transform as the lines do.
+    ''' </summary>
     Public Sub Plot(ByVal g As Graphics, ByVal bScreen As Boolean, ByVal bPrinter As Boolean)
         If m_kind = enumKind.eIngen AndAlso String.IsNullOrEmpty(text) Then Return
+        m_bTextPath = bPrinter
         Dim st As Drawing2D.GraphicsState = Nothing
         Dim pen As Pen = Nothing
         Dim font As Font = Nothing
@@ -318,7 +324,7 @@ Public Class clsDrawObject
                     g.FillRectangle(clsColour.GetBrush(LineColour), 0, r + 0.2F * ts, 2 * ts, 0.6F * ts)
                     SkrivText(g, font, Brushes.Black, m_label, 2.5F * ts, r + 0.5F * ts, enumAlignHorizontalText.eLeft, enumAlignVerticalText.eMiddle)
                 Case enumKind.eLegendRam
-                    Dim w As Single = g.MeasureString(m_label, font).Width
+                    Dim w As Single = TextBox(g, font, m_label).Width
                     g.DrawRectangle(pen, -0.5F * ts, -0.25F * ts, 3.5F * ts + w, (m_n + 1) * 1.5F * ts + 0.5F * ts)
                 Case enumKind.eZaxel
                     Linjer(g, pen, New PointF(0, 0), New PointF(0, -m_len * m_skala))
@@ -347,9 +353,9 @@ Public Class clsDrawObject
     End Sub
 
     ''' <summary>Draws s with its box placed at (x, z) by the two alignments.</summary>
-    Private Shared Sub SkrivText(ByVal g As Graphics, ByVal font As Font, ByVal brush As Brush, ByVal s As String, ByVal x As Single, ByVal z As Single, ByVal ah As enumAlignHorizontalText, ByVal av As enumAlignVerticalText)
+    Private Sub SkrivText(ByVal g As Graphics, ByVal font As Font, ByVal brush As Brush, ByVal s As String, ByVal x As Single, ByVal z As Single, ByVal ah As enumAlignHorizontalText, ByVal av As enumAlignVerticalText)
         If String.IsNullOrEmpty(s) OrElse Single.IsNaN(x) OrElse Single.IsNaN(z) Then Return
-        Dim sz As SizeF = g.MeasureString(s, font)
+        Dim sz As SizeF = TextBox(g, font, s)
         Select Case ah
             Case enumAlignHorizontalText.eCenter : x -= sz.Width / 2
             Case enumAlignHorizontalText.eRight : x -= sz.Width
@@ -362,7 +368,30 @@ Public Class clsDrawObject
                 z -= font.Size * ff.GetCellAscent(FontStyle.Regular) / ff.GetEmHeight(FontStyle.Regular)
         End Select
         Dim pt As PointF = Klamp(New PointF(x, z))
-        g.DrawString(s, font, brush, pt.X, pt.Y)
+        If m_bTextPath Then
+            Using gp As Drawing2D.GraphicsPath = TextPath(font, s), m As New Drawing2D.Matrix()
+                m.Translate(pt.X, pt.Y)
+                gp.Transform(m)
+                g.FillPath(brush, gp)
+            End Using
+        Else
+            g.DrawString(s, font, brush, pt.X, pt.Y)
+        End If
     End Sub
+
+    Private Shared Function TextPath(ByVal font As Font, ByVal s As String) As Drawing2D.GraphicsPath
+        Dim gp As New Drawing2D.GraphicsPath()
+        gp.AddString(s, font.FontFamily, CInt(FontStyle.Regular), font.Size, New PointF(0, 0), StringFormat.GenericDefault)
+        Return gp
+    End Function
+
+    ''' <summary>Size of the text box of s in drawing units (from the outline when printing).</summary>
+    Private Function TextBox(ByVal g As Graphics, ByVal font As Font, ByVal s As String) As SizeF
+        If Not m_bTextPath Then Return g.MeasureString(s, font)
+        Dim ff As FontFamily = font.FontFamily
+        Using gp As Drawing2D.GraphicsPath = TextPath(font, s)
+            Return New SizeF(gp.GetBounds().Right, font.Size * ff.GetLineSpacing(FontStyle.Regular) / ff.GetEmHeight(FontStyle.Regular))
+        End Using
+    End Function
 #End Region
 End Class
