@@ -52,6 +52,9 @@ Public Class frmMain
         ' Set only after every object has been plotted. DrawGraphics clears it first, so mouse
         ' moves are ignored while drawObjects is being rebuilt.
         m_bEnableMouseMove = True
+        ' The menus follow the model after every redraw, also when only Invalidate ran (after a
+        ' section-force file was read or a recalculation).
+        EnableMenus()
     End Sub
 
     Public Sub ReadFile()
@@ -262,6 +265,7 @@ Public Class frmMain
 
             Case buttonReCalc.Name
                 synolorApp.Construction.CheckModifierad(True)
+                Me.pictGrafik.Invalidate()
 
             Case buttonShearDimParam.Name
                 dlgSheardim.ShearDimList = synolorApp.Construction.CurrentReinforcment.ShearDimList
