@@ -54,6 +54,16 @@ Public Class synolorPrintPreviewDialog
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Text as filled outlines in page units (1/100 inch): Mono's printer draws DrawString 100/72 too large.
+    ''' </summary>
+    Private Shared Sub Skriv(ByVal g As Graphics, ByVal s As String, ByVal f As Font, ByVal x As Single, ByVal y As Single)
+        Using gp As New Drawing2D.GraphicsPath
+            gp.AddString(s, f.FontFamily, CInt(f.Style), f.SizeInPoints * 100 / 72, New PointF(x, y), StringFormat.GenericDefault)
+            g.FillPath(Brushes.Black, gp)
+        End Using
+    End Sub
+
     Private Sub ToolBar_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
         If DirectCast(sender, ToolBar).Buttons(0).Rectangle.Contains(e.Location) Then
             Me.Document.PrintController = New StandardPrintController
@@ -71,14 +81,13 @@ Public Class synolorPrintPreviewDialog
             Dim y As Single = mb.Top
             For Each rad As clsDoc.DocRad In synolorApp.Doc.Pages(m_page)
                 Dim f As Font = If(rad.Stil = clsDoc.enumStil.Rub, m_fontRub, If(rad.Stil = clsDoc.enumStil.Normal, m_font, m_fontBold))
-                e.Graphics.DrawString(rad.Text, f, Brushes.Black, mb.Left, y)
-                y += f.GetHeight(e.Graphics)
+                Skriv(e.Graphics, rad.Text, f, mb.Left, y)
+                y += f.GetHeight(100)
             Next
         Else
             Dim objs As New List(Of clsDrawObject)
             With synolorApp.Construction.Graphics
                 .pageNumber = diagrams(m_page - textPages)
-                .Pixelmm = 100 / 25.4
                 .Create(mb.Width, mb.Height, objs)
             End With
             Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
@@ -89,7 +98,7 @@ Public Class synolorPrintPreviewDialog
             e.Graphics.Restore(state)
         End If
         m_page += 1
-        e.Graphics.DrawString("Page " & m_page & " (" & total & ")", m_font, Brushes.Black, mb.Left, mb.Bottom + 10)
+        Skriv(e.Graphics, "Page " & m_page & " (" & total & ")", m_font, mb.Left, mb.Bottom + 10)
         e.HasMorePages = m_page < total
     End Sub
 
