@@ -45,6 +45,11 @@ Public Class clsConcreteDesigner
     Private m_szToolTip As String = Nothing
     Private m_fAsBendingMaxmm2 As Single = 1000
 
+    Public Sub New()
+        ' The diagrams divide by Lengd before the first recalculation (section preview).
+        CurrentReinforcment.Lengd = Length.num
+    End Sub
+
     ''' <summary>
     ''' Result of the last recalculation; False on a new model.
     ''' </summary>
