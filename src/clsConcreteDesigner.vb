@@ -425,17 +425,23 @@ Public Class clsConcreteDesigner
 #End Region
 
 #Region "Input file"
+    ''' <summary>
+    ''' The J/N flags with their key and id.
+    ''' </summary>
+    Private Function Flags() As Tuple(Of enumInPar, Integer, clsCheckJN)()
+        Return {Tuple.Create(enumInPar.eGrunddata_omSLSCrackControl, 0, omSLSCrackControl), Tuple.Create(enumInPar.eGrunddata_omSLSCrackWidth, 0, omSLSCrackWidth),
+                Tuple.Create(enumInPar.eGrunddata_omFatigue, 0, omFatigue), Tuple.Create(enumInPar.eGrunddata_omGeometri, 0, omGeometri),
+                Tuple.Create(enumInPar.eArmering_Kant_omAnvand, CInt(enumKant.eok), omArmeringOk), Tuple.Create(enumInPar.eArmering_Kant_omAnvand, CInt(enumKant.euk), omArmeringUk),
+                Tuple.Create(enumInPar.eArmering_Kant_omAnvand, CInt(enumKant.ebyg), omBygel)}
+    End Function
+
     Private Sub SetOwnParam()
         With synolorApp.InputParam
             .SetIndataParamInteger(enumInPar.eGrunddata_AntalSnitt, NoOfSections.num, 0, 0)
             .SetIndataParamSingle(enumInPar.eGrunddata_Lengd, Length.num, 0, 0)
-            .SetIndataParamText(enumInPar.eGrunddata_omSLSCrackControl, omSLSCrackControl.ValueJN, 0, 0)
-            .SetIndataParamText(enumInPar.eGrunddata_omSLSCrackWidth, omSLSCrackWidth.ValueJN, 0, 0)
-            .SetIndataParamText(enumInPar.eGrunddata_omFatigue, omFatigue.ValueJN, 0, 0)
-            .SetIndataParamText(enumInPar.eGrunddata_omGeometri, omGeometri.ValueJN, 0, 0)
-            .SetIndataParamText(enumInPar.eArmering_Kant_omAnvand, omArmeringOk.ValueJN, CInt(enumKant.eok), 0)
-            .SetIndataParamText(enumInPar.eArmering_Kant_omAnvand, omArmeringUk.ValueJN, CInt(enumKant.euk), 0)
-            .SetIndataParamText(enumInPar.eArmering_Kant_omAnvand, omBygel.ValueJN, CInt(enumKant.ebyg), 0)
+            For Each f In Flags()
+                .SetIndataParamText(f.Item1, f.Item3.ValueJN, f.Item2, 0)
+            Next
         End With
     End Sub
 
@@ -443,13 +449,9 @@ Public Class clsConcreteDesigner
         With synolorApp.InputParam
             If .GetOmIndataDefinierat(enumInPar.eGrunddata_AntalSnitt, 0, 0) Then NoOfSections.num = .GetIndataParamInteger(enumInPar.eGrunddata_AntalSnitt, 0, 0)
             If .GetOmIndataDefinierat(enumInPar.eGrunddata_Lengd, 0, 0) Then Length.num = .GetIndataParamSingle(enumInPar.eGrunddata_Lengd, 0, 0)
-            If .GetOmIndataDefinierat(enumInPar.eGrunddata_omSLSCrackControl, 0, 0) Then omSLSCrackControl.ValueJN = .GetIndataParamText(enumInPar.eGrunddata_omSLSCrackControl, 0, 0)
-            If .GetOmIndataDefinierat(enumInPar.eGrunddata_omSLSCrackWidth, 0, 0) Then omSLSCrackWidth.ValueJN = .GetIndataParamText(enumInPar.eGrunddata_omSLSCrackWidth, 0, 0)
-            If .GetOmIndataDefinierat(enumInPar.eGrunddata_omFatigue, 0, 0) Then omFatigue.ValueJN = .GetIndataParamText(enumInPar.eGrunddata_omFatigue, 0, 0)
-            If .GetOmIndataDefinierat(enumInPar.eGrunddata_omGeometri, 0, 0) Then omGeometri.ValueJN = .GetIndataParamText(enumInPar.eGrunddata_omGeometri, 0, 0)
-            If .GetOmIndataDefinierat(enumInPar.eArmering_Kant_omAnvand, CInt(enumKant.eok), 0) Then omArmeringOk.ValueJN = .GetIndataParamText(enumInPar.eArmering_Kant_omAnvand, CInt(enumKant.eok), 0)
-            If .GetOmIndataDefinierat(enumInPar.eArmering_Kant_omAnvand, CInt(enumKant.euk), 0) Then omArmeringUk.ValueJN = .GetIndataParamText(enumInPar.eArmering_Kant_omAnvand, CInt(enumKant.euk), 0)
-            If .GetOmIndataDefinierat(enumInPar.eArmering_Kant_omAnvand, CInt(enumKant.ebyg), 0) Then omBygel.ValueJN = .GetIndataParamText(enumInPar.eArmering_Kant_omAnvand, CInt(enumKant.ebyg), 0)
+            For Each f In Flags()
+                If .GetOmIndataDefinierat(f.Item1, f.Item2, 0) Then f.Item3.ValueJN = .GetIndataParamText(f.Item1, f.Item2, 0)
+            Next
         End With
     End Sub
 
