@@ -203,6 +203,11 @@ Public Class clsGeometryPath
         Return b
     End Function
 
+    Private Shared ReadOnly Cols As enumInPar() = {enumInPar.eGeometri_rad_kol_scrd, enumInPar.eGeometri_rad_kol_hok, enumInPar.eGeometri_rad_kol_huk,
+        enumInPar.eGeometri_rad_kol_Nexc, enumInPar.eGeometri_rad_kol_bw, enumInPar.eGeometri_rad_kol_bfo, enumInPar.eGeometri_rad_kol_tfo,
+        enumInPar.eGeometri_rad_kol_tso, enumInPar.eGeometri_rad_kol_bfu, enumInPar.eGeometri_rad_kol_tfu, enumInPar.eGeometri_rad_kol_tsu,
+        enumInPar.eGeometri_rad_kol_Typ, enumInPar.eGeometri_rad_kol_Upplag}
+
     ''' <summary>
     ''' Writes the table (id = line, row = section) when it is the user's.
     ''' </summary>
@@ -211,21 +216,10 @@ Public Class clsGeometryPath
         Dim counts As New Dictionary(Of Integer, Integer)
         For Each kv In m_Records
             Dim l As Integer = kv.Key.Line, s As Integer = kv.Key.Section, r = kv.Value
-            With synolorApp.InputParam
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_scrd, r.scrd, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_hok, r.hok, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_huk, r.huk, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_Nexc, r.Nexc, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_bw, r.bw, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_bfo, r.bfo, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_tfo, r.tfo, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_tso, r.tso, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_bfu, r.bfu, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_tfu, r.tfu, l, s)
-                .SetIndataParamSingle(enumInPar.eGeometri_rad_kol_tsu, r.tsu, l, s)
-                .SetIndataParamInteger(enumInPar.eGeometri_rad_kol_Typ, r.Typ, l, s)
-                .SetIndataParamInteger(enumInPar.eGeometri_rad_kol_Upplag, If(r.Support, 1, 0), l, s)
-            End With
+            Dim v As Single() = {r.scrd, r.hok, r.huk, r.Nexc, r.bw, r.bfo, r.tfo, r.tso, r.bfu, r.tfu, r.tsu, r.Typ, If(r.Support, 1, 0)}
+            For k = 0 To Cols.Length - 1
+                synolorApp.InputParam.SetIndataParamSingle(Cols(k), v(k), l, s)
+            Next
             counts(l) = Math.Max(If(counts.ContainsKey(l), counts(l), 0), s + 1)
         Next
         For Each kv In counts
@@ -242,21 +236,12 @@ Public Class clsGeometryPath
         With synolorApp.InputParam
             Do While .GetOmIndataDefinierat(enumInPar.eGeometri_rad_Antal, l, 0)
                 For s = 0 To .GetIndataParamInteger(enumInPar.eGeometri_rad_Antal, l, 0) - 1
-                    Dim r As New structGeomSection
-                    r.scrd = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_scrd, l, s)
-                    r.hok = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_hok, l, s)
-                    r.huk = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_huk, l, s)
-                    r.Nexc = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_Nexc, l, s)
-                    r.bw = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_bw, l, s)
-                    r.bfo = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_bfo, l, s)
-                    r.tfo = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_tfo, l, s)
-                    r.tso = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_tso, l, s)
-                    r.bfu = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_bfu, l, s)
-                    r.tfu = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_tfu, l, s)
-                    r.tsu = .GetIndataParamSingle(enumInPar.eGeometri_rad_kol_tsu, l, s)
-                    r.Typ = .GetIndataParamInteger(enumInPar.eGeometri_rad_kol_Typ, l, s)
-                    r.Support = .GetIndataParamInteger(enumInPar.eGeometri_rad_kol_Upplag, l, s) <> 0
-                    m_Records(Key(l, s)) = r
+                    Dim v(Cols.Length - 1) As Single
+                    For k = 0 To Cols.Length - 1
+                        v(k) = .GetIndataParamSingle(Cols(k), l, s)
+                    Next
+                    m_Records(Key(l, s)) = New structGeomSection With {.scrd = v(0), .hok = v(1), .huk = v(2), .Nexc = v(3), .bw = v(4), .bfo = v(5),
+                        .tfo = v(6), .tso = v(7), .bfu = v(8), .tfu = v(9), .tsu = v(10), .Typ = CInt(v(11)), .Support = v(12) <> 0}
                 Next
                 l += 1
             Loop
