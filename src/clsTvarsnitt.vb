@@ -97,13 +97,19 @@ Public Class clsTvarsnitt
         bfu.num = rec.bfu : tfu.num = rec.tfu : tsu.num = rec.tsu
     End Sub
 
+    Private Function Dims() As clsFlyttal()
+        Return {h, bw, bfo, tfo, tso, bfu, tfu, tsu}
+    End Function
+
+    Private Shared ReadOnly Keys As enumInPar() = {enumInPar.eTvarsnitt_h, enumInPar.eTvarsnitt_bw, enumInPar.eTvarsnitt_bfo, enumInPar.eTvarsnitt_tfo,
+        enumInPar.eTvarsnitt_tso, enumInPar.eTvarsnitt_bfu, enumInPar.eTvarsnitt_tfu, enumInPar.eTvarsnitt_tsu}
+
     Public Function Modifierad() As Boolean
-        Dim b As Boolean = h.Modifierad() Or bw.Modifierad() Or bfo.Modifierad() Or tfo.Modifierad() Or tso.Modifierad() Or
-                           bfu.Modifierad() Or tfu.Modifierad() Or tsu.Modifierad()
-        If Typ <> m_iOldTyp Then
-            m_iOldTyp = Typ
-            b = True
-        End If
+        Dim b As Boolean = Typ <> m_iOldTyp
+        m_iOldTyp = Typ
+        For Each d In Dims()
+            b = b Or d.Modifierad()
+        Next
         Return b
     End Function
 
@@ -114,17 +120,10 @@ Public Class clsTvarsnitt
     End Function
 
     Public Sub SetIndataParam()
-        With synolorApp.InputParam
-            .SetIndataParamInteger(enumInPar.eTvarsnitt_Typ, Typ, 0, 0)
-            .SetIndataParamSingle(enumInPar.eTvarsnitt_h, h.num, 0, 0)
-            .SetIndataParamSingle(enumInPar.eTvarsnitt_bw, bw.num, 0, 0)
-            .SetIndataParamSingle(enumInPar.eTvarsnitt_bfo, bfo.num, 0, 0)
-            .SetIndataParamSingle(enumInPar.eTvarsnitt_tfo, tfo.num, 0, 0)
-            .SetIndataParamSingle(enumInPar.eTvarsnitt_tso, tso.num, 0, 0)
-            .SetIndataParamSingle(enumInPar.eTvarsnitt_bfu, bfu.num, 0, 0)
-            .SetIndataParamSingle(enumInPar.eTvarsnitt_tfu, tfu.num, 0, 0)
-            .SetIndataParamSingle(enumInPar.eTvarsnitt_tsu, tsu.num, 0, 0)
-        End With
+        synolorApp.InputParam.SetIndataParamInteger(enumInPar.eTvarsnitt_Typ, Typ, 0, 0)
+        For k = 0 To Keys.Length - 1
+            synolorApp.InputParam.SetIndataParamSingle(Keys(k), Dims()(k).num, 0, 0)
+        Next
     End Sub
 
     ''' <summary>
@@ -134,14 +133,9 @@ Public Class clsTvarsnitt
         With synolorApp.InputParam
             If Not .GetOmIndataDefinierat(enumInPar.eTvarsnitt_Typ, 0, 0) Then Exit Sub
             Typ = Math.Max(1, Math.Min(10, .GetIndataParamInteger(enumInPar.eTvarsnitt_Typ, 0, 0)))
-            h.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_h, 0, 0)
-            bw.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_bw, 0, 0)
-            bfo.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_bfo, 0, 0)
-            tfo.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_tfo, 0, 0)
-            tso.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_tso, 0, 0)
-            bfu.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_bfu, 0, 0)
-            tfu.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_tfu, 0, 0)
-            tsu.num = .GetIndataParamSingle(enumInPar.eTvarsnitt_tsu, 0, 0)
+            For k = 0 To Keys.Length - 1
+                Dims()(k).num = .GetIndataParamSingle(Keys(k), 0, 0)
+            Next
         End With
     End Sub
 End Class
