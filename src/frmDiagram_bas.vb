@@ -1,17 +1,15 @@
 ''' <summary>
 ''' Common part of the six diagram windows: a white picture box that draws one clsGraphics
 ''' diagram over its whole client area, and a menu with Settings (where the diagram has a settings
-''' dialog), Edit (where the window arranges bars or stirrups), Copy and Close. The controls are made by each window's InitializeComponent.
+''' dialog), Edit (where the window arranges bars or stirrups), Copy and Close. Each window's
+''' InitializeComponent sets its name, title and which menu items show.
 ''' </summary>
 Public MustInherit Class frmDiagram_bas
-    Inherits Form
-
-    Protected WithEvents pict As PictureBox
-    Protected WithEvents mnuSettings As ToolStripMenuItem
-    Protected WithEvents mnuEdit As ToolStripMenuItem
-    Protected WithEvents mnuCopy As ToolStripMenuItem
-    Protected WithEvents mnuClose As ToolStripMenuItem
     Private drawObjects As New List(Of clsDrawObject)
+
+    Protected Sub New()
+        InitializeComponent()
+    End Sub
 
     ''' <summary>The diagram this window draws.</summary>
     Protected MustOverride ReadOnly Property Kind As enumGraphics
