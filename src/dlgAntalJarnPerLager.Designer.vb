@@ -27,50 +27,32 @@ Partial Class dlgAntalJarnPerLager
         Me.btnBacka = New System.Windows.Forms.Button()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lblAntalOk
-        '
         Me.lblAntalOk.AutoSize = True
         Me.lblAntalOk.Location = New System.Drawing.Point(12, 15)
         Me.lblAntalOk.Name = "lblAntalOk"
         Me.lblAntalOk.Size = New System.Drawing.Size(200, 13)
         Me.lblAntalOk.TabIndex = 0
         Me.lblAntalOk.Text = "Bars per layer, top"
-        '
-        'edtAntalOk
-        '
         Me.edtAntalOk.Location = New System.Drawing.Point(220, 12)
         Me.edtAntalOk.Name = "edtAntalOk"
         Me.edtAntalOk.Size = New System.Drawing.Size(60, 20)
         Me.edtAntalOk.TabIndex = 1
-        '
-        'lblAntalUk
-        '
         Me.lblAntalUk.AutoSize = True
         Me.lblAntalUk.Location = New System.Drawing.Point(12, 41)
         Me.lblAntalUk.Name = "lblAntalUk"
         Me.lblAntalUk.Size = New System.Drawing.Size(200, 13)
         Me.lblAntalUk.TabIndex = 2
         Me.lblAntalUk.Text = "Bars per layer, bottom"
-        '
-        'edtAntalUk
-        '
         Me.edtAntalUk.Location = New System.Drawing.Point(220, 38)
         Me.edtAntalUk.Name = "edtAntalUk"
         Me.edtAntalUk.Size = New System.Drawing.Size(60, 20)
         Me.edtAntalUk.TabIndex = 3
-        '
-        'btnBacka
-        '
         Me.btnBacka.Location = New System.Drawing.Point(114, 74)
         Me.btnBacka.Name = "btnBacka"
         Me.btnBacka.Size = New System.Drawing.Size(80, 26)
         Me.btnBacka.TabIndex = 4
         Me.btnBacka.Text = "< Back"
         Me.btnBacka.UseVisualStyleBackColor = True
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(200, 74)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(80, 26)
@@ -78,9 +60,6 @@ Partial Class dlgAntalJarnPerLager
         Me.OKButton.Text = "OK"
         Me.OKButton.UseVisualStyleBackColor = True
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgAntalJarnPerLager
-        '
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New System.Drawing.Size(292, 112)
         Me.Controls.Add(Me.lblAntalOk)

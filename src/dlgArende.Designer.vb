@@ -21,16 +21,10 @@ Partial Class dlgArende
         Me.txtInfo = New System.Windows.Forms.TextBox()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lblRubrik
-        '
         Me.lblRubrik.AutoSize = True
         Me.lblRubrik.Location = New System.Drawing.Point(12, 12)
         Me.lblRubrik.Name = "lblRubrik"
         Me.lblRubrik.Text = "Please include this information when you ask for support:"
-        '
-        'txtInfo
-        '
         Me.txtInfo.Location = New System.Drawing.Point(12, 34)
         Me.txtInfo.Multiline = True
         Me.txtInfo.Name = "txtInfo"
@@ -38,18 +32,12 @@ Partial Class dlgArende
         Me.txtInfo.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtInfo.Size = New System.Drawing.Size(456, 120)
         Me.txtInfo.TabIndex = 0
-        '
-        'OKButton
-        '
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.OKButton.Location = New System.Drawing.Point(393, 164)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(75, 23)
         Me.OKButton.TabIndex = 1
         Me.OKButton.Text = "Close"
-        '
-        'dlgArende
-        '
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New System.Drawing.Size(480, 199)
         Me.Controls.Add(Me.lblRubrik)

@@ -29,83 +29,47 @@ Partial Class dlgArmeringsJarn
         Me.cmbKant = New System.Windows.Forms.ComboBox()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lblAntal
-        '
         Me.lblAntal.Location = New System.Drawing.Point(12, 15)
         Me.lblAntal.Name = "lblAntal"
         Me.lblAntal.Size = New System.Drawing.Size(140, 20)
         Me.lblAntal.Text = "Number of bars"
-        '
-        'edtAntal
-        '
         Me.edtAntal.Location = New System.Drawing.Point(160, 12)
         Me.edtAntal.Name = "edtAntal"
         Me.edtAntal.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblDiameter
-        '
         Me.lblDiameter.Location = New System.Drawing.Point(12, 43)
         Me.lblDiameter.Name = "lblDiameter"
         Me.lblDiameter.Size = New System.Drawing.Size(140, 20)
         Me.lblDiameter.Text = "Diameter (mm)"
-        '
-        'edtDiameter
-        '
         Me.edtDiameter.Location = New System.Drawing.Point(160, 40)
         Me.edtDiameter.Name = "edtDiameter"
         Me.edtDiameter.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblxBeg
-        '
         Me.lblxBeg.Location = New System.Drawing.Point(12, 71)
         Me.lblxBeg.Name = "lblxBeg"
         Me.lblxBeg.Size = New System.Drawing.Size(140, 20)
         Me.lblxBeg.Text = "Start x (m)"
-        '
-        'edtxBeg
-        '
         Me.edtxBeg.Location = New System.Drawing.Point(160, 68)
         Me.edtxBeg.Name = "edtxBeg"
         Me.edtxBeg.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblxEnd
-        '
         Me.lblxEnd.Location = New System.Drawing.Point(12, 99)
         Me.lblxEnd.Name = "lblxEnd"
         Me.lblxEnd.Size = New System.Drawing.Size(140, 20)
         Me.lblxEnd.Text = "End x (m)"
-        '
-        'edtxEnd
-        '
         Me.edtxEnd.Location = New System.Drawing.Point(160, 96)
         Me.edtxEnd.Name = "edtxEnd"
         Me.edtxEnd.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblKant
-        '
         Me.lblKant.Location = New System.Drawing.Point(12, 127)
         Me.lblKant.Name = "lblKant"
         Me.lblKant.Size = New System.Drawing.Size(140, 20)
         Me.lblKant.Text = "Edge"
-        '
-        'cmbKant
-        '
         Me.cmbKant.Location = New System.Drawing.Point(160, 124)
         Me.cmbKant.Name = "cmbKant"
         Me.cmbKant.Size = New System.Drawing.Size(100, 22)
         Me.cmbKant.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(178, 164)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(90, 26)
         Me.OKButton.Text = "Close"
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgArmeringsJarn
-        '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(280, 202)
         Me.Controls.Add(Me.lblAntal)

@@ -23,45 +23,27 @@ Partial Class dlgAsBojning
         Me.btnTaBort = New System.Windows.Forms.Button()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lstJarn
-        '
         Me.lstJarn.Location = New System.Drawing.Point(12, 12)
         Me.lstJarn.Name = "lstJarn"
         Me.lstJarn.Size = New System.Drawing.Size(420, 250)
         Me.lstJarn.IntegralHeight = False
-        '
-        'btnNy
-        '
         Me.btnNy.Location = New System.Drawing.Point(444, 12)
         Me.btnNy.Name = "btnNy"
         Me.btnNy.Size = New System.Drawing.Size(104, 26)
         Me.btnNy.Text = "Add..."
-        '
-        'btnAndra
-        '
         Me.btnAndra.Location = New System.Drawing.Point(444, 44)
         Me.btnAndra.Name = "btnAndra"
         Me.btnAndra.Size = New System.Drawing.Size(104, 26)
         Me.btnAndra.Text = "Change..."
-        '
-        'btnTaBort
-        '
         Me.btnTaBort.Location = New System.Drawing.Point(444, 76)
         Me.btnTaBort.Name = "btnTaBort"
         Me.btnTaBort.Size = New System.Drawing.Size(104, 26)
         Me.btnTaBort.Text = "Remove"
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(458, 244)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(90, 26)
         Me.OKButton.Text = "Close"
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgAsBojning
-        '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(560, 280)
         Me.Controls.Add(Me.lstJarn)

@@ -27,73 +27,43 @@ Partial Class dlgAsSkjuvning
         Me.lblCsv = New System.Windows.Forms.Label()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lstZoner
-        '
         Me.lstZoner.Location = New System.Drawing.Point(12, 12)
         Me.lstZoner.Name = "lstZoner"
         Me.lstZoner.Size = New System.Drawing.Size(420, 220)
         Me.lstZoner.IntegralHeight = False
-        '
-        'btnNy
-        '
         Me.btnNy.Location = New System.Drawing.Point(444, 12)
         Me.btnNy.Name = "btnNy"
         Me.btnNy.Size = New System.Drawing.Size(104, 26)
         Me.btnNy.Text = "Add..."
-        '
-        'btnAndra
-        '
         Me.btnAndra.Location = New System.Drawing.Point(444, 44)
         Me.btnAndra.Name = "btnAndra"
         Me.btnAndra.Size = New System.Drawing.Size(104, 26)
         Me.btnAndra.Text = "Change..."
-        '
-        'btnTaBort
-        '
         Me.btnTaBort.Location = New System.Drawing.Point(444, 76)
         Me.btnTaBort.Name = "btnTaBort"
         Me.btnTaBort.Size = New System.Drawing.Size(104, 26)
         Me.btnTaBort.Text = "Remove"
-        '
-        'btnLasCsv
-        '
         Me.btnLasCsv.Location = New System.Drawing.Point(444, 124)
         Me.btnLasCsv.Name = "btnLasCsv"
         Me.btnLasCsv.Size = New System.Drawing.Size(104, 26)
         Me.btnLasCsv.Text = "Read CSV..."
-        '
-        'chkGeDelning
-        '
         Me.chkGeDelning.Location = New System.Drawing.Point(12, 240)
         Me.chkGeDelning.Name = "chkGeDelning"
         Me.chkGeDelning.Size = New System.Drawing.Size(260, 22)
         Me.chkGeDelning.Text = "Give spacing (else area Asw)"
-        '
-        'chkGeCotTeta
-        '
         Me.chkGeCotTeta.Location = New System.Drawing.Point(280, 240)
         Me.chkGeCotTeta.Name = "chkGeCotTeta"
         Me.chkGeCotTeta.Size = New System.Drawing.Size(200, 22)
         Me.chkGeCotTeta.Text = "Give cot θ (else θ)"
-        '
-        'lblCsv
-        '
         Me.lblCsv.Location = New System.Drawing.Point(12, 270)
         Me.lblCsv.Name = "lblCsv"
         Me.lblCsv.Size = New System.Drawing.Size(536, 20)
         Me.lblCsv.Text = "CSV columns: xStart;xSlut;Area (m²/m);Diam (m);Beta;Teta (°);AntalSkar"
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(458, 296)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(90, 26)
         Me.OKButton.Text = "Close"
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgAsSkjuvning
-        '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(560, 330)
         Me.Controls.Add(Me.lstZoner)

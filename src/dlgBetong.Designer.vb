@@ -60,9 +60,6 @@ Partial Class dlgBetong
         Me.grpArmeringUk.SuspendLayout()
         Me.grpBygel.SuspendLayout()
         Me.SuspendLayout()
-        '
-        'grpBetong
-        '
         Me.grpBetong.Controls.Add(Me.lblBetongklass)
         Me.grpBetong.Controls.Add(Me.cmbBetongklass)
         Me.grpBetong.Controls.Add(Me.lblLivslangsklass)
@@ -77,77 +74,50 @@ Partial Class dlgBetong
         Me.grpBetong.TabIndex = 0
         Me.grpBetong.Text = "Concrete"
         Me.grpBetong.TabStop = False
-        '
-        'lblBetongklass
-        '
         Me.lblBetongklass.AutoSize = True
         Me.lblBetongklass.Location = New System.Drawing.Point(12, 24)
         Me.lblBetongklass.Name = "lblBetongklass"
         Me.lblBetongklass.Size = New System.Drawing.Size(120, 13)
         Me.lblBetongklass.TabIndex = 1
         Me.lblBetongklass.Text = "Concrete class"
-        '
-        'cmbBetongklass
-        '
         Me.cmbBetongklass.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbBetongklass.Location = New System.Drawing.Point(150, 20)
         Me.cmbBetongklass.Name = "cmbBetongklass"
         Me.cmbBetongklass.Size = New System.Drawing.Size(100, 21)
         Me.cmbBetongklass.TabIndex = 2
-        '
-        'lblLivslangsklass
-        '
         Me.lblLivslangsklass.AutoSize = True
         Me.lblLivslangsklass.Location = New System.Drawing.Point(280, 24)
         Me.lblLivslangsklass.Name = "lblLivslangsklass"
         Me.lblLivslangsklass.Size = New System.Drawing.Size(110, 13)
         Me.lblLivslangsklass.TabIndex = 3
         Me.lblLivslangsklass.Text = "Life class"
-        '
-        'cmbLivslangsklass
-        '
         Me.cmbLivslangsklass.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbLivslangsklass.Location = New System.Drawing.Point(410, 20)
         Me.cmbLivslangsklass.Name = "cmbLivslangsklass"
         Me.cmbLivslangsklass.Size = New System.Drawing.Size(100, 21)
         Me.cmbLivslangsklass.TabIndex = 4
-        '
-        'lblExponeringsklassOk
-        '
         Me.lblExponeringsklassOk.AutoSize = True
         Me.lblExponeringsklassOk.Location = New System.Drawing.Point(12, 54)
         Me.lblExponeringsklassOk.Name = "lblExponeringsklassOk"
         Me.lblExponeringsklassOk.Size = New System.Drawing.Size(130, 13)
         Me.lblExponeringsklassOk.TabIndex = 5
         Me.lblExponeringsklassOk.Text = "Exposure class top"
-        '
-        'cmbExponeringsklassOk
-        '
         Me.cmbExponeringsklassOk.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbExponeringsklassOk.Location = New System.Drawing.Point(150, 50)
         Me.cmbExponeringsklassOk.Name = "cmbExponeringsklassOk"
         Me.cmbExponeringsklassOk.Size = New System.Drawing.Size(100, 21)
         Me.cmbExponeringsklassOk.TabIndex = 6
-        '
-        'lblExponeringsklassUk
-        '
         Me.lblExponeringsklassUk.AutoSize = True
         Me.lblExponeringsklassUk.Location = New System.Drawing.Point(280, 54)
         Me.lblExponeringsklassUk.Name = "lblExponeringsklassUk"
         Me.lblExponeringsklassUk.Size = New System.Drawing.Size(130, 13)
         Me.lblExponeringsklassUk.TabIndex = 7
         Me.lblExponeringsklassUk.Text = "Exposure class bottom"
-        '
-        'cmbExponeringsklassUk
-        '
         Me.cmbExponeringsklassUk.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbExponeringsklassUk.Location = New System.Drawing.Point(410, 50)
         Me.cmbExponeringsklassUk.Name = "cmbExponeringsklassUk"
         Me.cmbExponeringsklassUk.Size = New System.Drawing.Size(100, 21)
         Me.cmbExponeringsklassUk.TabIndex = 8
-        '
-        'grpArmeringOk
-        '
         Me.grpArmeringOk.Controls.Add(Me.chkMedOk)
         Me.grpArmeringOk.Controls.Add(Me.lblKvalitetOk)
         Me.grpArmeringOk.Controls.Add(Me.cmbKvalitetOk)
@@ -161,9 +131,6 @@ Partial Class dlgBetong
         Me.grpArmeringOk.TabIndex = 9
         Me.grpArmeringOk.Text = "Top reinforcement"
         Me.grpArmeringOk.TabStop = False
-        '
-        'chkMedOk
-        '
         Me.chkMedOk.AutoSize = True
         Me.chkMedOk.Location = New System.Drawing.Point(12, 20)
         Me.chkMedOk.Name = "chkMedOk"
@@ -173,58 +140,37 @@ Partial Class dlgBetong
         Me.chkMedOk.UseVisualStyleBackColor = True
         Me.chkMedOk.Checked = True
         Me.chkMedOk.CheckState = System.Windows.Forms.CheckState.Checked
-        '
-        'lblKvalitetOk
-        '
         Me.lblKvalitetOk.AutoSize = True
         Me.lblKvalitetOk.Location = New System.Drawing.Point(12, 50)
         Me.lblKvalitetOk.Name = "lblKvalitetOk"
         Me.lblKvalitetOk.Size = New System.Drawing.Size(60, 13)
         Me.lblKvalitetOk.TabIndex = 11
         Me.lblKvalitetOk.Text = "Grade"
-        '
-        'cmbKvalitetOk
-        '
         Me.cmbKvalitetOk.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbKvalitetOk.Location = New System.Drawing.Point(88, 46)
         Me.cmbKvalitetOk.Name = "cmbKvalitetOk"
         Me.cmbKvalitetOk.Size = New System.Drawing.Size(72, 21)
         Me.cmbKvalitetOk.TabIndex = 12
-        '
-        'lblDiameterOk
-        '
         Me.lblDiameterOk.AutoSize = True
         Me.lblDiameterOk.Location = New System.Drawing.Point(12, 80)
         Me.lblDiameterOk.Name = "lblDiameterOk"
         Me.lblDiameterOk.Size = New System.Drawing.Size(60, 13)
         Me.lblDiameterOk.TabIndex = 13
         Me.lblDiameterOk.Text = "Ø (mm)"
-        '
-        'edtDiameterOk
-        '
         Me.edtDiameterOk.Location = New System.Drawing.Point(88, 76)
         Me.edtDiameterOk.Name = "edtDiameterOk"
         Me.edtDiameterOk.Size = New System.Drawing.Size(72, 20)
         Me.edtDiameterOk.TabIndex = 14
-        '
-        'lblTackskiktOk
-        '
         Me.lblTackskiktOk.AutoSize = True
         Me.lblTackskiktOk.Location = New System.Drawing.Point(12, 110)
         Me.lblTackskiktOk.Name = "lblTackskiktOk"
         Me.lblTackskiktOk.Size = New System.Drawing.Size(65, 13)
         Me.lblTackskiktOk.TabIndex = 15
         Me.lblTackskiktOk.Text = "Cover (mm)"
-        '
-        'edtTackskiktOk
-        '
         Me.edtTackskiktOk.Location = New System.Drawing.Point(88, 106)
         Me.edtTackskiktOk.Name = "edtTackskiktOk"
         Me.edtTackskiktOk.Size = New System.Drawing.Size(72, 20)
         Me.edtTackskiktOk.TabIndex = 16
-        '
-        'grpArmeringUk
-        '
         Me.grpArmeringUk.Controls.Add(Me.chkMedUk)
         Me.grpArmeringUk.Controls.Add(Me.lblKvalitetUk)
         Me.grpArmeringUk.Controls.Add(Me.cmbKvalitetUk)
@@ -238,9 +184,6 @@ Partial Class dlgBetong
         Me.grpArmeringUk.TabIndex = 17
         Me.grpArmeringUk.Text = "Bottom reinforcement"
         Me.grpArmeringUk.TabStop = False
-        '
-        'chkMedUk
-        '
         Me.chkMedUk.AutoSize = True
         Me.chkMedUk.Location = New System.Drawing.Point(12, 20)
         Me.chkMedUk.Name = "chkMedUk"
@@ -250,58 +193,37 @@ Partial Class dlgBetong
         Me.chkMedUk.UseVisualStyleBackColor = True
         Me.chkMedUk.Checked = True
         Me.chkMedUk.CheckState = System.Windows.Forms.CheckState.Checked
-        '
-        'lblKvalitetUk
-        '
         Me.lblKvalitetUk.AutoSize = True
         Me.lblKvalitetUk.Location = New System.Drawing.Point(12, 50)
         Me.lblKvalitetUk.Name = "lblKvalitetUk"
         Me.lblKvalitetUk.Size = New System.Drawing.Size(60, 13)
         Me.lblKvalitetUk.TabIndex = 19
         Me.lblKvalitetUk.Text = "Grade"
-        '
-        'cmbKvalitetUk
-        '
         Me.cmbKvalitetUk.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbKvalitetUk.Location = New System.Drawing.Point(88, 46)
         Me.cmbKvalitetUk.Name = "cmbKvalitetUk"
         Me.cmbKvalitetUk.Size = New System.Drawing.Size(72, 21)
         Me.cmbKvalitetUk.TabIndex = 20
-        '
-        'lblDiameterUk
-        '
         Me.lblDiameterUk.AutoSize = True
         Me.lblDiameterUk.Location = New System.Drawing.Point(12, 80)
         Me.lblDiameterUk.Name = "lblDiameterUk"
         Me.lblDiameterUk.Size = New System.Drawing.Size(60, 13)
         Me.lblDiameterUk.TabIndex = 21
         Me.lblDiameterUk.Text = "Ø (mm)"
-        '
-        'edtDiameterUk
-        '
         Me.edtDiameterUk.Location = New System.Drawing.Point(88, 76)
         Me.edtDiameterUk.Name = "edtDiameterUk"
         Me.edtDiameterUk.Size = New System.Drawing.Size(72, 20)
         Me.edtDiameterUk.TabIndex = 22
-        '
-        'lblTackskiktUk
-        '
         Me.lblTackskiktUk.AutoSize = True
         Me.lblTackskiktUk.Location = New System.Drawing.Point(12, 110)
         Me.lblTackskiktUk.Name = "lblTackskiktUk"
         Me.lblTackskiktUk.Size = New System.Drawing.Size(65, 13)
         Me.lblTackskiktUk.TabIndex = 23
         Me.lblTackskiktUk.Text = "Cover (mm)"
-        '
-        'edtTackskiktUk
-        '
         Me.edtTackskiktUk.Location = New System.Drawing.Point(88, 106)
         Me.edtTackskiktUk.Name = "edtTackskiktUk"
         Me.edtTackskiktUk.Size = New System.Drawing.Size(72, 20)
         Me.edtTackskiktUk.TabIndex = 24
-        '
-        'grpBygel
-        '
         Me.grpBygel.Controls.Add(Me.chkMedByg)
         Me.grpBygel.Controls.Add(Me.lblKvalitetByg)
         Me.grpBygel.Controls.Add(Me.cmbKvalitetByg)
@@ -315,9 +237,6 @@ Partial Class dlgBetong
         Me.grpBygel.TabIndex = 25
         Me.grpBygel.Text = "Stirrups"
         Me.grpBygel.TabStop = False
-        '
-        'chkMedByg
-        '
         Me.chkMedByg.AutoSize = True
         Me.chkMedByg.Location = New System.Drawing.Point(12, 20)
         Me.chkMedByg.Name = "chkMedByg"
@@ -327,67 +246,43 @@ Partial Class dlgBetong
         Me.chkMedByg.UseVisualStyleBackColor = True
         Me.chkMedByg.Checked = True
         Me.chkMedByg.CheckState = System.Windows.Forms.CheckState.Checked
-        '
-        'lblKvalitetByg
-        '
         Me.lblKvalitetByg.AutoSize = True
         Me.lblKvalitetByg.Location = New System.Drawing.Point(12, 50)
         Me.lblKvalitetByg.Name = "lblKvalitetByg"
         Me.lblKvalitetByg.Size = New System.Drawing.Size(60, 13)
         Me.lblKvalitetByg.TabIndex = 27
         Me.lblKvalitetByg.Text = "Grade"
-        '
-        'cmbKvalitetByg
-        '
         Me.cmbKvalitetByg.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbKvalitetByg.Location = New System.Drawing.Point(88, 46)
         Me.cmbKvalitetByg.Name = "cmbKvalitetByg"
         Me.cmbKvalitetByg.Size = New System.Drawing.Size(72, 21)
         Me.cmbKvalitetByg.TabIndex = 28
-        '
-        'lblDiameterByg
-        '
         Me.lblDiameterByg.AutoSize = True
         Me.lblDiameterByg.Location = New System.Drawing.Point(12, 80)
         Me.lblDiameterByg.Name = "lblDiameterByg"
         Me.lblDiameterByg.Size = New System.Drawing.Size(60, 13)
         Me.lblDiameterByg.TabIndex = 29
         Me.lblDiameterByg.Text = "Ø (mm)"
-        '
-        'edtDiameterByg
-        '
         Me.edtDiameterByg.Location = New System.Drawing.Point(88, 76)
         Me.edtDiameterByg.Name = "edtDiameterByg"
         Me.edtDiameterByg.Size = New System.Drawing.Size(72, 20)
         Me.edtDiameterByg.TabIndex = 30
-        '
-        'lblTackskiktByg
-        '
         Me.lblTackskiktByg.AutoSize = True
         Me.lblTackskiktByg.Location = New System.Drawing.Point(12, 110)
         Me.lblTackskiktByg.Name = "lblTackskiktByg"
         Me.lblTackskiktByg.Size = New System.Drawing.Size(65, 13)
         Me.lblTackskiktByg.TabIndex = 31
         Me.lblTackskiktByg.Text = "Cover (mm)"
-        '
-        'edtTackskiktByg
-        '
         Me.edtTackskiktByg.Location = New System.Drawing.Point(88, 106)
         Me.edtTackskiktByg.Name = "edtTackskiktByg"
         Me.edtTackskiktByg.Size = New System.Drawing.Size(72, 20)
         Me.edtTackskiktByg.TabIndex = 32
-        '
-        'btnBacka
-        '
         Me.btnBacka.Location = New System.Drawing.Point(376, 262)
         Me.btnBacka.Name = "btnBacka"
         Me.btnBacka.Size = New System.Drawing.Size(80, 26)
         Me.btnBacka.TabIndex = 33
         Me.btnBacka.Text = "< Back"
         Me.btnBacka.UseVisualStyleBackColor = True
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(462, 262)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(80, 26)
@@ -395,9 +290,6 @@ Partial Class dlgBetong
         Me.OKButton.Text = "OK"
         Me.OKButton.UseVisualStyleBackColor = True
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgBetong
-        '
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New System.Drawing.Size(554, 300)
         Me.Controls.Add(Me.grpBetong)

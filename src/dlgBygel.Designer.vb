@@ -36,128 +36,71 @@ Partial Class dlgBygel
         Me.edtTeta = New System.Windows.Forms.TextBox()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lblNr
-        '
         Me.lblNr.Location = New System.Drawing.Point(12, 12)
         Me.lblNr.Name = "lblNr"
         Me.lblNr.Size = New System.Drawing.Size(200, 20)
         Me.lblNr.Text = "Zone"
-        '
-        'lblLittera
-        '
         Me.lblLittera.Location = New System.Drawing.Point(12, 43)
         Me.lblLittera.Name = "lblLittera"
         Me.lblLittera.Size = New System.Drawing.Size(140, 20)
         Me.lblLittera.Text = "Littera"
-        '
-        'edtLittera
-        '
         Me.edtLittera.Location = New System.Drawing.Point(160, 40)
         Me.edtLittera.Name = "edtLittera"
         Me.edtLittera.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblxBeg
-        '
         Me.lblxBeg.Location = New System.Drawing.Point(12, 71)
         Me.lblxBeg.Name = "lblxBeg"
         Me.lblxBeg.Size = New System.Drawing.Size(140, 20)
         Me.lblxBeg.Text = "Start x (m)"
-        '
-        'edtxBeg
-        '
         Me.edtxBeg.Location = New System.Drawing.Point(160, 68)
         Me.edtxBeg.Name = "edtxBeg"
         Me.edtxBeg.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblxEnd
-        '
         Me.lblxEnd.Location = New System.Drawing.Point(12, 99)
         Me.lblxEnd.Name = "lblxEnd"
         Me.lblxEnd.Size = New System.Drawing.Size(140, 20)
         Me.lblxEnd.Text = "End x (m)"
-        '
-        'edtxEnd
-        '
         Me.edtxEnd.Location = New System.Drawing.Point(160, 96)
         Me.edtxEnd.Name = "edtxEnd"
         Me.edtxEnd.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblDiameter
-        '
         Me.lblDiameter.Location = New System.Drawing.Point(12, 127)
         Me.lblDiameter.Name = "lblDiameter"
         Me.lblDiameter.Size = New System.Drawing.Size(140, 20)
         Me.lblDiameter.Text = "Diameter (mm)"
-        '
-        'edtDiameter
-        '
         Me.edtDiameter.Location = New System.Drawing.Point(160, 124)
         Me.edtDiameter.Name = "edtDiameter"
         Me.edtDiameter.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblAntalSkar
-        '
         Me.lblAntalSkar.Location = New System.Drawing.Point(12, 155)
         Me.lblAntalSkar.Name = "lblAntalSkar"
         Me.lblAntalSkar.Size = New System.Drawing.Size(140, 20)
         Me.lblAntalSkar.Text = "Legs"
-        '
-        'edtAntalSkar
-        '
         Me.edtAntalSkar.Location = New System.Drawing.Point(160, 152)
         Me.edtAntalSkar.Name = "edtAntalSkar"
         Me.edtAntalSkar.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblAlpha
-        '
         Me.lblAlpha.Location = New System.Drawing.Point(12, 183)
         Me.lblAlpha.Name = "lblAlpha"
         Me.lblAlpha.Size = New System.Drawing.Size(140, 20)
         Me.lblAlpha.Text = "Angle α (°)"
-        '
-        'edtAlpha
-        '
         Me.edtAlpha.Location = New System.Drawing.Point(160, 180)
         Me.edtAlpha.Name = "edtAlpha"
         Me.edtAlpha.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblDelning
-        '
         Me.lblDelning.Location = New System.Drawing.Point(12, 211)
         Me.lblDelning.Name = "lblDelning"
         Me.lblDelning.Size = New System.Drawing.Size(140, 20)
         Me.lblDelning.Text = "Spacing s (mm)"
-        '
-        'edtDelning
-        '
         Me.edtDelning.Location = New System.Drawing.Point(160, 208)
         Me.edtDelning.Name = "edtDelning"
         Me.edtDelning.Size = New System.Drawing.Size(100, 22)
-        '
-        'lblTeta
-        '
         Me.lblTeta.Location = New System.Drawing.Point(12, 239)
         Me.lblTeta.Name = "lblTeta"
         Me.lblTeta.Size = New System.Drawing.Size(140, 20)
         Me.lblTeta.Text = "cot θ"
-        '
-        'edtTeta
-        '
         Me.edtTeta.Location = New System.Drawing.Point(160, 236)
         Me.edtTeta.Name = "edtTeta"
         Me.edtTeta.Size = New System.Drawing.Size(100, 22)
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(178, 276)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(90, 26)
         Me.OKButton.Text = "Close"
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgBygel
-        '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(280, 314)
         Me.Controls.Add(Me.lblNr)

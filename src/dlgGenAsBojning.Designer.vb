@@ -21,31 +21,19 @@ Partial Class dlgGenAsBojning
         Me.btnGenerera = New System.Windows.Forms.Button()
         Me.btnAvbryt = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lblInfo
-        '
         Me.lblInfo.Location = New System.Drawing.Point(12, 12)
         Me.lblInfo.Name = "lblInfo"
         Me.lblInfo.Size = New System.Drawing.Size(376, 52)
         Me.lblInfo.Text = "Bars are chosen from the required bending curves of the current line, with the grade and diameter of Material properties and the bars per layer of Rebar layers. The present bars are replaced."
-        '
-        'btnGenerera
-        '
         Me.btnGenerera.Location = New System.Drawing.Point(192, 72)
         Me.btnGenerera.Name = "btnGenerera"
         Me.btnGenerera.Size = New System.Drawing.Size(96, 26)
         Me.btnGenerera.Text = "Generate"
-        '
-        'btnAvbryt
-        '
         Me.btnAvbryt.Location = New System.Drawing.Point(296, 72)
         Me.btnAvbryt.Name = "btnAvbryt"
         Me.btnAvbryt.Size = New System.Drawing.Size(92, 26)
         Me.btnAvbryt.Text = "Cancel"
         Me.btnAvbryt.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgGenAsBojning
-        '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(400, 110)
         Me.Controls.Add(Me.lblInfo)

@@ -29,92 +29,56 @@ Partial Class dlgInformation
         Me.lblAntalLinjer = New System.Windows.Forms.Label()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lblInputFilRubrik
-        '
         Me.lblInputFilRubrik.AutoSize = True
         Me.lblInputFilRubrik.Location = New System.Drawing.Point(12, 15)
         Me.lblInputFilRubrik.Name = "lblInputFilRubrik"
         Me.lblInputFilRubrik.Text = "Input file:"
-        '
-        'lblInputFil
-        '
         Me.lblInputFil.AutoEllipsis = True
         Me.lblInputFil.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblInputFil.Location = New System.Drawing.Point(142, 12)
         Me.lblInputFil.Name = "lblInputFil"
         Me.lblInputFil.Size = New System.Drawing.Size(326, 20)
-        '
-        'lblBrigadeFilRubrik
-        '
         Me.lblBrigadeFilRubrik.AutoSize = True
         Me.lblBrigadeFilRubrik.Location = New System.Drawing.Point(12, 41)
         Me.lblBrigadeFilRubrik.Name = "lblBrigadeFilRubrik"
         Me.lblBrigadeFilRubrik.Text = "Section-force file:"
-        '
-        'lblBrigadeFil
-        '
         Me.lblBrigadeFil.AutoEllipsis = True
         Me.lblBrigadeFil.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblBrigadeFil.Location = New System.Drawing.Point(142, 38)
         Me.lblBrigadeFil.Name = "lblBrigadeFil"
         Me.lblBrigadeFil.Size = New System.Drawing.Size(326, 20)
-        '
-        'lblLangdRubrik
-        '
         Me.lblLangdRubrik.AutoSize = True
         Me.lblLangdRubrik.Location = New System.Drawing.Point(12, 67)
         Me.lblLangdRubrik.Name = "lblLangdRubrik"
         Me.lblLangdRubrik.Text = "Length:"
-        '
-        'lblLangd
-        '
         Me.lblLangd.AutoEllipsis = True
         Me.lblLangd.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblLangd.Location = New System.Drawing.Point(142, 64)
         Me.lblLangd.Name = "lblLangd"
         Me.lblLangd.Size = New System.Drawing.Size(326, 20)
-        '
-        'lblAntalSnittRubrik
-        '
         Me.lblAntalSnittRubrik.AutoSize = True
         Me.lblAntalSnittRubrik.Location = New System.Drawing.Point(12, 93)
         Me.lblAntalSnittRubrik.Name = "lblAntalSnittRubrik"
         Me.lblAntalSnittRubrik.Text = "Number of sections:"
-        '
-        'lblAntalSnitt
-        '
         Me.lblAntalSnitt.AutoEllipsis = True
         Me.lblAntalSnitt.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblAntalSnitt.Location = New System.Drawing.Point(142, 90)
         Me.lblAntalSnitt.Name = "lblAntalSnitt"
         Me.lblAntalSnitt.Size = New System.Drawing.Size(326, 20)
-        '
-        'lblAntalLinjerRubrik
-        '
         Me.lblAntalLinjerRubrik.AutoSize = True
         Me.lblAntalLinjerRubrik.Location = New System.Drawing.Point(12, 119)
         Me.lblAntalLinjerRubrik.Name = "lblAntalLinjerRubrik"
         Me.lblAntalLinjerRubrik.Text = "Number of lines:"
-        '
-        'lblAntalLinjer
-        '
         Me.lblAntalLinjer.AutoEllipsis = True
         Me.lblAntalLinjer.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblAntalLinjer.Location = New System.Drawing.Point(142, 116)
         Me.lblAntalLinjer.Name = "lblAntalLinjer"
         Me.lblAntalLinjer.Size = New System.Drawing.Size(326, 20)
-        '
-        'OKButton
-        '
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.OKButton.Location = New System.Drawing.Point(393, 150)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(75, 23)
         Me.OKButton.Text = "Close"
-        '
-        'dlgInformation
-        '
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New System.Drawing.Size(480, 185)
         Me.Controls.Add(Me.lblInputFilRubrik)

@@ -24,33 +24,21 @@ Partial Class dlgLasSnittkrafter
         Me.btnLas = New System.Windows.Forms.Button()
         Me.btnAvbryt = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lblFilnamn
-        '
         Me.lblFilnamn.AutoSize = True
         Me.lblFilnamn.Location = New System.Drawing.Point(12, 15)
         Me.lblFilnamn.Name = "lblFilnamn"
         Me.lblFilnamn.Size = New System.Drawing.Size(120, 13)
         Me.lblFilnamn.Text = "XML result file:"
-        '
-        'edtFilnamn
-        '
         Me.edtFilnamn.Location = New System.Drawing.Point(12, 34)
         Me.edtFilnamn.Name = "edtFilnamn"
         Me.edtFilnamn.Size = New System.Drawing.Size(360, 20)
         Me.edtFilnamn.TabIndex = 0
-        '
-        'btnBladdra
-        '
         Me.btnBladdra.Location = New System.Drawing.Point(380, 32)
         Me.btnBladdra.Name = "btnBladdra"
         Me.btnBladdra.Size = New System.Drawing.Size(80, 24)
         Me.btnBladdra.TabIndex = 1
         Me.btnBladdra.Text = "Browse..."
         Me.btnBladdra.UseVisualStyleBackColor = True
-        '
-        'chkStoreEnvelopes
-        '
         Me.chkStoreEnvelopes.AutoSize = True
         Me.chkStoreEnvelopes.Location = New System.Drawing.Point(12, 66)
         Me.chkStoreEnvelopes.Name = "chkStoreEnvelopes"
@@ -58,18 +46,12 @@ Partial Class dlgLasSnittkrafter
         Me.chkStoreEnvelopes.TabIndex = 2
         Me.chkStoreEnvelopes.Text = "Store the envelopes of all load combinations"
         Me.chkStoreEnvelopes.UseVisualStyleBackColor = True
-        '
-        'btnLas
-        '
         Me.btnLas.Location = New System.Drawing.Point(294, 100)
         Me.btnLas.Name = "btnLas"
         Me.btnLas.Size = New System.Drawing.Size(80, 24)
         Me.btnLas.TabIndex = 3
         Me.btnLas.Text = "Read"
         Me.btnLas.UseVisualStyleBackColor = True
-        '
-        'btnAvbryt
-        '
         Me.btnAvbryt.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnAvbryt.Location = New System.Drawing.Point(380, 100)
         Me.btnAvbryt.Name = "btnAvbryt"
@@ -77,9 +59,6 @@ Partial Class dlgLasSnittkrafter
         Me.btnAvbryt.TabIndex = 4
         Me.btnAvbryt.Text = "Cancel"
         Me.btnAvbryt.UseVisualStyleBackColor = True
-        '
-        'dlgLasSnittkrafter
-        '
         Me.AcceptButton = Me.btnLas
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font

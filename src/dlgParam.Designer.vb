@@ -53,59 +53,38 @@ Partial Class dlgParam
         Me.grpSprickbredd.SuspendLayout()
         Me.grpUtmattning.SuspendLayout()
         Me.SuspendLayout()
-        '
-        'lblDimSituation
-        '
         Me.lblDimSituation.AutoSize = True
         Me.lblDimSituation.Location = New System.Drawing.Point(12, 15)
         Me.lblDimSituation.Name = "lblDimSituation"
         Me.lblDimSituation.Size = New System.Drawing.Size(130, 13)
         Me.lblDimSituation.TabIndex = 0
         Me.lblDimSituation.Text = "Design situation"
-        '
-        'cmbDimSituation
-        '
         Me.cmbDimSituation.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbDimSituation.Location = New System.Drawing.Point(150, 12)
         Me.cmbDimSituation.Name = "cmbDimSituation"
         Me.cmbDimSituation.Size = New System.Drawing.Size(210, 21)
         Me.cmbDimSituation.TabIndex = 1
-        '
-        'lblEcNad
-        '
         Me.lblEcNad.AutoSize = True
         Me.lblEcNad.Location = New System.Drawing.Point(12, 42)
         Me.lblEcNad.Name = "lblEcNad"
         Me.lblEcNad.Size = New System.Drawing.Size(130, 13)
         Me.lblEcNad.TabIndex = 2
         Me.lblEcNad.Text = "National annex"
-        '
-        'cmbEcNad
-        '
         Me.cmbEcNad.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbEcNad.Location = New System.Drawing.Point(150, 39)
         Me.cmbEcNad.Name = "cmbEcNad"
         Me.cmbEcNad.Size = New System.Drawing.Size(210, 21)
         Me.cmbEcNad.TabIndex = 3
-        '
-        'lblAlfacc
-        '
         Me.lblAlfacc.AutoSize = True
         Me.lblAlfacc.Location = New System.Drawing.Point(12, 69)
         Me.lblAlfacc.Name = "lblAlfacc"
         Me.lblAlfacc.Size = New System.Drawing.Size(130, 13)
         Me.lblAlfacc.TabIndex = 4
         Me.lblAlfacc.Text = "αcc"
-        '
-        'edtAlfacc
-        '
         Me.edtAlfacc.Location = New System.Drawing.Point(150, 66)
         Me.edtAlfacc.Name = "edtAlfacc"
         Me.edtAlfacc.Size = New System.Drawing.Size(60, 20)
         Me.edtAlfacc.TabIndex = 5
-        '
-        'grpSprickkontroll
-        '
         Me.grpSprickkontroll.Controls.Add(Me.lblFieffK)
         Me.grpSprickkontroll.Controls.Add(Me.edtFieffK)
         Me.grpSprickkontroll.Location = New System.Drawing.Point(12, 96)
@@ -114,25 +93,16 @@ Partial Class dlgParam
         Me.grpSprickkontroll.TabIndex = 6
         Me.grpSprickkontroll.Text = "SLS crack control"
         Me.grpSprickkontroll.TabStop = False
-        '
-        'lblFieffK
-        '
         Me.lblFieffK.AutoSize = True
         Me.lblFieffK.Location = New System.Drawing.Point(12, 22)
         Me.lblFieffK.Name = "lblFieffK"
         Me.lblFieffK.Size = New System.Drawing.Size(130, 13)
         Me.lblFieffK.TabIndex = 7
         Me.lblFieffK.Text = "φeff"
-        '
-        'edtFieffK
-        '
         Me.edtFieffK.Location = New System.Drawing.Point(138, 19)
         Me.edtFieffK.Name = "edtFieffK"
         Me.edtFieffK.Size = New System.Drawing.Size(60, 20)
         Me.edtFieffK.TabIndex = 8
-        '
-        'grpSprickbredd
-        '
         Me.grpSprickbredd.Controls.Add(Me.lblFieffW)
         Me.grpSprickbredd.Controls.Add(Me.edtFieffW)
         Me.grpSprickbredd.Controls.Add(Me.lblOk)
@@ -149,89 +119,56 @@ Partial Class dlgParam
         Me.grpSprickbredd.TabIndex = 9
         Me.grpSprickbredd.Text = "SLS crack width"
         Me.grpSprickbredd.TabStop = False
-        '
-        'lblFieffW
-        '
         Me.lblFieffW.AutoSize = True
         Me.lblFieffW.Location = New System.Drawing.Point(12, 22)
         Me.lblFieffW.Name = "lblFieffW"
         Me.lblFieffW.Size = New System.Drawing.Size(120, 13)
         Me.lblFieffW.TabIndex = 10
         Me.lblFieffW.Text = "φeff"
-        '
-        'edtFieffW
-        '
         Me.edtFieffW.Location = New System.Drawing.Point(138, 19)
         Me.edtFieffW.Name = "edtFieffW"
         Me.edtFieffW.Size = New System.Drawing.Size(60, 20)
         Me.edtFieffW.TabIndex = 11
-        '
-        'lblOk
-        '
         Me.lblOk.AutoSize = True
         Me.lblOk.Location = New System.Drawing.Point(138, 46)
         Me.lblOk.Name = "lblOk"
         Me.lblOk.Size = New System.Drawing.Size(60, 13)
         Me.lblOk.TabIndex = 12
         Me.lblOk.Text = "Top"
-        '
-        'lblUk
-        '
         Me.lblUk.AutoSize = True
         Me.lblUk.Location = New System.Drawing.Point(208, 46)
         Me.lblUk.Name = "lblUk"
         Me.lblUk.Size = New System.Drawing.Size(60, 13)
         Me.lblUk.TabIndex = 13
         Me.lblUk.Text = "Bottom"
-        '
-        'lblWk
-        '
         Me.lblWk.AutoSize = True
         Me.lblWk.Location = New System.Drawing.Point(12, 68)
         Me.lblWk.Name = "lblWk"
         Me.lblWk.Size = New System.Drawing.Size(120, 13)
         Me.lblWk.TabIndex = 14
         Me.lblWk.Text = "wk,max (mm)"
-        '
-        'edtWkOk
-        '
         Me.edtWkOk.Location = New System.Drawing.Point(138, 65)
         Me.edtWkOk.Name = "edtWkOk"
         Me.edtWkOk.Size = New System.Drawing.Size(60, 20)
         Me.edtWkOk.TabIndex = 15
-        '
-        'edtWkUk
-        '
         Me.edtWkUk.Location = New System.Drawing.Point(208, 65)
         Me.edtWkUk.Name = "edtWkUk"
         Me.edtWkUk.Size = New System.Drawing.Size(60, 20)
         Me.edtWkUk.TabIndex = 16
-        '
-        'lblZeta
-        '
         Me.lblZeta.AutoSize = True
         Me.lblZeta.Location = New System.Drawing.Point(12, 94)
         Me.lblZeta.Name = "lblZeta"
         Me.lblZeta.Size = New System.Drawing.Size(120, 13)
         Me.lblZeta.TabIndex = 17
         Me.lblZeta.Text = "ζ"
-        '
-        'edtZetaOk
-        '
         Me.edtZetaOk.Location = New System.Drawing.Point(138, 91)
         Me.edtZetaOk.Name = "edtZetaOk"
         Me.edtZetaOk.Size = New System.Drawing.Size(60, 20)
         Me.edtZetaOk.TabIndex = 18
-        '
-        'edtZetaUk
-        '
         Me.edtZetaUk.Location = New System.Drawing.Point(208, 91)
         Me.edtZetaUk.Name = "edtZetaUk"
         Me.edtZetaUk.Size = New System.Drawing.Size(60, 20)
         Me.edtZetaUk.TabIndex = 19
-        '
-        'grpUtmattning
-        '
         Me.grpUtmattning.Controls.Add(Me.lblLambdaS)
         Me.grpUtmattning.Controls.Add(Me.edtLambdaS)
         Me.grpUtmattning.Controls.Add(Me.lblAntalCykler)
@@ -244,66 +181,42 @@ Partial Class dlgParam
         Me.grpUtmattning.TabIndex = 20
         Me.grpUtmattning.Text = "Fatigue"
         Me.grpUtmattning.TabStop = False
-        '
-        'lblLambdaS
-        '
         Me.lblLambdaS.AutoSize = True
         Me.lblLambdaS.Location = New System.Drawing.Point(12, 22)
         Me.lblLambdaS.Name = "lblLambdaS"
         Me.lblLambdaS.Size = New System.Drawing.Size(120, 13)
         Me.lblLambdaS.TabIndex = 21
         Me.lblLambdaS.Text = "λs"
-        '
-        'edtLambdaS
-        '
         Me.edtLambdaS.Location = New System.Drawing.Point(138, 19)
         Me.edtLambdaS.Name = "edtLambdaS"
         Me.edtLambdaS.Size = New System.Drawing.Size(60, 20)
         Me.edtLambdaS.TabIndex = 22
-        '
-        'lblAntalCykler
-        '
         Me.lblAntalCykler.AutoSize = True
         Me.lblAntalCykler.Location = New System.Drawing.Point(12, 48)
         Me.lblAntalCykler.Name = "lblAntalCykler"
         Me.lblAntalCykler.Size = New System.Drawing.Size(120, 13)
         Me.lblAntalCykler.TabIndex = 23
         Me.lblAntalCykler.Text = "Number of cycles N"
-        '
-        'edtAntalCykler
-        '
         Me.edtAntalCykler.Location = New System.Drawing.Point(138, 45)
         Me.edtAntalCykler.Name = "edtAntalCykler"
         Me.edtAntalCykler.Size = New System.Drawing.Size(90, 20)
         Me.edtAntalCykler.TabIndex = 24
-        '
-        'lblK1fat
-        '
         Me.lblK1fat.AutoSize = True
         Me.lblK1fat.Location = New System.Drawing.Point(12, 74)
         Me.lblK1fat.Name = "lblK1fat"
         Me.lblK1fat.Size = New System.Drawing.Size(120, 13)
         Me.lblK1fat.TabIndex = 25
         Me.lblK1fat.Text = "k1,fat"
-        '
-        'edtK1fat
-        '
         Me.edtK1fat.Location = New System.Drawing.Point(138, 71)
         Me.edtK1fat.Name = "edtK1fat"
         Me.edtK1fat.Size = New System.Drawing.Size(60, 20)
         Me.edtK1fat.TabIndex = 26
-        '
-        'btnBacka
-        '
         Me.btnBacka.Location = New System.Drawing.Point(206, 398)
         Me.btnBacka.Name = "btnBacka"
         Me.btnBacka.Size = New System.Drawing.Size(80, 26)
         Me.btnBacka.TabIndex = 27
         Me.btnBacka.Text = "< Back"
         Me.btnBacka.UseVisualStyleBackColor = True
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(292, 398)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(80, 26)
@@ -311,9 +224,6 @@ Partial Class dlgParam
         Me.OKButton.Text = "OK"
         Me.OKButton.UseVisualStyleBackColor = True
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgParam
-        '
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New System.Drawing.Size(384, 436)
         Me.Controls.Add(Me.lblDimSituation)

@@ -26,17 +26,11 @@ Partial Class dlgSectionForces
         Me.OKButton = New System.Windows.Forms.Button()
         CType(Me.GridEdit, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
-        '
-        'cmbLinjeVal
-        '
         Me.cmbLinjeVal.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbLinjeVal.Location = New System.Drawing.Point(12, 12)
         Me.cmbLinjeVal.Name = "cmbLinjeVal"
         Me.cmbLinjeVal.Size = New System.Drawing.Size(200, 21)
         Me.cmbLinjeVal.TabIndex = 0
-        '
-        'GridEdit
-        '
         Me.GridEdit.Location = New System.Drawing.Point(12, 42)
         Me.GridEdit.Name = "GridEdit"
         Me.GridEdit.Size = New System.Drawing.Size(400, 200)
@@ -45,18 +39,12 @@ Partial Class dlgSectionForces
         Me.GridEdit.AllowUserToResizeRows = False
         Me.GridEdit.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
         Me.GridEdit.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
-        '
-        'btnBacka
-        '
         Me.btnBacka.Location = New System.Drawing.Point(246, 254)
         Me.btnBacka.Name = "btnBacka"
         Me.btnBacka.Size = New System.Drawing.Size(80, 26)
         Me.btnBacka.TabIndex = 2
         Me.btnBacka.Text = "< Back"
         Me.btnBacka.UseVisualStyleBackColor = True
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(332, 254)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(80, 26)
@@ -64,9 +52,6 @@ Partial Class dlgSectionForces
         Me.OKButton.Text = "OK"
         Me.OKButton.UseVisualStyleBackColor = True
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgSectionForces
-        '
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New System.Drawing.Size(424, 292)
         Me.Controls.Add(Me.cmbLinjeVal)

@@ -33,99 +33,63 @@ Partial Class dlgSheardim
         Me.btnTaBort = New System.Windows.Forms.Button()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lstShearDim
-        '
         Me.lstShearDim.Location = New System.Drawing.Point(12, 12)
         Me.lstShearDim.Name = "lstShearDim"
         Me.lstShearDim.Size = New System.Drawing.Size(200, 160)
         Me.lstShearDim.TabIndex = 0
-        '
-        'lblFran
-        '
         Me.lblFran.AutoSize = True
         Me.lblFran.Location = New System.Drawing.Point(226, 15)
         Me.lblFran.Name = "lblFran"
         Me.lblFran.Size = New System.Drawing.Size(100, 13)
         Me.lblFran.TabIndex = 1
         Me.lblFran.Text = "From section"
-        '
-        'edtFran
-        '
         Me.edtFran.Location = New System.Drawing.Point(330, 12)
         Me.edtFran.Name = "edtFran"
         Me.edtFran.Size = New System.Drawing.Size(60, 20)
         Me.edtFran.TabIndex = 2
-        '
-        'lblTill
-        '
         Me.lblTill.AutoSize = True
         Me.lblTill.Location = New System.Drawing.Point(226, 41)
         Me.lblTill.Name = "lblTill"
         Me.lblTill.Size = New System.Drawing.Size(100, 13)
         Me.lblTill.TabIndex = 3
         Me.lblTill.Text = "To section"
-        '
-        'edtTill
-        '
         Me.edtTill.Location = New System.Drawing.Point(330, 38)
         Me.edtTill.Name = "edtTill"
         Me.edtTill.Size = New System.Drawing.Size(60, 20)
         Me.edtTill.TabIndex = 4
-        '
-        'lblAlternativ
-        '
         Me.lblAlternativ.AutoSize = True
         Me.lblAlternativ.Location = New System.Drawing.Point(226, 67)
         Me.lblAlternativ.Name = "lblAlternativ"
         Me.lblAlternativ.Size = New System.Drawing.Size(100, 13)
         Me.lblAlternativ.TabIndex = 5
         Me.lblAlternativ.Text = "Alternative"
-        '
-        'cmbAlternativ
-        '
         Me.cmbAlternativ.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbAlternativ.Location = New System.Drawing.Point(330, 64)
         Me.cmbAlternativ.Name = "cmbAlternativ"
         Me.cmbAlternativ.Size = New System.Drawing.Size(80, 21)
         Me.cmbAlternativ.TabIndex = 6
-        '
-        'lblVarde
-        '
         Me.lblVarde.AutoSize = True
         Me.lblVarde.Location = New System.Drawing.Point(226, 93)
         Me.lblVarde.Name = "lblVarde"
         Me.lblVarde.Size = New System.Drawing.Size(100, 13)
         Me.lblVarde.TabIndex = 7
         Me.lblVarde.Text = "Value"
-        '
-        'edtVarde
-        '
         Me.edtVarde.Location = New System.Drawing.Point(330, 90)
         Me.edtVarde.Name = "edtVarde"
         Me.edtVarde.Size = New System.Drawing.Size(80, 20)
         Me.edtVarde.TabIndex = 8
-        '
-        'btnNy
-        '
         Me.btnNy.Location = New System.Drawing.Point(12, 180)
         Me.btnNy.Name = "btnNy"
         Me.btnNy.Size = New System.Drawing.Size(80, 26)
         Me.btnNy.TabIndex = 9
         Me.btnNy.Text = "New"
         Me.btnNy.UseVisualStyleBackColor = True
-        '
-        'btnTaBort
-        '
         Me.btnTaBort.Location = New System.Drawing.Point(98, 180)
         Me.btnTaBort.Name = "btnTaBort"
         Me.btnTaBort.Size = New System.Drawing.Size(80, 26)
         Me.btnTaBort.TabIndex = 10
         Me.btnTaBort.Text = "Remove"
         Me.btnTaBort.UseVisualStyleBackColor = True
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(330, 180)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(80, 26)
@@ -133,9 +97,6 @@ Partial Class dlgSheardim
         Me.OKButton.Text = "Close"
         Me.OKButton.UseVisualStyleBackColor = True
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgSheardim
-        '
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New System.Drawing.Size(422, 218)
         Me.Controls.Add(Me.lstShearDim)

@@ -25,59 +25,35 @@ Partial Class dlgShowAsCalc
         Me.chkSLSmin = New System.Windows.Forms.CheckBox()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'rbBojning
-        '
         Me.rbBojning.Location = New System.Drawing.Point(12, 12)
         Me.rbBojning.Name = "rbBojning"
         Me.rbBojning.Size = New System.Drawing.Size(110, 22)
         Me.rbBojning.Text = "Bending"
-        '
-        'rbSkjuv
-        '
         Me.rbSkjuv.Location = New System.Drawing.Point(130, 12)
         Me.rbSkjuv.Name = "rbSkjuv"
         Me.rbSkjuv.Size = New System.Drawing.Size(110, 22)
         Me.rbSkjuv.Text = "Shear"
-        '
-        'chkULSmax
-        '
         Me.chkULSmax.Location = New System.Drawing.Point(24, 44)
         Me.chkULSmax.Name = "chkULSmax"
         Me.chkULSmax.Size = New System.Drawing.Size(200, 22)
         Me.chkULSmax.Text = "ULS max"
-        '
-        'chkULSmin
-        '
         Me.chkULSmin.Location = New System.Drawing.Point(24, 70)
         Me.chkULSmin.Name = "chkULSmin"
         Me.chkULSmin.Size = New System.Drawing.Size(200, 22)
         Me.chkULSmin.Text = "ULS min"
-        '
-        'chkSLSmax
-        '
         Me.chkSLSmax.Location = New System.Drawing.Point(24, 96)
         Me.chkSLSmax.Name = "chkSLSmax"
         Me.chkSLSmax.Size = New System.Drawing.Size(200, 22)
         Me.chkSLSmax.Text = "SLS crack width max"
-        '
-        'chkSLSmin
-        '
         Me.chkSLSmin.Location = New System.Drawing.Point(24, 122)
         Me.chkSLSmin.Name = "chkSLSmin"
         Me.chkSLSmin.Size = New System.Drawing.Size(200, 22)
         Me.chkSLSmin.Text = "SLS crack width min"
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(158, 190)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(90, 26)
         Me.OKButton.Text = "Close"
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgShowAsCalc
-        '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(260, 230)
         Me.Controls.Add(Me.rbBojning)

@@ -28,49 +28,31 @@ Partial Class dlgSnittkraftReduktion
         Me.chkVanster = New System.Windows.Forms.CheckBox()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lstStod
-        '
         Me.lstStod.Location = New System.Drawing.Point(12, 12)
         Me.lstStod.Name = "lstStod"
         Me.lstStod.Size = New System.Drawing.Size(150, 160)
         Me.lstStod.TabIndex = 0
-        '
-        'lblMetod
-        '
         Me.lblMetod.AutoSize = True
         Me.lblMetod.Location = New System.Drawing.Point(176, 15)
         Me.lblMetod.Name = "lblMetod"
         Me.lblMetod.Size = New System.Drawing.Size(200, 13)
         Me.lblMetod.TabIndex = 1
         Me.lblMetod.Text = "Method"
-        '
-        'cmbMetod
-        '
         Me.cmbMetod.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbMetod.Location = New System.Drawing.Point(176, 32)
         Me.cmbMetod.Name = "cmbMetod"
         Me.cmbMetod.Size = New System.Drawing.Size(220, 21)
         Me.cmbMetod.TabIndex = 2
-        '
-        'lblUpplagsBredd
-        '
         Me.lblUpplagsBredd.AutoSize = True
         Me.lblUpplagsBredd.Location = New System.Drawing.Point(176, 64)
         Me.lblUpplagsBredd.Name = "lblUpplagsBredd"
         Me.lblUpplagsBredd.Size = New System.Drawing.Size(200, 13)
         Me.lblUpplagsBredd.TabIndex = 3
         Me.lblUpplagsBredd.Text = "Support width b (m)"
-        '
-        'edtUpplagsBredd
-        '
         Me.edtUpplagsBredd.Location = New System.Drawing.Point(176, 81)
         Me.edtUpplagsBredd.Name = "edtUpplagsBredd"
         Me.edtUpplagsBredd.Size = New System.Drawing.Size(80, 20)
         Me.edtUpplagsBredd.TabIndex = 4
-        '
-        'chkVanster
-        '
         Me.chkVanster.AutoSize = True
         Me.chkVanster.Location = New System.Drawing.Point(176, 112)
         Me.chkVanster.Name = "chkVanster"
@@ -78,9 +60,6 @@ Partial Class dlgSnittkraftReduktion
         Me.chkVanster.TabIndex = 5
         Me.chkVanster.Text = "Support edge on the left side"
         Me.chkVanster.UseVisualStyleBackColor = True
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(316, 180)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(80, 26)
@@ -88,9 +67,6 @@ Partial Class dlgSnittkraftReduktion
         Me.OKButton.Text = "Close"
         Me.OKButton.UseVisualStyleBackColor = True
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgSnittkraftReduktion
-        '
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New System.Drawing.Size(408, 218)
         Me.Controls.Add(Me.lstStod)

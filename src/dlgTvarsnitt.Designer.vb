@@ -46,58 +46,37 @@ Partial Class dlgTvarsnitt
         Me.grpOk.SuspendLayout()
         Me.grpUk.SuspendLayout()
         Me.SuspendLayout()
-        '
-        'lblTyp
-        '
         Me.lblTyp.AutoSize = True
         Me.lblTyp.Location = New System.Drawing.Point(12, 15)
         Me.lblTyp.Name = "lblTyp"
         Me.lblTyp.Size = New System.Drawing.Size(70, 13)
         Me.lblTyp.TabIndex = 0
         Me.lblTyp.Text = "Type"
-        '
-        'cmbTyp
-        '
         Me.cmbTyp.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbTyp.Location = New System.Drawing.Point(90, 12)
         Me.cmbTyp.Name = "cmbTyp"
         Me.cmbTyp.Size = New System.Drawing.Size(170, 21)
         Me.cmbTyp.TabIndex = 1
-        '
-        'lblBw
-        '
         Me.lblBw.AutoSize = True
         Me.lblBw.Location = New System.Drawing.Point(12, 45)
         Me.lblBw.Name = "lblBw"
         Me.lblBw.Size = New System.Drawing.Size(70, 13)
         Me.lblBw.TabIndex = 2
         Me.lblBw.Text = "bw (mm)"
-        '
-        'edtBw
-        '
         Me.edtBw.Location = New System.Drawing.Point(90, 42)
         Me.edtBw.Name = "edtBw"
         Me.edtBw.Size = New System.Drawing.Size(80, 20)
         Me.edtBw.TabIndex = 3
-        '
-        'lblH
-        '
         Me.lblH.AutoSize = True
         Me.lblH.Location = New System.Drawing.Point(12, 71)
         Me.lblH.Name = "lblH"
         Me.lblH.Size = New System.Drawing.Size(70, 13)
         Me.lblH.TabIndex = 4
         Me.lblH.Text = "h (mm)"
-        '
-        'edtH
-        '
         Me.edtH.Location = New System.Drawing.Point(90, 68)
         Me.edtH.Name = "edtH"
         Me.edtH.Size = New System.Drawing.Size(80, 20)
         Me.edtH.TabIndex = 5
-        '
-        'grpOk
-        '
         Me.grpOk.Controls.Add(Me.lblBfOk)
         Me.grpOk.Controls.Add(Me.edtBfOk)
         Me.grpOk.Controls.Add(Me.lblTOk)
@@ -110,57 +89,36 @@ Partial Class dlgTvarsnitt
         Me.grpOk.TabIndex = 6
         Me.grpOk.Text = "Top flange"
         Me.grpOk.TabStop = False
-        '
-        'lblBfOk
-        '
         Me.lblBfOk.AutoSize = True
         Me.lblBfOk.Location = New System.Drawing.Point(12, 24)
         Me.lblBfOk.Name = "lblBfOk"
         Me.lblBfOk.Size = New System.Drawing.Size(70, 13)
         Me.lblBfOk.TabIndex = 7
         Me.lblBfOk.Text = "bf (mm)"
-        '
-        'edtBfOk
-        '
         Me.edtBfOk.Location = New System.Drawing.Point(90, 20)
         Me.edtBfOk.Name = "edtBfOk"
         Me.edtBfOk.Size = New System.Drawing.Size(80, 20)
         Me.edtBfOk.TabIndex = 8
-        '
-        'lblTOk
-        '
         Me.lblTOk.AutoSize = True
         Me.lblTOk.Location = New System.Drawing.Point(12, 50)
         Me.lblTOk.Name = "lblTOk"
         Me.lblTOk.Size = New System.Drawing.Size(70, 13)
         Me.lblTOk.TabIndex = 9
         Me.lblTOk.Text = "t (mm)"
-        '
-        'edtTOk
-        '
         Me.edtTOk.Location = New System.Drawing.Point(90, 46)
         Me.edtTOk.Name = "edtTOk"
         Me.edtTOk.Size = New System.Drawing.Size(80, 20)
         Me.edtTOk.TabIndex = 10
-        '
-        'lblTsOk
-        '
         Me.lblTsOk.AutoSize = True
         Me.lblTsOk.Location = New System.Drawing.Point(12, 76)
         Me.lblTsOk.Name = "lblTsOk"
         Me.lblTsOk.Size = New System.Drawing.Size(70, 13)
         Me.lblTsOk.TabIndex = 11
         Me.lblTsOk.Text = "ts (mm)"
-        '
-        'edtTsOk
-        '
         Me.edtTsOk.Location = New System.Drawing.Point(90, 72)
         Me.edtTsOk.Name = "edtTsOk"
         Me.edtTsOk.Size = New System.Drawing.Size(80, 20)
         Me.edtTsOk.TabIndex = 12
-        '
-        'grpUk
-        '
         Me.grpUk.Controls.Add(Me.lblBfUk)
         Me.grpUk.Controls.Add(Me.edtBfUk)
         Me.grpUk.Controls.Add(Me.lblTUk)
@@ -173,75 +131,48 @@ Partial Class dlgTvarsnitt
         Me.grpUk.TabIndex = 13
         Me.grpUk.Text = "Bottom flange"
         Me.grpUk.TabStop = False
-        '
-        'lblBfUk
-        '
         Me.lblBfUk.AutoSize = True
         Me.lblBfUk.Location = New System.Drawing.Point(12, 24)
         Me.lblBfUk.Name = "lblBfUk"
         Me.lblBfUk.Size = New System.Drawing.Size(70, 13)
         Me.lblBfUk.TabIndex = 14
         Me.lblBfUk.Text = "bf (mm)"
-        '
-        'edtBfUk
-        '
         Me.edtBfUk.Location = New System.Drawing.Point(90, 20)
         Me.edtBfUk.Name = "edtBfUk"
         Me.edtBfUk.Size = New System.Drawing.Size(80, 20)
         Me.edtBfUk.TabIndex = 15
-        '
-        'lblTUk
-        '
         Me.lblTUk.AutoSize = True
         Me.lblTUk.Location = New System.Drawing.Point(12, 50)
         Me.lblTUk.Name = "lblTUk"
         Me.lblTUk.Size = New System.Drawing.Size(70, 13)
         Me.lblTUk.TabIndex = 16
         Me.lblTUk.Text = "t (mm)"
-        '
-        'edtTUk
-        '
         Me.edtTUk.Location = New System.Drawing.Point(90, 46)
         Me.edtTUk.Name = "edtTUk"
         Me.edtTUk.Size = New System.Drawing.Size(80, 20)
         Me.edtTUk.TabIndex = 17
-        '
-        'lblTsUk
-        '
         Me.lblTsUk.AutoSize = True
         Me.lblTsUk.Location = New System.Drawing.Point(12, 76)
         Me.lblTsUk.Name = "lblTsUk"
         Me.lblTsUk.Size = New System.Drawing.Size(70, 13)
         Me.lblTsUk.TabIndex = 18
         Me.lblTsUk.Text = "ts (mm)"
-        '
-        'edtTsUk
-        '
         Me.edtTsUk.Location = New System.Drawing.Point(90, 72)
         Me.edtTsUk.Name = "edtTsUk"
         Me.edtTsUk.Size = New System.Drawing.Size(80, 20)
         Me.edtTsUk.TabIndex = 19
-        '
-        'pictTvarsnitt
-        '
         Me.pictTvarsnitt.Location = New System.Drawing.Point(276, 12)
         Me.pictTvarsnitt.Name = "pictTvarsnitt"
         Me.pictTvarsnitt.Size = New System.Drawing.Size(260, 304)
         Me.pictTvarsnitt.TabIndex = 20
         Me.pictTvarsnitt.BackColor = System.Drawing.Color.White
         Me.pictTvarsnitt.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        '
-        'btnBacka
-        '
         Me.btnBacka.Location = New System.Drawing.Point(370, 330)
         Me.btnBacka.Name = "btnBacka"
         Me.btnBacka.Size = New System.Drawing.Size(80, 26)
         Me.btnBacka.TabIndex = 21
         Me.btnBacka.Text = "< Back"
         Me.btnBacka.UseVisualStyleBackColor = True
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(456, 330)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(80, 26)
@@ -249,9 +180,6 @@ Partial Class dlgTvarsnitt
         Me.OKButton.Text = "OK"
         Me.OKButton.UseVisualStyleBackColor = True
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
-        'dlgTvarsnitt
-        '
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New System.Drawing.Size(548, 368)
         Me.Controls.Add(Me.lblTyp)

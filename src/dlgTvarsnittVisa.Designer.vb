@@ -21,33 +21,21 @@ Partial Class dlgTvarsnittVisa
         Me.pictSektion = New System.Windows.Forms.PictureBox()
         Me.OKButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        '
-        'lblX
-        '
         Me.lblX.Location = New System.Drawing.Point(12, 12)
         Me.lblX.Name = "lblX"
         Me.lblX.Size = New System.Drawing.Size(300, 20)
         Me.lblX.Text = "x ="
-        '
-        'pictSektion
-        '
         Me.pictSektion.Location = New System.Drawing.Point(12, 36)
         Me.pictSektion.Name = "pictSektion"
         Me.pictSektion.Size = New System.Drawing.Size(396, 340)
         Me.pictSektion.Anchor = CType(15, System.Windows.Forms.AnchorStyles)
         Me.pictSektion.BackColor = System.Drawing.Color.White
-        '
-        'OKButton
-        '
         Me.OKButton.Location = New System.Drawing.Point(318, 386)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(90, 26)
         Me.OKButton.Text = "Close"
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.OKButton.Anchor = CType(10, System.Windows.Forms.AnchorStyles)
-        '
-        'dlgTvarsnittVisa
-        '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(420, 420)
         Me.Controls.Add(Me.lblX)

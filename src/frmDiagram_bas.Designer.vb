@@ -22,9 +22,6 @@ Partial Class frmDiagram_bas
         Me.MenuStrip1.SuspendLayout()
         CType(Me.pict, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
-        '
-        'MenuStrip1
-        '
         Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSettings, Me.mnuEdit, Me.mnuCopy, Me.mnuClose})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
@@ -38,17 +35,11 @@ Partial Class frmDiagram_bas
         Me.mnuCopy.Text = "Copy"
         Me.mnuClose.Name = "mnuClose"
         Me.mnuClose.Text = "Close"
-        '
-        'pict
-        '
         Me.pict.BackColor = System.Drawing.Color.White
         Me.pict.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pict.Location = New System.Drawing.Point(0, 24)
         Me.pict.Name = "pict"
         Me.pict.Size = New System.Drawing.Size(984, 587)
-        '
-        'frmDiagram_bas
-        '
         Me.ClientSize = New System.Drawing.Size(984, 611)
         Me.Controls.Add(Me.pict)
         Me.Controls.Add(Me.MenuStrip1)
