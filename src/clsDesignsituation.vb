@@ -1,6 +1,4 @@
-''' <summary>
-''' The project's design situation. The value is shared, so every rebar sees the same situation.
-''' </summary>
+''' <summary>The design situation, shared by every rebar.</summary>
 Public Class clsDesignsituation
     Private Shared m_Value As enumDesignsituation = enumDesignsituation.Persistanttransientsituations
 
@@ -8,7 +6,7 @@ Public Class clsDesignsituation
         Get
             Return m_Value
         End Get
-        Set(ByVal v As enumDesignsituation)
+        Set(v As enumDesignsituation)
             m_Value = v
         End Set
     End Property

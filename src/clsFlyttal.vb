@@ -1,9 +1,6 @@
 Imports System.Globalization
 
-''' <summary>
-''' A floating-point value with limits, display format and unit scaling. num and the limits are in SI
-''' units; txt shows num * 10^base.
-''' </summary>
+''' <summary>A value with limits and format; num in SI, txt shows num * 10^base.</summary>
 Public Class clsFlyttal
     Private m_num As Single
     Private m_Modifierad As Boolean
@@ -11,15 +8,13 @@ Public Class clsFlyttal
     Public Property MinTal As Single = Single.MinValue
     Public Property MaxTal As Single = Single.MaxValue
     Public Property FormatTal As String = "0.00"
-    ''' <summary>
-    ''' Decimal exponent of the display unit (3: m shown as mm).
-    ''' </summary>
+    ''' <summary>Decimal exponent of the display unit (3: mm).</summary>
     Public Property base As Integer = 0
 
     Public Sub New()
     End Sub
 
-    Public Sub New(ByVal MinTal As Single, ByVal MaxTal As Single, ByVal FormatTal As String, Optional ByVal defaultValue As Single = 0)
+    Public Sub New(MinTal As Single, MaxTal As Single, FormatTal As String, Optional defaultValue As Single = 0)
         Me.MinTal = MinTal
         Me.MaxTal = MaxTal
         Me.FormatTal = FormatTal
@@ -30,7 +25,7 @@ Public Class clsFlyttal
         Get
             Return m_num
         End Get
-        Set(ByVal value As Single)
+        Set(value As Single)
             If value <> m_num Then
                 m_num = value
                 m_Modifierad = True
@@ -38,9 +33,7 @@ Public Class clsFlyttal
         End Set
     End Property
 
-    ''' <summary>
-    ''' The value in millimetres (num is in metres).
-    ''' </summary>
+    ''' <summary>The value in mm.</summary>
     Public ReadOnly Property nummm As Single
         Get
             Return m_num * 1000.0F
@@ -51,41 +44,34 @@ Public Class clsFlyttal
         Get
             Return (m_num * Math.Pow(10, base)).ToString(FormatTal, CultureInfo.InvariantCulture)
         End Get
-        Set(ByVal value As String)
+        Set(value As String)
             Dim v As Double
             If Not ParseTal(value, v) Then v = 0
             num = CSng(v / Math.Pow(10, base))
         End Set
     End Property
 
-    ''' <summary>
-    ''' The value as text in SI units.
-    ''' </summary>
+    ''' <summary>The value as text in SI units.</summary>
     Public Property txtbase As String
         Get
             Return m_num.ToString(FormatTal, CultureInfo.InvariantCulture)
         End Get
-        Set(ByVal value As String)
+        Set(value As String)
             Dim v As Double
             If Not ParseTal(value, v) Then v = 0
             num = CSng(v)
         End Set
     End Property
 
-    ''' <summary>
-    ''' Read and clear.
-    ''' </summary>
+    ''' <summary>Read and clear.</summary>
     Public Function Modifierad() As Boolean
         Dim b As Boolean = m_Modifierad
         m_Modifierad = False
         Return b
     End Function
 
-    ''' <summary>
-    ''' Accepts a number within the limits (display units) and returns it formatted. Otherwise shows a message,
-    ''' sets bCancel and returns the text unchanged.
-    ''' </summary>
-    Public Function Validate(ByVal szText As String, ByRef bCancel As Boolean) As String
+    ''' <summary>Accepts a number within the limits; else a message and bCancel.</summary>
+    Public Function Validate(szText As String, ByRef bCancel As Boolean) As String
         Dim v As Double
         Dim f As Double = Math.Pow(10, base)
         If ParseTal(szText, v) AndAlso v / f >= MinTal AndAlso v / f <= MaxTal Then
@@ -97,15 +83,13 @@ Public Class clsFlyttal
         Return szText
     End Function
 
-    ''' <summary>
-    ''' Invariant parse; a decimal comma is taken as a point.
-    ''' </summary>
-    Friend Shared Function ParseTal(ByVal s As String, ByRef v As Double) As Boolean
+    ''' <summary>Invariant parse; a comma counts as a point.</summary>
+    Friend Shared Function ParseTal(s As String, ByRef v As Double) As Boolean
         If s Is Nothing Then Return False
         Return Double.TryParse(s.Trim().Replace(",", "."), NumberStyles.Float, CultureInfo.InvariantCulture, v) AndAlso Not Double.IsNaN(v) AndAlso Not Double.IsInfinity(v)
     End Function
 
-    Friend Shared Sub ShowLimits(ByVal szMin As String, ByVal szMax As String)
+    Friend Shared Sub ShowLimits(szMin As String, szMax As String)
         If clsfrm.CurrentLanguage = enumLanguage.Sv Then
             MsgBox("Värdet måste ligga mellan " & szMin & " och " & szMax, MsgBoxStyle.Exclamation, Application.ProductName)
         Else

@@ -1,14 +1,9 @@
 Imports System.Globalization
 
-''' <summary>
-''' An editing grid addressed by a current cell (CurrentRow, CurrentCol). Cell values are strings
-''' formatted with the column's format. Setters ignore indexes out of range.
-''' </summary>
+''' <summary>Editing grid addressed by CurrentRow/CurrentCol; setters ignore bad indexes.</summary>
 Public Class clsGridViewEdit
     Inherits DataGridView
 
-    Private m_Row As Integer
-    Private m_Col As Integer
     Private m_Format As New List(Of String)
     Private m_Min As New List(Of Single)
     Private m_Max As New List(Of Single)
@@ -23,28 +18,13 @@ Public Class clsGridViewEdit
     End Sub
 
     Public Shadows Property CurrentRow As Integer
-        Get
-            Return m_Row
-        End Get
-        Set(ByVal value As Integer)
-            m_Row = value
-        End Set
-    End Property
-
     Public Property CurrentCol As Integer
-        Get
-            Return m_Col
-        End Get
-        Set(ByVal value As Integer)
-            m_Col = value
-        End Set
-    End Property
 
     Public Property NumberOfCols As Integer
         Get
             Return ColumnCount
         End Get
-        Set(ByVal value As Integer)
+        Set(value As Integer)
             While Columns.Count < value
                 Dim c As New DataGridViewTextBoxColumn()
                 c.SortMode = DataGridViewColumnSortMode.NotSortable
@@ -63,55 +43,53 @@ Public Class clsGridViewEdit
         Get
             Return RowCount
         End Get
-        Set(ByVal value As Integer)
+        Set(value As Integer)
             If ColumnCount > 0 Then RowCount = Math.Max(0, value)
         End Set
     End Property
 
     Private Function CellOk() As Boolean
-        Return m_Row >= 0 AndAlso m_Row < RowCount AndAlso m_Col >= 0 AndAlso m_Col < ColumnCount
+        Return CurrentRow >= 0 AndAlso CurrentRow < RowCount AndAlso CurrentCol >= 0 AndAlso CurrentCol < ColumnCount
     End Function
 
     Private Function ColOk() As Boolean
-        Return m_Col >= 0 AndAlso m_Col < ColumnCount
+        Return CurrentCol >= 0 AndAlso CurrentCol < ColumnCount
     End Function
 
-    Private Function ColItem(Of T)(ByVal list As List(Of T), ByVal def As T) As T
-        If m_Col >= 0 AndAlso m_Col < list.Count Then Return list(m_Col)
+    Private Function ColItem(Of T)(list As List(Of T), def As T) As T
+        If CurrentCol >= 0 AndAlso CurrentCol < list.Count Then Return list(CurrentCol)
         Return def
     End Function
 
-    Private Sub SetColItem(Of T)(ByVal list As List(Of T), ByVal def As T, ByVal value As T)
-        If m_Col < 0 Then Return
-        While list.Count <= m_Col
+    Private Sub SetColItem(Of T)(list As List(Of T), def As T, value As T)
+        If CurrentCol < 0 Then Return
+        While list.Count <= CurrentCol
             list.Add(def)
         End While
-        list(m_Col) = value
+        list(CurrentCol) = value
     End Sub
 
-    ''' <summary>
-    ''' The current cell as a number ("" or text that is no number reads 0).
-    ''' </summary>
+    ''' <summary>The current cell as a number ("" or text that is no number reads 0).</summary>
     Public Property Num As Single
         Get
             Dim v As Double
             If clsFlyttal.ParseTal(Txt, v) Then Return CSng(v)
             Return 0
         End Get
-        Set(ByVal value As Single)
-            If CellOk() Then Me(m_Col, m_Row).Value = value.ToString(ColFormat, CultureInfo.InvariantCulture)
+        Set(value As Single)
+            If CellOk() Then Me(CurrentCol, CurrentRow).Value = value.ToString(ColFormat, CultureInfo.InvariantCulture)
         End Set
     End Property
 
     Public Property Txt As String
         Get
             If Not CellOk() Then Return ""
-            Dim o As Object = Me(m_Col, m_Row).Value
+            Dim o As Object = Me(CurrentCol, CurrentRow).Value
             If o Is Nothing Then Return ""
             Return o.ToString()
         End Get
-        Set(ByVal value As String)
-            If CellOk() Then Me(m_Col, m_Row).Value = value
+        Set(value As String)
+            If CellOk() Then Me(CurrentCol, CurrentRow).Value = value
         End Set
     End Property
 
@@ -120,48 +98,48 @@ Public Class clsGridViewEdit
             Dim b As Boolean
             Return Boolean.TryParse(Txt, b) AndAlso b
         End Get
-        Set(ByVal value As Boolean)
-            If CellOk() Then Me(m_Col, m_Row).Value = value.ToString()
+        Set(value As Boolean)
+            If CellOk() Then Me(CurrentCol, CurrentRow).Value = value.ToString()
         End Set
     End Property
 
     Public Property ToolTip As String
         Get
             If Not CellOk() Then Return ""
-            Return Me(m_Col, m_Row).ToolTipText
+            Return Me(CurrentCol, CurrentRow).ToolTipText
         End Get
-        Set(ByVal value As String)
-            If CellOk() Then Me(m_Col, m_Row).ToolTipText = If(value, "")
+        Set(value As String)
+            If CellOk() Then Me(CurrentCol, CurrentRow).ToolTipText = If(value, "")
         End Set
     End Property
 
     Public Property ColLabel As String
         Get
             If Not ColOk() Then Return ""
-            Return Columns(m_Col).HeaderText
+            Return Columns(CurrentCol).HeaderText
         End Get
-        Set(ByVal value As String)
-            If ColOk() Then Columns(m_Col).HeaderText = If(value, "")
+        Set(value As String)
+            If ColOk() Then Columns(CurrentCol).HeaderText = If(value, "")
         End Set
     End Property
 
     Public Property ColWidth As Integer
         Get
             If Not ColOk() Then Return 0
-            Return Columns(m_Col).Width
+            Return Columns(CurrentCol).Width
         End Get
-        Set(ByVal value As Integer)
-            If ColOk() AndAlso value > 0 Then Columns(m_Col).Width = value
+        Set(value As Integer)
+            If ColOk() AndAlso value > 0 Then Columns(CurrentCol).Width = value
         End Set
     End Property
 
     Public Property ColAlign As DataGridViewContentAlignment
         Get
             If Not ColOk() Then Return DataGridViewContentAlignment.NotSet
-            Return Columns(m_Col).DefaultCellStyle.Alignment
+            Return Columns(CurrentCol).DefaultCellStyle.Alignment
         End Get
-        Set(ByVal value As DataGridViewContentAlignment)
-            If ColOk() Then Columns(m_Col).DefaultCellStyle.Alignment = value
+        Set(value As DataGridViewContentAlignment)
+            If ColOk() Then Columns(CurrentCol).DefaultCellStyle.Alignment = value
         End Set
     End Property
 
@@ -169,7 +147,7 @@ Public Class clsGridViewEdit
         Get
             Return ColItem(m_Format, "0.00")
         End Get
-        Set(ByVal value As String)
+        Set(value As String)
             SetColItem(m_Format, "0.00", If(value, "0.00"))
         End Set
     End Property
@@ -178,7 +156,7 @@ Public Class clsGridViewEdit
         Get
             Return ColItem(m_Min, Single.MinValue)
         End Get
-        Set(ByVal value As Single)
+        Set(value As Single)
             SetColItem(m_Min, Single.MinValue, value)
         End Set
     End Property
@@ -187,21 +165,19 @@ Public Class clsGridViewEdit
         Get
             Return ColItem(m_Max, Single.MaxValue)
         End Get
-        Set(ByVal value As Single)
+        Set(value As Single)
             SetColItem(m_Max, Single.MaxValue, value)
         End Set
     End Property
 
-    ''' <summary>
-    ''' eText and eTal make the column read-only; eEdittal checks numbers against the column limits.
-    ''' </summary>
+    ''' <summary>eText/eTal: read-only; eEdittal: checked against the limits.</summary>
     Public Property ControlTyp As enumControlTyp
         Get
             Return ColItem(m_Typ, enumControlTyp.eEditText)
         End Get
-        Set(ByVal value As enumControlTyp)
+        Set(value As enumControlTyp)
             SetColItem(m_Typ, enumControlTyp.eEditText, value)
-            If ColOk() Then Columns(m_Col).ReadOnly = (value = enumControlTyp.eText Or value = enumControlTyp.eTal)
+            If ColOk() Then Columns(CurrentCol).ReadOnly = (value = enumControlTyp.eText Or value = enumControlTyp.eTal)
         End Set
     End Property
 
@@ -209,7 +185,7 @@ Public Class clsGridViewEdit
         Get
             Return If(TopLeftHeaderCell.Value, "").ToString()
         End Get
-        Set(ByVal value As String)
+        Set(value As String)
             TopLeftHeaderCell.Value = If(value, "")
         End Set
     End Property
@@ -218,18 +194,18 @@ Public Class clsGridViewEdit
         Get
             Return TopLeftHeaderCell.ToolTipText
         End Get
-        Set(ByVal value As String)
+        Set(value As String)
             TopLeftHeaderCell.ToolTipText = If(value, "")
         End Set
     End Property
 
     Public Property RowLabel As String
         Get
-            If m_Row < 0 OrElse m_Row >= RowCount Then Return ""
-            Return If(Rows(m_Row).HeaderCell.Value, "").ToString()
+            If CurrentRow < 0 OrElse CurrentRow >= RowCount Then Return ""
+            Return If(Rows(CurrentRow).HeaderCell.Value, "").ToString()
         End Get
-        Set(ByVal value As String)
-            If m_Row >= 0 AndAlso m_Row < RowCount Then Rows(m_Row).HeaderCell.Value = If(value, "")
+        Set(value As String)
+            If CurrentRow >= 0 AndAlso CurrentRow < RowCount Then Rows(CurrentRow).HeaderCell.Value = If(value, "")
         End Set
     End Property
 
@@ -237,7 +213,7 @@ Public Class clsGridViewEdit
         Get
             Return RowHeadersWidth
         End Get
-        Set(ByVal value As Integer)
+        Set(value As Integer)
             If value >= 4 Then RowHeadersWidth = value
         End Set
     End Property
@@ -246,21 +222,19 @@ Public Class clsGridViewEdit
         Get
             Return RowTemplate.Height
         End Get
-        Set(ByVal value As Integer)
+        Set(value As Integer)
             SetRowHeight(value)
         End Set
     End Property
 
-    ''' <summary>
-    ''' Row headers 1..N (sections are numbered from 1).
-    ''' </summary>
+    ''' <summary>Row headers 1..N.</summary>
     Public Sub SetRowLabels()
         For r As Integer = 0 To RowCount - 1
             Rows(r).HeaderCell.Value = (r + 1).ToString(CultureInfo.InvariantCulture)
         Next
     End Sub
 
-    Public Sub SetRowHeight(ByVal h As Integer)
+    Public Sub SetRowHeight(h As Integer)
         If h < 2 Then Return
         RowTemplate.Height = h
         For Each r As DataGridViewRow In Rows
@@ -268,10 +242,8 @@ Public Class clsGridViewEdit
         Next
     End Sub
 
-    ''' <summary>
-    ''' Sizes the grid to its columns and at most maxRows visible rows.
-    ''' </summary>
-    Public Sub Adjust(ByVal maxRows As Integer)
+    ''' <summary>Sizes the grid to its columns and at most maxRows rows.</summary>
+    Public Sub Adjust(maxRows As Integer)
         Dim w As Integer = If(RowHeadersVisible, RowHeadersWidth, 0) + 3
         For Each c As DataGridViewColumn In Columns
             w += c.Width
@@ -281,11 +253,8 @@ Public Class clsGridViewEdit
         Size = New Size(w, h)
     End Sub
 
-    ''' <summary>
-    ''' Places the grid at (margin, margin), the buttons below it at the right and sizes the form around them.
-    ''' Positions are absolute, so a repeated call gives the same layout.
-    ''' </summary>
-    Public Sub SetFrmSize(ByVal frm As Form, ByVal btnLeft As Button, ByVal btnRight As Button, ByVal margin As Integer)
+    ''' <summary>Places the grid, the buttons below it and sizes the form around them.</summary>
+    Public Sub SetFrmSize(frm As Form, btnLeft As Button, btnRight As Button, margin As Integer)
         Location = New Point(margin, margin)
         Dim top As Integer = Bottom + margin
         Dim right As Integer = Math.Max(Me.Right, margin + btnLeft.Width + 6 + btnRight.Width)
@@ -294,18 +263,14 @@ Public Class clsGridViewEdit
         frm.ClientSize = New Size(right + margin, btnRight.Bottom + margin)
     End Sub
 
-    ''' <summary>
-    ''' True when row is past the last row; otherwise selects row as CurrentRow.
-    ''' </summary>
-    Public Function eof(ByVal row As Integer) As Boolean
+    ''' <summary>True past the last row; otherwise selects the row.</summary>
+    Public Function eof(row As Integer) As Boolean
         If row >= NumberOfRows Then Return True
         CurrentRow = row
         Return False
     End Function
 
-    ''' <summary>
-    ''' Blanks every cell; rows and columns stay.
-    ''' </summary>
+    ''' <summary>Blanks every cell.</summary>
     Public Sub Clear()
         For Each r As DataGridViewRow In Rows
             For Each c As DataGridViewCell In r.Cells
@@ -314,11 +279,11 @@ Public Class clsGridViewEdit
         Next
     End Sub
 
-    Protected Overrides Sub OnCellValidating(ByVal e As DataGridViewCellValidatingEventArgs)
+    Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
         MyBase.OnCellValidating(e)
         If e.ColumnIndex < 0 OrElse e.ColumnIndex >= m_Typ.Count OrElse m_Typ(e.ColumnIndex) <> enumControlTyp.eEdittal Then Return
-        Dim saveCol As Integer = m_Col
-        m_Col = e.ColumnIndex
+        Dim saveCol As Integer = CurrentCol
+        CurrentCol = e.ColumnIndex
         Dim v As Double
         Dim s As String = If(e.FormattedValue, "").ToString()
         If Not clsFlyttal.ParseTal(s, v) OrElse v < ColMinTal OrElse v > ColMaxTal Then
@@ -327,6 +292,6 @@ Public Class clsGridViewEdit
         Else
             Rows(e.RowIndex).ErrorText = ""
         End If
-        m_Col = saveCol
+        CurrentCol = saveCol
     End Sub
 End Class

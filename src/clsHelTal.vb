@@ -1,8 +1,6 @@
 Imports System.Globalization
 
-''' <summary>
-''' An integer value with limits.
-''' </summary>
+''' <summary>An integer value with limits.</summary>
 Public Class clsHelTal
     Private m_num As Integer
     Private m_Modifierad As Boolean
@@ -13,7 +11,7 @@ Public Class clsHelTal
     Public Sub New()
     End Sub
 
-    Public Sub New(ByVal MinTal As Integer, ByVal MaxTal As Integer, ByVal defaultValue As Integer)
+    Public Sub New(MinTal As Integer, MaxTal As Integer, defaultValue As Integer)
         Me.MinTal = MinTal
         Me.MaxTal = MaxTal
         m_num = defaultValue
@@ -23,7 +21,7 @@ Public Class clsHelTal
         Get
             Return m_num
         End Get
-        Set(ByVal value As Integer)
+        Set(value As Integer)
             If value <> m_num Then
                 m_num = value
                 m_Modifierad = True
@@ -35,27 +33,22 @@ Public Class clsHelTal
         Get
             Return m_num.ToString(CultureInfo.InvariantCulture)
         End Get
-        Set(ByVal value As String)
+        Set(value As String)
             Dim v As Integer
             If Not ParseHel(value, v) Then v = 0
             num = v
         End Set
     End Property
 
-    ''' <summary>
-    ''' Read and clear.
-    ''' </summary>
+    ''' <summary>Read and clear.</summary>
     Public Function Modifierad() As Boolean
         Dim b As Boolean = m_Modifierad
         m_Modifierad = False
         Return b
     End Function
 
-    ''' <summary>
-    ''' Accepts a whole number within the limits and returns it formatted. Otherwise shows a message,
-    ''' sets bCancel and returns the text unchanged.
-    ''' </summary>
-    Public Function Validate(ByVal szText As String, ByRef bCancel As Boolean) As String
+    ''' <summary>Accepts a whole number within the limits; else a message and bCancel.</summary>
+    Public Function Validate(szText As String, ByRef bCancel As Boolean) As String
         Dim v As Integer
         If ParseHel(szText, v) AndAlso v >= MinTal AndAlso v <= MaxTal Then
             num = v
@@ -66,7 +59,7 @@ Public Class clsHelTal
         Return szText
     End Function
 
-    Private Shared Function ParseHel(ByVal s As String, ByRef v As Integer) As Boolean
+    Private Shared Function ParseHel(s As String, ByRef v As Integer) As Boolean
         If s Is Nothing Then Return False
         Return Integer.TryParse(s.Trim(), NumberStyles.Integer, CultureInfo.InvariantCulture, v)
     End Function

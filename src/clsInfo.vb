@@ -1,12 +1,7 @@
-''' <summary>
-''' Product information services: the manual.
-''' </summary>
+''' <summary>Product information: the manual.</summary>
 Public Class clsInfo
-    ''' <summary>
-    ''' Opens the manual's web address (My.Settings.ManualUrl) with the system's default handler.
-    ''' When that fails, a message gives the address.
-    ''' </summary>
-    Public Sub ManualWebService(Optional ByVal szTopic As String = Nothing)
+    ''' <summary>Opens My.Settings.ManualUrl; on failure shows the address.</summary>
+    Public Sub ManualWebService(Optional szTopic As String = Nothing)
         Dim url As String = My.Settings.ManualUrl
         Try
             Process.Start(url)

@@ -1,45 +1,38 @@
 Imports System.Globalization
 Imports System.Text
 
-''' <summary>
-''' The values of the input file, keyed by (enumInPar, id, row) and kept as invariant text, so integer
-''' and single getters read every setter.
-''' File: UTF-8, first line "#synolor-input 1", then "Name TAB id TAB row TAB value" per key.
-''' </summary>
+''' <summary>The values of the input file, keyed by (enumInPar, id, row) and kept as invariant text, so integer and single getters read every setter. File: UTF-8, first line "#synolor-input 1", then "Name TAB id TAB row TAB value" per key.</summary>
 Public Class clsInputParam
     Private Const szHeader As String = "#synolor-input 1"
     Private m_Values As New Dictionary(Of (enumInPar, Integer, Integer), String)
 
-    Public Sub SetIndataParamSingle(ByVal e As enumInPar, ByVal value As Single, ByVal id As Integer, ByVal row As Integer)
+    Public Sub SetIndataParamSingle(e As enumInPar, value As Single, id As Integer, row As Integer)
         m_Values((e, id, row)) = value.ToString("R", CultureInfo.InvariantCulture)
     End Sub
 
-    Public Function GetIndataParamSingle(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As Single
+    Public Function GetIndataParamSingle(e As enumInPar, id As Integer, row As Integer) As Single
         Return CSng(GetDouble(e, id, row))
     End Function
 
-    Public Sub SetIndataParamInteger(ByVal e As enumInPar, ByVal value As Integer, ByVal id As Integer, ByVal row As Integer)
+    Public Sub SetIndataParamInteger(e As enumInPar, value As Integer, id As Integer, row As Integer)
         m_Values((e, id, row)) = value.ToString(CultureInfo.InvariantCulture)
     End Sub
 
-    Public Function GetIndataParamInteger(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As Integer
+    Public Function GetIndataParamInteger(e As enumInPar, id As Integer, row As Integer) As Integer
         Return CInt(GetDouble(e, id, row))
     End Function
 
-    Public Sub SetIndataParamText(ByVal e As enumInPar, ByVal value As String, ByVal id As Integer, ByVal row As Integer)
+    Public Sub SetIndataParamText(e As enumInPar, value As String, id As Integer, row As Integer)
         m_Values((e, id, row)) = If(value, "")
     End Sub
 
-    Public Function GetIndataParamText(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As String
+    Public Function GetIndataParamText(e As enumInPar, id As Integer, row As Integer) As String
         Dim s As String = Nothing
         If m_Values.TryGetValue((e, id, row), s) Then Return s
         Return ""
     End Function
 
-    ''' <summary>
-    ''' True when the key is in the store.
-    ''' </summary>
-    Public Function GetOmIndataDefinierat(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As Boolean
+    Public Function GetOmIndataDefinierat(e As enumInPar, id As Integer, row As Integer) As Boolean
         Return m_Values.ContainsKey((e, id, row))
     End Function
 
@@ -47,10 +40,8 @@ Public Class clsInputParam
         m_Values.Clear()
     End Sub
 
-    ''' <summary>
-    ''' Replaces the store with the file's keys. Comment lines, unknown names and malformed lines are skipped.
-    ''' </summary>
-    Public Function Load(ByVal path As String) As Boolean
+    ''' <summary>Replaces the store with the file's keys; bad lines are skipped.</summary>
+    Public Function Load(path As String) As Boolean
         Dim lines() As String = File.ReadAllLines(path, Encoding.UTF8)
         If lines.Length = 0 OrElse lines(0).Trim() <> szHeader Then Return False
         m_Values.Clear()
@@ -68,7 +59,7 @@ Public Class clsInputParam
         Return True
     End Function
 
-    Public Function Save(ByVal path As String) As Boolean
+    Public Function Save(path As String) As Boolean
         Dim sb As New StringBuilder()
         sb.Append(szHeader).Append(vbLf)
         For Each kv In m_Values.OrderBy(Function(k) k.Key.Item1.ToString(), StringComparer.Ordinal).ThenBy(Function(k) k.Key.Item2).ThenBy(Function(k) k.Key.Item3)
@@ -81,18 +72,18 @@ Public Class clsInputParam
         Return True
     End Function
 
-    Private Function GetDouble(ByVal e As enumInPar, ByVal id As Integer, ByVal row As Integer) As Double
+    Private Function GetDouble(e As enumInPar, id As Integer, row As Integer) As Double
         Dim s As String = Nothing
         Dim v As Double
         If m_Values.TryGetValue((e, id, row), s) AndAlso Double.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, v) Then Return v
         Return 0
     End Function
 
-    Private Shared Function Escape(ByVal s As String) As String
+    Private Shared Function Escape(s As String) As String
         Return s.Replace("\", "\\").Replace(vbTab, "\t").Replace(vbCr, "\r").Replace(vbLf, "\n")
     End Function
 
-    Private Shared Function Unescape(ByVal s As String) As String
+    Private Shared Function Unescape(s As String) As String
         Dim sb As New StringBuilder()
         Dim i As Integer = 0
         While i < s.Length

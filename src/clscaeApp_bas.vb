@@ -1,6 +1,4 @@
-''' <summary>
-''' Base of the application object: forms helper, input file, report writer and product information.
-''' </summary>
+''' <summary>Base of the application object: forms, input file, report and info.</summary>
 Public Class clscaeApp_bas
     Public frm As New clsfrm
     Public InputParam As New clsInputParam
@@ -9,9 +7,7 @@ Public Class clscaeApp_bas
 
     Private m_CurrentInputFile As String = ""
 
-    ''' <summary>
-    ''' Path of the open input file; "" when none.
-    ''' </summary>
+    ''' <summary>Path of the open input file; "" when none.</summary>
     Public ReadOnly Property CurrentInputFile As String
         Get
             Return m_CurrentInputFile
@@ -20,9 +16,7 @@ Public Class clscaeApp_bas
 
     Private Const szFilter As String = "synolor input (*.syn)|*.syn|All files (*.*)|*.*"
 
-    ''' <summary>
-    ''' Asks for an input file and reads it into the construction.
-    ''' </summary>
+    ''' <summary>Asks for an input file and reads it.</summary>
     Public Sub OpenInputfile()
         Using dlg As New OpenFileDialog()
             dlg.Filter = szFilter
@@ -31,10 +25,8 @@ Public Class clscaeApp_bas
         End Using
     End Sub
 
-    ''' <summary>
-    ''' Reads an input file into the construction; a message when it cannot be read.
-    ''' </summary>
-    Public Function ReadInputfile(ByVal szFileName As String) As Boolean
+    ''' <summary>Reads an input file; a message when it cannot be read.</summary>
+    Public Function ReadInputfile(szFileName As String) As Boolean
         Dim bOk As Boolean = False
         Try
             bOk = InputParam.Load(szFileName)
@@ -45,15 +37,13 @@ Public Class clscaeApp_bas
                    MsgBoxStyle.Exclamation, Application.ProductName)
             Return False
         End If
-        ' Set first: the construction reads the section-force file beside the input file.
+        ' First: the construction reads the force file beside it.
         m_CurrentInputFile = szFileName
         DirectCast(Me, clscaeApp).Construction.GetIndataParam()
         Return True
     End Function
 
-    ''' <summary>
-    ''' Saves to the open input file, or asks for a name when there is none.
-    ''' </summary>
+    ''' <summary>Saves to the open file, or asks for a name.</summary>
     Public Sub SaveInputfile()
         If m_CurrentInputFile = "" Then
             SaveAsInputfile(Nothing)
@@ -62,10 +52,8 @@ Public Class clscaeApp_bas
         End If
     End Sub
 
-    ''' <summary>
-    ''' Saves under szFileName; Nothing or "" asks for the name. False on Cancel or failure.
-    ''' </summary>
-    Public Function SaveAsInputfile(ByVal szFileName As String) As Boolean
+    ''' <summary>Saves under szFileName; Nothing or "" asks for the name. False on Cancel or failure.</summary>
+    Public Function SaveAsInputfile(szFileName As String) As Boolean
         If String.IsNullOrEmpty(szFileName) Then
             Using dlg As New SaveFileDialog()
                 dlg.Filter = szFilter
@@ -80,10 +68,8 @@ Public Class clscaeApp_bas
         Return True
     End Function
 
-    ''' <summary>
-    ''' Writes every part of the construction to the file (the store is cleared first, so no stale keys remain).
-    ''' </summary>
-    Private Function WriteInputfile(ByVal szFileName As String) As Boolean
+    ''' <summary>Clears the store, then writes the construction to the file.</summary>
+    Private Function WriteInputfile(szFileName As String) As Boolean
         Try
             InputParam.Clear()
             DirectCast(Me, clscaeApp).Construction.SetIndataParam()
@@ -95,10 +81,8 @@ Public Class clscaeApp_bas
         End Try
     End Function
 
-    ''' <summary>
-    ''' Asks for a file to write; "" on Cancel.
-    ''' </summary>
-    Public Function stdfrmFileNameGet(ByVal szTitle As String, ByVal szFilter As String) As String
+    ''' <summary>Asks for a file to write; "" on Cancel.</summary>
+    Public Function stdfrmFileNameGet(szTitle As String, szFilter As String) As String
         Using dlg As New SaveFileDialog()
             dlg.Title = szTitle
             dlg.Filter = szFilter

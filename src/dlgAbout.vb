@@ -1,7 +1,4 @@
-''' <summary>
-''' Help > About: product, version and the program's description (GetAboutText), headings in bold.
-''' Built in code (no Designer file).
-''' </summary>
+''' <summary>Help > About: product, version and description. Built in code.</summary>
 Public Class dlgAbout
     Inherits Form
 
@@ -34,10 +31,7 @@ Public Class dlgAbout
         Controls.AddRange(New Control() {lblProdukt, pnlText, OKButton})
     End Sub
 
-    ''' <summary>
-    ''' The content is rebuilt on every show (the language may have changed).
-    ''' </summary>
-    Private Sub dlgAbout_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+    Private Sub dlgAbout_Load() Handles Me.Load
         Dim sv As Boolean = (clsfrm.CurrentLanguage = enumLanguage.Sv)
         Text = If(sv, "Om ", "About ") & Application.ProductName
         lblProdukt.Text = Application.ProductName & " " & Application.ProductVersion
@@ -55,7 +49,7 @@ Public Class dlgAbout
         AddRow(If(sv, "Licens: ingen", "Licence: none"), False)
     End Sub
 
-    Private Sub AddRow(ByVal szRad As String, ByVal bRubrik As Boolean)
+    Private Sub AddRow(szRad As String, bRubrik As Boolean)
         Dim lbl As New Label
         lbl.AutoSize = True
         lbl.MaximumSize = New Size(455, 0)

@@ -1,9 +1,7 @@
-''' <summary>
-''' Help > Support: product, version and the open files as text for the user to copy into a support request.
-''' </summary>
+''' <summary>Help > Support: product, version and open files as text to copy.</summary>
 Public Class dlgArende
 
-    Private Sub dlgArende_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+    Private Sub dlgArende_Shown() Handles Me.Shown
         OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
         txtInfo.Text = String.Join(vbCrLf, New String() {
             "Product: " & Application.ProductName,

@@ -1,29 +1,15 @@
-''' <summary>
-''' One bar group of AsBending.BendingList, the one loaded before the dialog opens (right-click on a
-''' bar, or Add/Change in dlgAsBojning). OK writes the fields back; the caller saves them.
-''' </summary>
+''' <summary>Edits the loaded bar group of AsBending.BendingList; the caller saves it.</summary>
 Public Class dlgArmeringsJarn
+    Public Property AsBending As clsAsBending
 
-    Private m_AsBending As clsAsBending
-
-    Public Property AsBending() As clsAsBending
-        Get
-            Return m_AsBending
-        End Get
-        Set(ByVal value As clsAsBending)
-            m_AsBending = value
-        End Set
-    End Property
-
-    Private Sub dlgArmeringsJarn_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub dlgArmeringsJarn_Load() Handles MyBase.Load
         OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
         If cmbKant.Items.Count = 0 Then cmbKant.Items.AddRange(New Object() {"Top", "Bottom"})
     End Sub
 
-    Private Sub dlgArmeringsJarn_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        ' A slab strip gives its bars as a spacing in mm instead of a count.
+    Private Sub dlgArmeringsJarn_Shown() Handles MyBase.Shown
         lblAntal.Text = If(synolorApp.Construction.Geometry.path.omBalk, "Number of bars", "Spacing s (mm)")
-        With m_AsBending.BendingList
+        With AsBending.BendingList
             edtAntal.Text = .Antal.txt
             edtDiameter.Text = (.Diam.num * 1000).ToString("0")
             edtxBeg.Text = .xBeg.txt
@@ -32,25 +18,23 @@ Public Class dlgArmeringsJarn
         End With
     End Sub
 
-    Private Sub edtAntal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles edtAntal.Validating
-        edtAntal.Text = m_AsBending.BendingList.Antal.Validate(edtAntal.Text, e.Cancel)
+    Private Sub edtAntal_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles edtAntal.Validating
+        edtAntal.Text = AsBending.BendingList.Antal.Validate(edtAntal.Text, e.Cancel)
     End Sub
 
-    Private Sub edtxBeg_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles edtxBeg.Validating
-        edtxBeg.Text = m_AsBending.BendingList.xBeg.Validate(edtxBeg.Text, e.Cancel)
+    Private Sub edtxBeg_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles edtxBeg.Validating
+        edtxBeg.Text = AsBending.BendingList.xBeg.Validate(edtxBeg.Text, e.Cancel)
     End Sub
 
-    Private Sub edtxEnd_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles edtxEnd.Validating
-        edtxEnd.Text = m_AsBending.BendingList.xEnd.Validate(edtxEnd.Text, e.Cancel)
+    Private Sub edtxEnd_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles edtxEnd.Validating
+        edtxEnd.Text = AsBending.BendingList.xEnd.Validate(edtxEnd.Text, e.Cancel)
     End Sub
 
-    ''' <summary>
-    ''' Writes every box to the bar; False (dialog stays open) when a value is refused.
-    ''' </summary>
+    ''' <summary>Writes the boxes to the bar; False when a value is refused.</summary>
     Friend Function Spara() As Boolean
         Dim bCancel As Boolean = False
         Dim v As Double
-        With m_AsBending.BendingList
+        With AsBending.BendingList
             .Antal.Validate(edtAntal.Text, bCancel)
             .xBeg.Validate(edtxBeg.Text, bCancel)
             .xEnd.Validate(edtxEnd.Text, bCancel)
@@ -66,7 +50,7 @@ Public Class dlgArmeringsJarn
         Return True
     End Function
 
-    Private Sub OKButton_Click(sender As Object, e As EventArgs) Handles OKButton.Click
+    Private Sub OKButton_Click() Handles OKButton.Click
         If Spara() Then
             Me.Hide()
         Else

@@ -1,36 +1,20 @@
-''' <summary>
-''' Provided stirrup zones (AsSkjuvning.Data): add, change and remove zones through dlgBygel, and
-''' read zones from a CSV file.
-''' </summary>
+''' <summary>Provided stirrup zones (AsSkjuvning.Data): add, change, remove, read from CSV.</summary>
 Public Class dlgAsSkjuvning
+    Public Property AsSkjuvning As clsAsShear
 
-    Private m_AsSkjuvning As clsAsShear
-
-    Public Property AsSkjuvning() As clsAsShear
-        Get
-            Return m_AsSkjuvning
-        End Get
-        Set(ByVal value As clsAsShear)
-            m_AsSkjuvning = value
-        End Set
-    End Property
-
-    Private Sub dlgAsSkjuvning_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub dlgAsSkjuvning_Load() Handles MyBase.Load
         OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
     End Sub
 
-    Private Sub dlgAsSkjuvning_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        chkGeDelning.Checked = m_AsSkjuvning.Data.omGeDelning.Value
-        chkGeCotTeta.Checked = m_AsSkjuvning.Data.omGeCotTeta.Value
+    Private Sub dlgAsSkjuvning_Shown() Handles MyBase.Shown
+        chkGeDelning.Checked = AsSkjuvning.Data.omGeDelning.Value
+        chkGeCotTeta.Checked = AsSkjuvning.Data.omGeCotTeta.Value
         FyllLista(0)
     End Sub
 
-    ''' <summary>
-    ''' One row per zone: number, littera, start-end, the zone's label, α and θ.
-    ''' </summary>
-    Friend Sub FyllLista(ByVal iVald As Integer)
+    Friend Sub FyllLista(iVald As Integer)
         lstZoner.Items.Clear()
-        With m_AsSkjuvning.Data
+        With AsSkjuvning.Data
             For i As Integer = 0 To .count() - 1
                 .Load(i)
                 lstZoner.Items.Add((i + 1).ToString() & "  " & .Littera & "  x = " & .xBeg.txt & " - " & .xEnd.txt & " m  " &
@@ -40,21 +24,18 @@ Public Class dlgAsSkjuvning
         If lstZoner.Items.Count > 0 Then lstZoner.SelectedIndex = Math.Min(Math.Max(iVald, 0), lstZoner.Items.Count - 1)
     End Sub
 
-    Private Sub chkGeDelning_CheckedChanged(sender As Object, e As EventArgs) Handles chkGeDelning.CheckedChanged
-        m_AsSkjuvning.Data.omGeDelning.Value = chkGeDelning.Checked
+    Private Sub chkGeDelning_CheckedChanged() Handles chkGeDelning.CheckedChanged
+        AsSkjuvning.Data.omGeDelning.Value = chkGeDelning.Checked
     End Sub
 
-    Private Sub chkGeCotTeta_CheckedChanged(sender As Object, e As EventArgs) Handles chkGeCotTeta.CheckedChanged
-        m_AsSkjuvning.Data.omGeCotTeta.Value = chkGeCotTeta.Checked
+    Private Sub chkGeCotTeta_CheckedChanged() Handles chkGeCotTeta.CheckedChanged
+        AsSkjuvning.Data.omGeCotTeta.Value = chkGeCotTeta.Checked
         FyllLista(lstZoner.SelectedIndex)
     End Sub
 
-    ''' <summary>
-    ''' A new zone starts where the last one ends and runs to the end of the beam, with the last
-    ''' zone's stirrups.
-    ''' </summary>
-    Private Sub btnNy_Click(sender As Object, e As EventArgs) Handles btnNy.Click
-        With m_AsSkjuvning.Data
+    ''' <summary>A new zone runs from the last zone's end to the beam's end, with its stirrups.</summary>
+    Private Sub btnNy_Click() Handles btnNy.Click
+        With AsSkjuvning.Data
             Dim n As Integer = .count()
             Dim lengd As Single = synolorApp.Construction.CurrentReinforcment.Lengd
             If n > 0 Then
@@ -71,36 +52,32 @@ Public Class dlgAsSkjuvning
         End With
     End Sub
 
-    Private Sub btnAndra_Click(sender As Object, e As EventArgs) Handles btnAndra.Click, lstZoner.DoubleClick
+    Private Sub btnAndra_Click() Handles btnAndra.Click, lstZoner.DoubleClick
         If lstZoner.SelectedIndex >= 0 Then
-            m_AsSkjuvning.Data.Load(lstZoner.SelectedIndex)
+            AsSkjuvning.Data.Load(lstZoner.SelectedIndex)
             Redigera(lstZoner.SelectedIndex)
         End If
     End Sub
 
-    ''' <summary>
-    ''' Zone i (loaded) is edited in dlgBygel and saved under i; i = count adds it.
-    ''' </summary>
-    Private Sub Redigera(ByVal i As Integer)
+    ''' <summary>Edits loaded zone i and saves it under i (i = count adds it).</summary>
+    Private Sub Redigera(i As Integer)
         dlgBygel.nr = i
-        dlgBygel.AsSkjuvning = m_AsSkjuvning
+        dlgBygel.AsSkjuvning = AsSkjuvning
         synolorApp.frm.ShowDlgModal(Me, dlgBygel)
-        m_AsSkjuvning.Data.Save(i)
+        AsSkjuvning.Data.Save(i)
         FyllLista(i)
     End Sub
 
-    Private Sub btnTaBort_Click(sender As Object, e As EventArgs) Handles btnTaBort.Click
+    Private Sub btnTaBort_Click() Handles btnTaBort.Click
         If lstZoner.SelectedIndex >= 0 Then
             Dim i As Integer = lstZoner.SelectedIndex
-            m_AsSkjuvning.Data.Delete(i)
+            AsSkjuvning.Data.Delete(i)
             FyllLista(i)
         End If
     End Sub
 
-    ''' <summary>
-    ''' The file's zones replace the present ones; rows with a bad number are listed and skipped.
-    ''' </summary>
-    Private Sub btnLasCsv_Click(sender As Object, e As EventArgs) Handles btnLasCsv.Click
+    ''' <summary>The file's zones replace the present ones; bad rows are listed.</summary>
+    Private Sub btnLasCsv_Click() Handles btnLasCsv.Click
         Using dlg As New OpenFileDialog()
             dlg.Title = "Read stirrup zones"
             dlg.Filter = "CSV files (*.csv)|*.csv|All files (*.*)|*.*"
@@ -110,8 +87,8 @@ Public Class dlgAsSkjuvning
         End Using
     End Sub
 
-    Friend Sub LasCsv(ByVal szFil As String)
-        With m_AsSkjuvning.Data
+    Friend Sub LasCsv(szFil As String)
+        With AsSkjuvning.Data
             .clear()
             .Littera = ""
             .GetValuesFromCsvFile(szFil)
@@ -122,7 +99,7 @@ Public Class dlgAsSkjuvning
         End With
     End Sub
 
-    Private Sub OKButton_Click(sender As Object, e As EventArgs) Handles OKButton.Click
+    Private Sub OKButton_Click() Handles OKButton.Click
         Me.Hide()
     End Sub
 End Class

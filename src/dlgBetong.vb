@@ -1,17 +1,10 @@
-''' <summary>
-''' Guide step 2 and Input > Material properties: concrete class, exposure and life class, and per
-''' edge (top, bottom, stirrups) whether it is in use, its grade, diameter and cover.
-''' </summary>
+''' <summary>Guide step 2: concrete, exposure and life class; per edge use, grade, diameter and cover.</summary>
 Public Class dlgBetong
 
-    Private m_Status As enumDialogStatus
     Private ReadOnly m_Kvaliteter() As String = {"K500C-T", "K500AB-W", "K600B-T", "SS260S", "B500B", "K500", "KS600S", "NS500", "NPS500", "KS40", "KS40S", "S420a"}
 
-    ''' <summary>
-    ''' Ticks or clears the in-use box of an edge. The box is not reloaded from the model in Shown,
-    ''' so the user's choice is kept between openings.
-    ''' </summary>
-    Public Sub SetArmeringKantMed(ByVal kant As enumKant, ByVal med As Boolean)
+    ''' <summary>Sets an edge's in-use box (kept between openings).</summary>
+    Public Sub SetArmeringKantMed(kant As enumKant, med As Boolean)
         Select Case kant
             Case enumKant.eok : chkMedOk.Checked = med
             Case enumKant.euk : chkMedUk.Checked = med
@@ -19,8 +12,7 @@ Public Class dlgBetong
         End Select
     End Sub
 
-    Private Sub dlgBetong_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The lists are fixed, so they are filled once.
+    Private Sub dlgBetong_Load() Handles MyBase.Load
         If cmbKvalitetOk.Items.Count > 0 Then Exit Sub
         With synolorApp.Construction.ConcreteMaterial.Betongklass
             For i As Integer = 0 To .Antal - 1
@@ -39,11 +31,10 @@ Public Class dlgBetong
         cmbKvalitetByg.Items.AddRange(m_Kvaliteter)
     End Sub
 
-    Private Sub dlgBetong_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub dlgBetong_Shown() Handles MyBase.Shown
         synolorApp.frm.SetOkAndBackaButton(OKButton, btnBacka, Nothing)
         skriv()
-        ' Stays eBreak until Next or Back is clicked.
-        m_Status = enumDialogStatus.eBreak
+        Status = enumDialogStatus.eBreak
     End Sub
 
     Private Sub skriv()
@@ -56,19 +47,16 @@ Public Class dlgBetong
             SkrivKant(.DimConcreteULS.AsBottom, .DimConcreteULS.Section.cBottom, cmbKvalitetUk, edtDiameterUk, edtTackskiktUk)
             SkrivKant(.DimConcreteULS.Stirrup, .DimConcreteULS.Section.cStirrup, cmbKvalitetByg, edtDiameterByg, edtTackskiktByg)
         End With
-        chkMed_CheckedChanged(Nothing, Nothing)
+        chkMed_CheckedChanged()
     End Sub
 
-    Private Sub SkrivKant(ByVal rebar As clsRebar_bas, ByVal cover As clsFlyttal, ByVal cmb As ComboBox, ByVal edtDiameter As TextBox, ByVal edtTackskikt As TextBox)
+    Private Sub SkrivKant(rebar As clsRebar_bas, cover As clsFlyttal, cmb As ComboBox, edtDiameter As TextBox, edtTackskikt As TextBox)
         cmb.SelectedIndex = Array.IndexOf(m_Kvaliteter, rebar.Desc)
         edtDiameter.Text = TextMm(rebar.fi, "0.#")
         edtTackskikt.Text = TextMm(cover.num, "0.#")
     End Sub
 
-    ''' <summary>
-    ''' An edge that is not in use keeps its values but cannot be edited.
-    ''' </summary>
-    Private Sub chkMed_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkMedOk.CheckedChanged, chkMedUk.CheckedChanged, chkMedByg.CheckedChanged
+    Private Sub chkMed_CheckedChanged() Handles chkMedOk.CheckedChanged, chkMedUk.CheckedChanged, chkMedByg.CheckedChanged
         For Each c As Control In grpArmeringOk.Controls
             If c IsNot chkMedOk Then c.Enabled = chkMedOk.Checked
         Next
@@ -80,7 +68,7 @@ Public Class dlgBetong
         Next
     End Sub
 
-    Private Sub edtDiameter_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles edtDiameterOk.Validating, edtDiameterUk.Validating, edtDiameterByg.Validating
+    Private Sub edtDiameter_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles edtDiameterOk.Validating, edtDiameterUk.Validating, edtDiameterByg.Validating
         Dim edt As TextBox = CType(sender, TextBox)
         With synolorApp.Construction.DimConcreteULS
             Dim rebar As clsRebar_bas = If(edt Is edtDiameterOk, .AsTop, If(edt Is edtDiameterUk, .AsBottom, .Stirrup))
@@ -88,7 +76,7 @@ Public Class dlgBetong
         End With
     End Sub
 
-    Private Sub edtTackskikt_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles edtTackskiktOk.Validating, edtTackskiktUk.Validating, edtTackskiktByg.Validating
+    Private Sub edtTackskikt_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles edtTackskiktOk.Validating, edtTackskiktUk.Validating, edtTackskiktByg.Validating
         Dim edt As TextBox = CType(sender, TextBox)
         With synolorApp.Construction.DimConcreteULS.Section
             Dim cover As clsFlyttal = If(edt Is edtTackskiktOk, .cTop, If(edt Is edtTackskiktUk, .cBottom, .cStirrup))
@@ -96,42 +84,26 @@ Public Class dlgBetong
         End With
     End Sub
 
-    ''' <summary>
-    ''' Esc presses OK (the CancelButton) without leaving the box being typed in, so the boxes are
-    ''' checked first; a refused value keeps the dialog open.
-    ''' </summary>
-    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+    ''' <summary>Esc validates the boxes first; a refused value keeps the dialog open.</summary>
+    Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
         If keyData = Keys.Escape AndAlso Not Me.ValidateChildren() Then Return True
         Return MyBase.ProcessDialogKey(keyData)
     End Function
 
-    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
+    Private Sub OKButton_Click() Handles OKButton.Click
         GetGUIValues()
         Me.Hide()
-        m_Status = enumDialogStatus.eNext
+        Status = enumDialogStatus.eNext
     End Sub
 
-    Private Sub btnBacka_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBacka.Click
+    Private Sub btnBacka_Click() Handles btnBacka.Click
         GetGUIValues()
         Me.Hide()
-        m_Status = enumDialogStatus.ePrevious
+        Status = enumDialogStatus.ePrevious
     End Sub
 
-    ''' <summary>
-    ''' Read by the caller after the dialog hides to decide the next guide step.
-    ''' </summary>
-    Property Status() As enumDialogStatus
-        Get
-            Status = m_Status
-        End Get
-        Set(ByVal value As enumDialogStatus)
-            m_Status = value
-        End Set
-    End Property
+    Property Status As enumDialogStatus
 
-    ''' <summary>
-    ''' The lists and boxes; the text boxes are written when they are validated.
-    ''' </summary>
     Private Sub GetGUIValues()
         With synolorApp.Construction
             .ConcreteMaterial.Betongklass.text = cmbBetongklass.Text

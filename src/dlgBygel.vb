@@ -1,37 +1,15 @@
-''' <summary>
-''' Stirrup zone nr of AsSkjuvning.Data (right-click on a zone, or Add/Change in dlgAsSkjuvning).
-''' OK writes the fields back; the caller saves them under nr.
-''' </summary>
+''' <summary>Edits stirrup zone nr of AsSkjuvning.Data; the caller saves it under nr.</summary>
 Public Class dlgBygel
 
-    Private m_nr As Integer
-    Private m_AsSkjuvning As clsAsShear
     Private m_szDelning As String
     Private m_szTeta As String
 
-    Public Property nr() As Integer
-        Get
-            Return m_nr
-        End Get
-        Set(ByVal value As Integer)
-            m_nr = value
-        End Set
-    End Property
+    Public Property nr As Integer
 
-    Public Property AsSkjuvning() As clsAsShear
-        Get
-            Return m_AsSkjuvning
-        End Get
-        Set(ByVal value As clsAsShear)
-            m_AsSkjuvning = value
-        End Set
-    End Property
+    Public Property AsSkjuvning As clsAsShear
 
-    ''' <summary>
-    ''' Reads a number typed in a box ("," or "."); False with a message when it is not a number
-    ''' or lies outside min..max. Used for the fields that are not clsFlyttal.
-    ''' </summary>
-    Friend Shared Function LasTal(ByVal szText As String, ByVal min As Double, ByVal max As Double, ByRef v As Double) As Boolean
+    ''' <summary>Reads a number typed in a box ("," or "."); False with a message when it is not a number or lies outside min..max. Used for the fields that are not clsFlyttal.</summary>
+    Friend Shared Function LasTal(szText As String, min As Double, max As Double, ByRef v As Double) As Boolean
         If Double.TryParse(szText.Replace(",", "."), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, v) AndAlso v >= min - 0.0000001 AndAlso v <= max + 0.0000001 Then
             Return True
         End If
@@ -39,16 +17,15 @@ Public Class dlgBygel
         Return False
     End Function
 
-    Private Sub dlgBygel_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub dlgBygel_Load() Handles MyBase.Load
         OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
     End Sub
 
-    Private Sub dlgBygel_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        ' The main view loads every zone when it paints (also while this dialog opens), so zone nr
-        ' is loaded again here and in Spara.
-        m_AsSkjuvning.Data.Load(m_nr)
-        With m_AsSkjuvning.Data
-            lblNr.Text = "Zone " & (m_nr + 1).ToString()
+    Private Sub dlgBygel_Shown() Handles MyBase.Shown
+        ' The main view's paint loads other zones, so zone nr is loaded again.
+        AsSkjuvning.Data.Load(nr)
+        With AsSkjuvning.Data
+            lblNr.Text = "Zone " & (nr + 1).ToString()
             edtLittera.Text = .Littera
             edtxBeg.Text = .xBeg.txt
             edtxEnd.Text = .xEnd.txt
@@ -74,32 +51,28 @@ Public Class dlgBygel
         End With
     End Sub
 
-    Private Sub edtxBeg_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles edtxBeg.Validating
-        edtxBeg.Text = m_AsSkjuvning.Data.xBeg.Validate(edtxBeg.Text, e.Cancel)
+    Private Sub edtxBeg_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles edtxBeg.Validating
+        edtxBeg.Text = AsSkjuvning.Data.xBeg.Validate(edtxBeg.Text, e.Cancel)
     End Sub
 
-    Private Sub edtxEnd_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles edtxEnd.Validating
-        edtxEnd.Text = m_AsSkjuvning.Data.xEnd.Validate(edtxEnd.Text, e.Cancel)
+    Private Sub edtxEnd_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles edtxEnd.Validating
+        edtxEnd.Text = AsSkjuvning.Data.xEnd.Validate(edtxEnd.Text, e.Cancel)
     End Sub
 
-    Private Sub edtAntalSkar_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles edtAntalSkar.Validating
-        edtAntalSkar.Text = m_AsSkjuvning.Data.AntalSkar.Validate(edtAntalSkar.Text, e.Cancel)
+    Private Sub edtAntalSkar_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles edtAntalSkar.Validating
+        edtAntalSkar.Text = AsSkjuvning.Data.AntalSkar.Validate(edtAntalSkar.Text, e.Cancel)
     End Sub
 
-    Private Sub edtAlpha_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles edtAlpha.Validating
-        edtAlpha.Text = m_AsSkjuvning.Data.Alpha.Validate(edtAlpha.Text, e.Cancel)
+    Private Sub edtAlpha_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles edtAlpha.Validating
+        edtAlpha.Text = AsSkjuvning.Data.Alpha.Validate(edtAlpha.Text, e.Cancel)
     End Sub
 
-    ''' <summary>
-    ''' Writes every box to the zone; False (dialog stays open) when a value is refused. Diameter
-    ''' and legs go first, as the spacing converts to Area with them. Spacing and θ are written only
-    ''' when changed, so their rounded display does not alter the stored values.
-    ''' </summary>
+    ''' <summary>Writes the boxes to the zone; False when refused. Spacing and θ only when changed.</summary>
     Friend Function Spara() As Boolean
         Dim bCancel As Boolean = False
         Dim v As Double
-        m_AsSkjuvning.Data.Load(m_nr)
-        With m_AsSkjuvning.Data
+        AsSkjuvning.Data.Load(nr)
+        With AsSkjuvning.Data
             Dim diam As Single = .Diameter.num
             Dim skar As Single = .AntalSkar.num
             .xBeg.Validate(edtxBeg.Text, bCancel)
@@ -131,7 +104,7 @@ Public Class dlgBygel
         Return True
     End Function
 
-    Private Sub OKButton_Click(sender As Object, e As EventArgs) Handles OKButton.Click
+    Private Sub OKButton_Click() Handles OKButton.Click
         If Spara() Then
             Me.Hide()
         Else

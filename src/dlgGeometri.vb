@@ -1,20 +1,11 @@
-''' <summary>
-''' Guide step 4 and Input > Cross-section variations: one grid row per section of the geometry
-''' path, with x (m), hok, huk, Nexc, the section type and the section dimensions (mm).
-''' </summary>
+''' <summary>Guide step 4: the geometry path, one grid row per section (x in m, dimensions in mm).</summary>
 Public Class dlgGeometri
 
-    Private m_Status As enumDialogStatus
     Private ReadOnly m_Rubriker() As String = {"x (m)", "hok", "huk", "Nexc", "Typ", "bw", "bf top", "t top", "ts top", "bf bot", "t bot", "ts bot"}
-    ''' <summary>
-    ''' Column of the section type (1..10); the other columns are clsFlyttal fields.
-    ''' </summary>
+    ''' <summary>Column of the section type (1..10).</summary>
     Private Const colTyp As Integer = 4
 
-    ''' <summary>
-    ''' The path field of column c (not colTyp).
-    ''' </summary>
-    Private Function Falt(ByVal c As Integer) As clsFlyttal
+    Private Function Falt(c As Integer) As clsFlyttal
         With synolorApp.Construction.Geometry.path
             Select Case c
                 Case 0 : Return .scrd
@@ -32,14 +23,11 @@ Public Class dlgGeometri
         End With
     End Function
 
-    ''' <summary>
-    ''' x is shown in m, the other lengths in mm.
-    ''' </summary>
-    Private Function Skala(ByVal c As Integer) As Single
+    Private Function Skala(c As Integer) As Single
         Return If(c = 0, 1.0F, 1000.0F)
     End Function
 
-    Private Function FormatTal(ByVal c As Integer) As String
+    Private Function FormatTal(c As Integer) As String
         Return If(c = 0, "0.000", "0")
     End Function
 
@@ -67,7 +55,6 @@ Public Class dlgGeometri
             .SetRowHeight(18)
             .Adjust(20)
             .SetFrmSize(Me, btnBacka, OKButton, 12)
-            ' Room for the line choice above the grid.
             .Top += 30
             Me.Height += 30
             btnBacka.Top += 30
@@ -75,7 +62,7 @@ Public Class dlgGeometri
         End With
     End Sub
 
-    Private Sub dlgGeometri_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub dlgGeometri_Shown() Handles MyBase.Shown
         Grid_Init()
         GridEdit.Clear()
         SetDataToGridEdit()
@@ -90,7 +77,7 @@ Public Class dlgGeometri
         End If
 
         synolorApp.frm.SetOkAndBackaButton(OKButton, btnBacka, Nothing)
-        m_Status = enumDialogStatus.eBreak
+        Status = enumDialogStatus.eBreak
     End Sub
 
     Private Sub SetDataToGridEdit()
@@ -106,10 +93,7 @@ Public Class dlgGeometri
         End With
     End Sub
 
-    ''' <summary>
-    ''' Writes back only the rows with a changed cell, so unchanged values keep their full
-    ''' precision and an untouched table is not marked modified.
-    ''' </summary>
+    ''' <summary>Writes back only changed rows, keeping full precision elsewhere.</summary>
     Private Sub GetDataFromGrid()
         Dim r As Integer = 0
         With synolorApp.Construction.Geometry.path
@@ -134,36 +118,26 @@ Public Class dlgGeometri
         End With
     End Sub
 
-    Private Sub cmbLinjeVal_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLinjeVal.SelectedIndexChanged
+    Private Sub cmbLinjeVal_SelectedIndexChanged() Handles cmbLinjeVal.SelectedIndexChanged
         GetDataFromGrid()
         synolorApp.Construction.Geometry.path.Line = cmbLinjeVal.SelectedIndex
         GridEdit.Clear()
         SetDataToGridEdit()
     End Sub
 
-    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
+    Private Sub OKButton_Click() Handles OKButton.Click
         GridEdit.EndEdit()
         GetDataFromGrid()
         Me.Hide()
-        m_Status = enumDialogStatus.eNext
+        Status = enumDialogStatus.eNext
     End Sub
 
-    Private Sub btnBacka_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBacka.Click
+    Private Sub btnBacka_Click() Handles btnBacka.Click
         GridEdit.EndEdit()
         GetDataFromGrid()
         Me.Hide()
-        m_Status = enumDialogStatus.ePrevious
+        Status = enumDialogStatus.ePrevious
     End Sub
 
-    ''' <summary>
-    ''' Read by the caller after the dialog hides to decide the next guide step.
-    ''' </summary>
-    Property Status() As enumDialogStatus
-        Get
-            Status = m_Status
-        End Get
-        Set(ByVal value As enumDialogStatus)
-            m_Status = value
-        End Set
-    End Property
+    Property Status As enumDialogStatus
 End Class

@@ -1,9 +1,7 @@
-''' <summary>
-''' File > Information: the files and the size of the construction, read-only.
-''' </summary>
+''' <summary>File > Information: the files and the size of the construction.</summary>
 Public Class dlgInformation
 
-    Private Sub dlgInformation_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+    Private Sub dlgInformation_Shown() Handles Me.Shown
         OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
         lblInputFil.Text = Val0(synolorApp.CurrentInputFile)
         lblBrigadeFil.Text = Val0(synolorApp.Construction.ReadBrigadeFile.FileName)
@@ -12,7 +10,7 @@ Public Class dlgInformation
         lblAntalLinjer.Text = clsLines.Count.ToString()
     End Sub
 
-    Private Shared Function Val0(ByVal s As String) As String
+    Private Shared Function Val0(s As String) As String
         If String.IsNullOrEmpty(s) Then Return "-"
         Return s
     End Function

@@ -1,15 +1,13 @@
-''' <summary>
-''' Section forces > Read section forces: chooses the XML result file and reads it into the model.
-''' </summary>
+''' <summary>Reads the XML section-force file into the model.</summary>
 Public Class dlgLasSnittkrafter
 
-    Private Sub dlgLasSnittkrafter_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+    Private Sub dlgLasSnittkrafter_VisibleChanged() Handles Me.VisibleChanged
         If Not Me.Visible Then Exit Sub
         edtFilnamn.Text = synolorApp.Construction.ReadBrigadeFile.FileName
         chkStoreEnvelopes.Checked = clsSectionForce_bas.StoreEnvelopes
     End Sub
 
-    Private Sub btnBladdra_Click(sender As Object, e As EventArgs) Handles btnBladdra.Click
+    Private Sub btnBladdra_Click() Handles btnBladdra.Click
         Using dlg As New OpenFileDialog
             dlg.Title = "XML result file"
             dlg.Filter = "XML result file (*.xml)|*.xml|All files (*.*)|*.*"
@@ -18,10 +16,7 @@ Public Class dlgLasSnittkrafter
         End Using
     End Sub
 
-    ''' <summary>
-    ''' Reads the file; the dialog stays open when the file is refused.
-    ''' </summary>
-    Private Sub btnLas_Click(sender As Object, e As EventArgs) Handles btnLas.Click
+    Private Sub btnLas_Click() Handles btnLas.Click
         clsSectionForce_bas.StoreEnvelopes = chkStoreEnvelopes.Checked
         If synolorApp.Construction.ReadSectionForceFile(edtFilnamn.Text.Trim()) Then
             Me.DialogResult = DialogResult.OK

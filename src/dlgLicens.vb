@@ -1,7 +1,4 @@
-''' <summary>
-''' The licence dialog: shows the status and lets the user try a key with the licence server.
-''' Built in code (no Designer file).
-''' </summary>
+''' <summary>Licence status and key activation. Built in code.</summary>
 Public Class dlgLicens
     Inherits Form
 
@@ -48,7 +45,7 @@ Public Class dlgLicens
         Controls.AddRange(New Control() {lblStatus, lblKey, txtKey, btnActivate, btnClose})
     End Sub
 
-    Private Sub btnActivate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnActivate.Click
+    Private Sub btnActivate_Click() Handles btnActivate.Click
         If clsLicensServer.Validate(txtKey.Text) Then Return
         If clsfrm.CurrentLanguage = enumLanguage.Sv Then
             lblStatus.Text = "Licensservern godkände inte nyckeln."

@@ -1,22 +1,18 @@
-''' <summary>
-''' The section at the clicked x (Construction.ActualSection, filled by GenereraTvarsnittVisa) with
-''' its bars and the stirrup of the zone there, drawn by the eShowSection branch of Graphics.
-''' </summary>
+''' <summary>The section at the clicked x with its bars and stirrup.</summary>
 Public Class dlgTvarsnittVisa
 
     Private drawObjects As New List(Of clsDrawObject)
 
-    Private Sub dlgTvarsnittVisa_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub dlgTvarsnittVisa_Load() Handles MyBase.Load
         OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
     End Sub
 
-    Private Sub dlgTvarsnittVisa_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub dlgTvarsnittVisa_Shown() Handles MyBase.Shown
         lblX.Text = "x = " & synolorApp.Construction.CurrentReinforcment.AsShear.KlickadX.ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " m"
         pictSektion.Invalidate()
     End Sub
 
     Private Sub pictSektion_Paint(sender As Object, e As PaintEventArgs) Handles pictSektion.Paint
-        ' Diagram also steers the main view, so it is set back at once.
         With synolorApp.Construction.Graphics
             .Diagram = enumGraphics.eShowSection
             .Create(pictSektion.ClientSize.Width, pictSektion.ClientSize.Height, drawObjects)
@@ -27,11 +23,11 @@ Public Class dlgTvarsnittVisa
         Next
     End Sub
 
-    Private Sub pictSektion_Resize(sender As Object, e As EventArgs) Handles pictSektion.Resize
+    Private Sub pictSektion_Resize() Handles pictSektion.Resize
         pictSektion.Invalidate()
     End Sub
 
-    Private Sub OKButton_Click(sender As Object, e As EventArgs) Handles OKButton.Click
+    Private Sub OKButton_Click() Handles OKButton.Click
         Me.Hide()
     End Sub
 End Class

@@ -1,14 +1,9 @@
 Imports System.Reflection
 
-''' <summary>
-''' Framework: value fields, input file, angle helpers, the grid and the Basic data dialog, through the
-''' program's own objects (never frmMain: its licence check ends the process).
-''' </summary>
+''' <summary>Framework: value fields, input file, angles, grid and Basic data dialog (never frmMain).</summary>
 Public Class FrameworkTests
 
-    ''' <summary>
-    ''' Closes the message boxes that refusals show, and counts them.
-    ''' </summary>
+    ''' <summary>Closes refusal message boxes and counts them.</summary>
     Private Class MessageCloser
         Implements IDisposable
         Private WithEvents m_Timer As New Timer With {.Interval = 100}
@@ -16,7 +11,7 @@ Public Class FrameworkTests
         Public Sub New()
             m_Timer.Start()
         End Sub
-        Private Sub Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
+        Private Sub Tick() Handles m_Timer.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                 If f.Modal Then f.Close() : Closed += 1
             Next

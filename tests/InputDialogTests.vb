@@ -1,10 +1,7 @@
-''' <summary>
-''' Input dialogs: each edits the model through its own controls and buttons; refused values keep
-''' the old ones; the guide dialogs report Next, Back and Close.
-''' </summary>
+''' <summary>Input dialogs edit the model; refused values keep the old ones.</summary>
 Public Class InputDialogTests
 
-    ''' <summary>A 20 m manual model of 11 sections.</summary>
+    ''' <summary>A 20 m model of 11 sections.</summary>
     Private Shared Function NyModell() As clsConcreteDesigner
         basSynolorApp.synolorApp = New clscaeApp()
         Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
@@ -14,28 +11,27 @@ Public Class InputDialogTests
         Return c
     End Function
 
-    ''' <summary>Shows a dialog so that Load and Shown run.</summary>
-    Private Shared Sub Visa(ByVal dlg As Form)
+    Private Shared Sub Visa(dlg As Form)
         dlg.Show()
         Application.DoEvents()
     End Sub
 
-    Private Shared Function Ctl(ByVal dlg As Form, ByVal namn As String) As Control
+    Private Shared Function Ctl(dlg As Form, namn As String) As Control
         Return dlg.Controls.Find(namn, True)(0)
     End Function
 
-    ''' <summary>Types text into a box and validates it, as leaving the box does.</summary>
-    Private Shared Sub Skriv(ByVal dlg As Form, ByVal namn As String, ByVal text As String)
+    ''' <summary>Types and validates, as leaving the box does.</summary>
+    Private Shared Sub Skriv(dlg As Form, namn As String, text As String)
         Ctl(dlg, namn).Text = text
         dlg.ValidateChildren()
     End Sub
 
-    Private Shared Sub Tryck(ByVal dlg As Form, ByVal namn As String)
+    Private Shared Sub Tryck(dlg As Form, namn As String)
         DirectCast(Ctl(dlg, namn), Button).PerformClick()
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Closes the next message box (the refusal of a value) from a timer.</summary>
+    ''' <summary>Closes the next message box from a timer.</summary>
     Private Shared Function StangMeddelande() As Timer
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
@@ -100,7 +96,6 @@ Public Class InputDialogTests
         Dim c As clsConcreteDesigner = NyModell()
         Dim dlg As New dlgTvarsnitt()
         dlg.Tvarsnitt = c.Tvarsnitt
-        ' In the guide, Back is shown.
         basSynolorApp.synolorApp.frm.BeginGuide()
         Visa(dlg)
         basSynolorApp.synolorApp.frm.EndGuide()
@@ -109,7 +104,6 @@ Public Class InputDialogTests
         Skriv(dlg, "edtH", "1500")
         Skriv(dlg, "edtBfOk", "3000")
         Skriv(dlg, "edtTOk", "250")
-        ' The preview draws through Graphics without failing.
         Dim bmp As New Bitmap(200, 200)
         Ctl(dlg, "pictTvarsnitt").DrawToBitmap(bmp, New Rectangle(0, 0, 200, 200))
         Tryck(dlg, "btnBacka")
@@ -197,7 +191,6 @@ Public Class InputDialogTests
     Public Sub SectionForces_WritesEachEditedRowToItsLineAndSection()
         Dim c As clsConcreteDesigner = NyModell()
         Dim f As clsSectionForce_bas = c.SLSCrackWidth.Force
-        ' Two lines of three sections, every value distinct.
         For l As Integer = 0 To 1
             f.Line = l
             For s As Integer = 0 To 2

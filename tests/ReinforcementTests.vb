@@ -1,10 +1,7 @@
-''' <summary>
-''' Reinforcement: the DXF sketch, bar and zone edits through their dialogs, the stirrup-zone CSV
-''' import and the zone search against xRef.
-''' </summary>
+''' <summary>Reinforcement: DXF sketch, bar and zone dialogs, zone CSV and zone search.</summary>
 Public Class ReinforcementTests
 
-    ''' <summary>A 20 m manual model of 11 sections, 1.2 m deep, with no bars or zones.</summary>
+    ''' <summary>A 20 m model of 11 sections, 1.2 m deep, without bars or zones.</summary>
     Private Shared Function NyModell() As clsConcreteDesigner
         basSynolorApp.synolorApp = New clscaeApp()
         Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
@@ -17,7 +14,7 @@ Public Class ReinforcementTests
         Return c
     End Function
 
-    Private Shared Sub NyZon(ByVal data As clsAsShearBuffer, ByVal id As Integer, ByVal xb As Single, ByVal xe As Single, ByVal s As Short)
+    Private Shared Sub NyZon(data As clsAsShearBuffer, id As Integer, xb As Single, xe As Single, s As Short)
         data.Littera = "A"
         data.xBeg.num = xb : data.xEnd.num = xe
         data.Diameter.num = 0.012F : data.AntalSkar.num = 2 : data.Alpha.num = 90
@@ -25,17 +22,16 @@ Public Class ReinforcementTests
         data.Save(id)
     End Sub
 
-    ''' <summary>Shows a dialog so that Load and Shown run, as ShowDlgModal would.</summary>
-    Private Shared Sub Visa(ByVal dlg As Form)
+    Private Shared Sub Visa(dlg As Form)
         dlg.Show()
         Application.DoEvents()
     End Sub
 
-    Private Shared Sub SattText(ByVal dlg As Form, ByVal namn As String, ByVal text As String)
+    Private Shared Sub SattText(dlg As Form, namn As String, text As String)
         dlg.Controls.Find(namn, True)(0).Text = text
     End Sub
 
-    Private Shared Sub Tryck(ByVal dlg As Form, ByVal namn As String)
+    Private Shared Sub Tryck(dlg As Form, namn As String)
         DirectCast(dlg.Controls.Find(namn, True)(0), Button).PerformClick()
     End Sub
 

@@ -1,13 +1,11 @@
 Namespace My.Resources
 
-    ''' <summary>
-    ''' Toolbar images of the main window. Blank 16 x 16 placeholder images, made once and cached.
-    ''' </summary>
+    ''' <summary>Toolbar images: cached blank 16 x 16 placeholders.</summary>
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
     Friend Module Resources
         Private m_Images As New Dictionary(Of String, Bitmap)
 
-        Private Function Blank(ByVal name As String) As Bitmap
+        Private Function Blank(name As String) As Bitmap
             Dim bmp As Bitmap = Nothing
             If Not m_Images.TryGetValue(name, bmp) Then
                 bmp = New Bitmap(16, 16)

@@ -1,235 +1,233 @@
+Imports System.Configuration
+
 Namespace My
 
-    ''' <summary>
-    ''' User settings: the display choices of the diagrams (user scope, saved per user) and the manual's address.
-    ''' </summary>
+    ''' <summary>User settings: the diagrams' display choices and the manual's address.</summary>
     Partial Friend NotInheritable Class MySettings
-        Inherits Global.System.Configuration.ApplicationSettingsBase
+        Inherits ApplicationSettingsBase
 
-        Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
+        Private Shared defaultInstance As MySettings = CType(ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
 
-        Public Shared ReadOnly Property [Default]() As MySettings
+        Public Shared ReadOnly Property [Default] As MySettings
             Get
                 Return defaultInstance
             End Get
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property BendingAmount_min() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property BendingAmount_min As Boolean
             Get
-                Return CType(Me("BendingAmount_min"), Boolean)
+                Return CBool(Me("BendingAmount_min"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("BendingAmount_min") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property BendingAmount_max() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property BendingAmount_max As Boolean
             Get
-                Return CType(Me("BendingAmount_max"), Boolean)
+                Return CBool(Me("BendingAmount_max"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("BendingAmount_max") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property ShearAmount() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property ShearAmount As Boolean
             Get
-                Return CType(Me("ShearAmount"), Boolean)
+                Return CBool(Me("ShearAmount"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("ShearAmount") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property Graph_ULS_MEd() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property Graph_ULS_MEd As Boolean
             Get
-                Return CType(Me("Graph_ULS_MEd"), Boolean)
+                Return CBool(Me("Graph_ULS_MEd"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("Graph_ULS_MEd") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property Graph_ULS_NEd() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property Graph_ULS_NEd As Boolean
             Get
-                Return CType(Me("Graph_ULS_NEd"), Boolean)
+                Return CBool(Me("Graph_ULS_NEd"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("Graph_ULS_NEd") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property Graph_SLS_MEd() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property Graph_SLS_MEd As Boolean
             Get
-                Return CType(Me("Graph_SLS_MEd"), Boolean)
+                Return CBool(Me("Graph_SLS_MEd"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("Graph_SLS_MEd") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property Graph_SLS_NED() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property Graph_SLS_NED As Boolean
             Get
-                Return CType(Me("Graph_SLS_NED"), Boolean)
+                Return CBool(Me("Graph_SLS_NED"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("Graph_SLS_NED") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property BendingDemand() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property BendingDemand As Boolean
             Get
-                Return CType(Me("BendingDemand"), Boolean)
+                Return CBool(Me("BendingDemand"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("BendingDemand") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property BendingSpecification() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property BendingSpecification As Boolean
             Get
-                Return CType(Me("BendingSpecification"), Boolean)
+                Return CBool(Me("BendingSpecification"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("BendingSpecification") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property BendingCurves() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property BendingCurves As Boolean
             Get
-                Return CType(Me("BendingCurves"), Boolean)
+                Return CBool(Me("BendingCurves"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("BendingCurves") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property ULSBendingActingCurves() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property ULSBendingActingCurves As Boolean
             Get
-                Return CType(Me("ULSBendingActingCurves"), Boolean)
+                Return CBool(Me("ULSBendingActingCurves"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("ULSBendingActingCurves") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property SLSBendingCurves() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property SLSBendingCurves As Boolean
             Get
-                Return CType(Me("SLSBendingCurves"), Boolean)
+                Return CBool(Me("SLSBendingCurves"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("SLSBendingCurves") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property BendingCoverCurve() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property BendingCoverCurve As Boolean
             Get
-                Return CType(Me("BendingCoverCurve"), Boolean)
+                Return CBool(Me("BendingCoverCurve"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("BendingCoverCurve") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property ShowAso() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property ShowAso As Boolean
             Get
-                Return CType(Me("ShowAso"), Boolean)
+                Return CBool(Me("ShowAso"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("ShowAso") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property ULSShear() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property ULSShear As Boolean
             Get
-                Return CType(Me("ULSShear"), Boolean)
+                Return CBool(Me("ULSShear"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("ULSShear") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property ULSShearCurves() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property ULSShearCurves As Boolean
             Get
-                Return CType(Me("ULSShearCurves"), Boolean)
+                Return CBool(Me("ULSShearCurves"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("ULSShearCurves") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property ULSShearDemand() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property ULSShearDemand As Boolean
             Get
-                Return CType(Me("ULSShearDemand"), Boolean)
+                Return CBool(Me("ULSShearDemand"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("ULSShearDemand") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property ShearCoverCurve() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property ShearCoverCurve As Boolean
             Get
-                Return CType(Me("ShearCoverCurve"), Boolean)
+                Return CBool(Me("ShearCoverCurve"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("ShearCoverCurve") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")>
-        Public Property FatigueSst() As Boolean
+        <UserScopedSetting, DefaultSettingValue("True")>
+        Public Property FatigueSst As Boolean
             Get
-                Return CType(Me("FatigueSst"), Boolean)
+                Return CBool(Me("FatigueSst"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("FatigueSst") = value
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("False")>
-        Public Property StoreEnvelopes() As Boolean
+        <UserScopedSetting, DefaultSettingValue("False")>
+        Public Property StoreEnvelopes As Boolean
             Get
-                Return CType(Me("StoreEnvelopes"), Boolean)
+                Return CBool(Me("StoreEnvelopes"))
             End Get
-            Set(ByVal value As Boolean)
+            Set(value As Boolean)
                 Me("StoreEnvelopes") = value
             End Set
         End Property
 
-        ''' <summary>
-        ''' Web address of the user manual (Help > Manual).
-        ''' </summary>
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("https://www.synolor.se/manual/")>
-        Public ReadOnly Property ManualUrl() As String
+        ''' <summary>Web address of the user manual.</summary>
+        <ApplicationScopedSetting, DefaultSettingValue("https://www.synolor.se/manual/")>
+        Public ReadOnly Property ManualUrl As String
             Get
-                Return CType(Me("ManualUrl"), String)
+                Return CStr(Me("ManualUrl"))
             End Get
         End Property
     End Class
 
-    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
+    <HideModuleName>
     Friend Module MySettingsProperty
-        Friend ReadOnly Property Settings() As Global.synolor.My.MySettings
+        Friend ReadOnly Property Settings As MySettings
             Get
-                Return Global.synolor.My.MySettings.Default
+                Return MySettings.Default
             End Get
         End Property
     End Module
