@@ -1,8 +1,4 @@
-''' <summary>
-''' Fatigue verification to EN 1992-1-1 6.8 (EN 1992-2 NN.106 / NN.112): reinforcing steel 6.8.5,
-''' concrete in compression 6.8.7 and shear 6.8.7 / 6.8.2(3). Forces: six holders (permanent,
-''' variable and cyclic, for bending and for shear), in MN.
-''' </summary>
+''' <summary>Fatigue checks, EN 1992-1-1 6.8 (steel 6.8.5, concrete and shear 6.8.7); forces in MN.</summary>
 Public Class clsFatigue
 
     Public PermBending As New clsSectionForce_bas(enumSectionForceType.FatPermBend)
@@ -12,23 +8,18 @@ Public Class clsFatigue
     Public VarShear As New clsSectionForce_bas(enumSectionForceType.FatVarShear)
     Public CyclicShear As New clsSectionForce_bas(enumSectionForceType.FatCyclicShear)
 
-    ''' <summary>λs, one value for every section (decision D12).</summary>
+    ''' <summary>λs for every section.</summary>
     Public Lambda_s_span As New clsFlyttal(0, 5, "0.00", 1.0)
     ''' <summary>Number of cycles N for ΔσRsk(N).</summary>
     Public NoOfCycles As New clsFlyttal(1, 1000000000.0, "0", 1000000.0)
-    ''' <summary>Selects the curve GetPunkterSst returns.</summary>
+    ''' <summary>Curve of GetPunkterSst.</summary>
     Public Property KurvaSst As enumKurvaSst
     Public Shear As New clsFatigueShear
 
-    ''' <summary>
-    ''' Distinct NOK statuses per section over all fatigue lines; empty without results.
-    ''' </summary>
+    ''' <summary>NOK statuses per section.</summary>
     Public StatusList As New List(Of List(Of enumFatStatus))
 
-    ''' <summary>
-    ''' One (line, section, envelope) bending result [MPa]; the steel face is top for env min,
-    ''' bottom for env max, the concrete edge is the opposite one.
-    ''' </summary>
+    ''' <summary>Bending result [MPa]; steel face top for env min, concrete edge opposite.</summary>
     Public Structure structFatBend
         Public x As Single
         Public sslo As Single
@@ -54,7 +45,7 @@ Public Class clsFatigue
 
     Private m_Bend As New Dictionary(Of FatKey, structFatBend)
 
-    Public Function TryGet(ByVal line As Integer, ByVal section As Integer, ByVal env As enumEnvelope, ByRef r As structFatBend) As Boolean
+    Public Function TryGet(line As Integer, section As Integer, env As enumEnvelope, ByRef r As structFatBend) As Boolean
         Return m_Bend.TryGetValue(New FatKey With {.Line = line, .Section = section, .Env = env}, r)
     End Function
 
@@ -62,10 +53,9 @@ Public Class clsFatigue
         Return synolorApp.Construction.omFatigue.Value And PermBending.Valid() And CyclicBending.Valid() And (m_Bend.Count > 0 Or Shear.Count > 0)
     End Function
 
-    ''' <summary>ΔσRsk(N)/γs,fat [MPa] (Table 6.3N, straight bars).</summary>
+    ''' <summary>ΔσRsk(N)/γs,fat [MPa].</summary>
     Public Function DeltaFst() As Single
-        Dim n As Single = NoOfCycles.num
-        Return New clsRebar_bas().DeltaFst(n)
+        Return New clsRebar_bas().DeltaFst(NoOfCycles.num)
     End Function
 
 #Region "Input file"
@@ -85,11 +75,8 @@ Public Class clsFatigue
 #End Region
 
 #Region "Curves"
-    ''' <summary>
-    ''' One point per section of the curve KurvaSst [MPa]: σs,lo, σs,hi (compression drawn 0),
-    ''' λs·Δσs or ΔσRsk(N)/γs,fat; FatSst = ΔσRsk(N)/γs,fat.
-    ''' </summary>
-    Public Sub GetPunkterSst(ByVal line As Integer, ByVal NoOfSections As Integer, ByVal env As enumEnvelope, ByRef FatSst As Single, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    ''' <summary>Points of curve KurvaSst per section [MPa].</summary>
+    Public Sub GetPunkterSst(line As Integer, NoOfSections As Integer, env As enumEnvelope, ByRef FatSst As Single, X As List(Of Single), Y As List(Of Single))
         FatSst = DeltaFst()
         Dim r As structFatBend
         For i = 0 To NoOfSections - 1
@@ -105,9 +92,7 @@ Public Class clsFatigue
         Next
     End Sub
 
-    ''' <summary>
-    ''' Largest σs,lo, σs,hi, λs·Δσs and ΔσRsk(N)/γs,fat of the results [MPa], at least 1.
-    ''' </summary>
+    ''' <summary>Largest stress of the curves [MPa], at least 1.</summary>
     Public Function GetMaxSst() As Single
         Dim m As Single = Math.Max(1, DeltaFst())
         For Each r In m_Bend.Values
@@ -118,22 +103,16 @@ Public Class clsFatigue
 #End Region
 
 #Region "Checks"
-    ''' <summary>
-    ''' Concrete in compression, (6.77): σc,max/fcd,fat ≤ min(0.5 + 0.45 σc,min/fcd,fat, 0.9 for
-    ''' fck ≤ 50 else 0.8). Stresses compression +.
-    ''' </summary>
-    Public Shared Function Check677(ByVal scmin As Single, ByVal scmax As Single, ByVal fcdfat As Single, ByVal fck As Single, ByRef ratio As Single, ByRef limit As Single) As Boolean
+    ''' <summary>Concrete in compression (6.77), compression +.</summary>
+    Public Shared Function Check677(scmin As Single, scmax As Single, fcdfat As Single, fck As Single, ByRef ratio As Single, ByRef limit As Single) As Boolean
         If fcdfat <= 0 Then ratio = 0 : limit = 0 : Return False
         ratio = scmax / fcdfat
         limit = CSng(Math.Min(0.5 + 0.45 * scmin / fcdfat, If(fck <= 50, 0.9, 0.8)))
         Return ratio <= limit
     End Function
 
-    ''' <summary>
-    ''' 6.8.7(1) in the NN.112 form: 14(1 − Ecd,max)/√(1 − R) ≥ 6, R = Ecd,min/Ecd,max
-    ''' (Ecd,max = 0: OK, value 99).
-    ''' </summary>
-    Public Shared Function CheckNN112(ByVal scmin As Single, ByVal scmax As Single, ByVal fcdfat As Single, ByRef value As Single) As Boolean
+    ''' <summary>NN.112: 14(1 − Ecd,max)/√(1 − R) ≥ 6.</summary>
+    Public Shared Function CheckNN112(scmin As Single, scmax As Single, fcdfat As Single, ByRef value As Single) As Boolean
         If fcdfat <= 0 Then value = 0 : Return False
         Dim emax As Double = scmax / fcdfat, emin As Double = scmin / fcdfat
         If emax <= 0 Then value = 99 : Return True
@@ -142,13 +121,9 @@ Public Class clsFatigue
         Return value >= 6
     End Function
 
-    ''' <summary>
-    ''' One bending result: steel, 6.8.5 (6.71) with γF,fat = 1: λs·Δσs ≤ ΔσRsk(N)/γs,fat (steel
-    ''' stresses tension +), and the concrete edge by (6.77) and NN.112 (sclo, schi compression +,
-    ''' tension counts 0).
-    ''' </summary>
-    Public Shared Function BendSection(ByVal x As Single, ByVal sslo As Single, ByVal sshi As Single, ByVal sclo As Single, ByVal schi As Single,
-                                       ByVal lambda As Single, ByVal allowed As Single, ByVal fcdfat As Single, ByVal fck As Single) As structFatBend
+    ''' <summary>One bending result: steel (6.71), concrete edge (6.77) and NN.112.</summary>
+    Public Shared Function BendSection(x As Single, sslo As Single, sshi As Single, sclo As Single, schi As Single,
+                                       lambda As Single, allowed As Single, fcdfat As Single, fck As Single) As structFatBend
         Dim r As New structFatBend
         r.x = x : r.sslo = sslo : r.sshi = sshi
         r.dss = Math.Abs(sshi - sslo)
@@ -162,13 +137,9 @@ Public Class clsFatigue
         Return r
     End Function
 
-    ''' <summary>
-    ''' Shear fatigue of one section. Without stirrups (none needed in ULS, none provided):
-    ''' (6.78)/(6.79) against VRd,c. Else the strut stress σcw (6.77 with ν·fcd,fat). Stirrups,
-    ''' 6.8.2(3): cot θfat = √cot θ, Asw,fat/s = λs ΔV/(z (cot θfat + cot α) sin α ΔσRsk/γs,fat).
-    ''' </summary>
-    Public Shared Function ShearSection(ByVal inp As clsULSShear.structShearInput, ByVal Vlo As Single, ByVal Vhi As Single, ByVal dV As Single, ByVal VRdc As Single,
-                                        ByVal cotTeta As Single, ByVal bStirrups As Boolean, ByVal lambda As Single, ByVal allowed As Single, ByVal fcdfat As Single) As clsFatigueShear.structFatShear
+    ''' <summary>Shear fatigue of one section: (6.78)/(6.79) or strut (6.77), stirrups 6.8.2(3).</summary>
+    Public Shared Function ShearSection(inp As clsULSShear.structShearInput, Vlo As Single, Vhi As Single, dV As Single, VRdc As Single,
+                                        cotTeta As Single, bStirrups As Boolean, lambda As Single, allowed As Single, fcdfat As Single) As clsFatigueShear.structFatShear
         Dim r As New clsFatigueShear.structFatShear
         Dim alfa As Double = inp.AlfaDeg * Math.PI / 180
         Dim cotA As Double = If(Math.Abs(inp.AlfaDeg - 90) < 0.001, 0, 1 / Math.Tan(alfa))
@@ -187,7 +158,6 @@ Public Class clsFatigue
             End If
             needs = r.Check > r.Limit
         Else
-            r.bStrut = True
             Dim nu As Double = 0.6 * (1 - inp.fck / 250)
             Dim f As Double = (1 + cotTeta * cotTeta) / (inp.bw * z * (cotTeta + cotA))
             Dim smax As Double = big * f, smin As Double = small * f
@@ -208,11 +178,8 @@ Public Class clsFatigue
 #End Region
 
 #Region "Calculation"
-    ''' <summary>
-    ''' Forces of a holder at (line, section), support-reduced, in MN; False (zeros) when the holder
-    ''' has no entry there.
-    ''' </summary>
-    Private Shared Function HolderForces(ByVal h As clsSectionForce_bas, ByVal line As Integer, ByVal section As Integer, ByRef f As clsSectionForce_bas.structSectionForce_NMV) As Boolean
+    ''' <summary>Forces of a holder at (line, section) [MN]; False when absent.</summary>
+    Private Shared Function HolderForces(h As clsSectionForce_bas, line As Integer, section As Integer, ByRef f As clsSectionForce_bas.structSectionForce_NMV) As Boolean
         f = New clsSectionForce_bas.structSectionForce_NMV
         Try
             If Not h.Valid() OrElse section >= h.Count(line) Then Return False
@@ -223,16 +190,12 @@ Public Class clsFatigue
         Return True
     End Function
 
-    ''' <summary>
-    ''' Clears the results, then for every line in Lines.Fatigue and section: bending for both
-    ''' envelopes (levels of (6.69): Perm + Var + Cyclic min/max), shear (governing envelope kept);
-    ''' last the StatusList.
-    ''' </summary>
+    ''' <summary>Computes bending and shear fatigue of all fatigue lines, then StatusList.</summary>
     Public Sub Calc()
         m_Bend.Clear()
         Shear.Clear()
         StatusList.Clear()
-        Dim cd As clsConcreteDesigner = synolorApp.Construction
+        Dim cd = synolorApp.Construction
         If Not cd.omFatigue.Value Then Exit Sub
         Dim NoOfSections As Integer = cd.CurrentReinforcment.NoOfSections
         Dim lambda As Single = Lambda_s_span.num
@@ -277,14 +240,10 @@ Public Class clsFatigue
         Public sigmacBottom As Single
     End Structure
 
-    ''' <summary>
-    ''' State II of (line, section) for N, M [MN, MNm] (§4.4): As_check of both faces (§4.6) at their
-    ''' bar centroids, Ec = Ecm (short-term stress range), Mc = M + N·nexc. A face in tension
-    ''' without bars cannot crack into equilibrium: then the gross section (state I) is used. A
-    ''' face without bars has no steel stress.
-    ''' </summary>
-    Private Function StateIIFatigue(ByVal line As Integer, ByVal i As Integer, ByVal N As Single, ByVal M As Single) As structStateII
-        Dim cd As clsConcreteDesigner = synolorApp.Construction
+    ''' <summary>State II of (line, section) for N, M [MN, MNm].</summary>
+    ' A face in tension without bars cannot crack: state I then.
+    Private Function StateIIFatigue(line As Integer, i As Integer, N As Single, M As Single) As structStateII
+        Dim cd = synolorApp.Construction
         Dim r As New structStateII
         Dim sc As clsSectionCalc = clsSectionCalc.Load(line, i)
         Dim AsT As Single = clsSectionCalc.AsCheck(line, i, enumEnvelope.min), aT As Single = clsULSShear.FaceDistance(line, i, enumEnvelope.min, sc)
@@ -307,8 +266,8 @@ Public Class clsFatigue
         Return r
     End Function
 
-    Private Sub CalcShear(ByVal line As Integer, ByVal i As Integer, ByVal lambda As Single, ByVal nCyc As Single, ByVal fcdfat As Single)
-        Dim cd As clsConcreteDesigner = synolorApp.Construction
+    Private Sub CalcShear(line As Integer, i As Integer, lambda As Single, nCyc As Single, fcdfat As Single)
+        Dim cd = synolorApp.Construction
         Dim fp, fv, fc As clsSectionForce_bas.structSectionForce_NMV
         If Not (HolderForces(PermShear, line, i, fp) And HolderForces(CyclicShear, line, i, fc)) Then Exit Sub
         HolderForces(VarShear, line, i, fv)
@@ -338,7 +297,7 @@ Public Class clsFatigue
         Shear.Save(line, i, best)
     End Sub
 
-    Private Sub BuildStatusList(ByVal NoOfSections As Integer)
+    Private Sub BuildStatusList(NoOfSections As Integer)
         If m_Bend.Count = 0 And Shear.Count = 0 Then Exit Sub
         For i = 0 To NoOfSections - 1
             StatusList.Add(New List(Of enumFatStatus))
@@ -359,23 +318,21 @@ Public Class clsFatigue
         Next
     End Sub
 
-    ''' <summary>NOK statuses are odd (Koppar.vb: OK, then its NOK).</summary>
-    Private Sub AddNok(ByVal section As Integer, ByVal st As enumFatStatus)
+    ''' <summary>NOK statuses are odd.</summary>
+    Private Sub AddNok(section As Integer, st As enumFatStatus)
         If CInt(st) Mod 2 = 1 AndAlso section < StatusList.Count AndAlso Not StatusList(section).Contains(st) Then StatusList(section).Add(st)
     End Sub
 #End Region
 
 #Region "Report"
-    ''' <summary>
-    ''' Input part of the report (calc.md §14.8): parameters, then the valid force holders.
-    ''' </summary>
-    Public Sub Report(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer)
-        Dim sv As Boolean = (clsfrm.CurrentLanguage = enumLanguage.Sv)
+    ''' <summary>Input part of the report.</summary>
+    Public Sub Report(lines As List(Of Integer), NoOfSections As Integer)
+        Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         Dim doc = synolorApp.Doc
         doc.AddRows(2)
         doc.AddText(If(sv, "Utmattning, parametrar....@", "Fatigue, parameters....@"))
         doc.AddRows(1)
-        doc.AddWrite({"A", "T50", "F8.2"}, If(sv, "Lambda,s (λs)", "Lambda,s (λs)"), Lambda_s_span.num)
+        doc.AddWrite({"A", "T50", "F8.2"}, "Lambda,s (λs)", Lambda_s_span.num)
         doc.AddWrite({"A", "T50", "F12.0"}, If(sv, "Antal lastcykler N", "Number of cycles N"), NoOfCycles.num)
         doc.AddWrite({"A", "T50", "F8.2"}, "γF,fat", 1.0)
         doc.AddWrite({"A", "T50", "F8.1", "A"}, "ΔσRsk(N)/γs,fat", DeltaFst(), " MPa")
@@ -402,12 +359,9 @@ Public Class clsFatigue
         Next
     End Sub
 
-    ''' <summary>
-    ''' Results part of the report (calc.md §14.9): parameters, the steel, concrete and shear
-    ''' tables, and a closing line naming the sections with NOK.
-    ''' </summary>
-    Public Sub Result(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal fcdfat As Single, ByVal Stirrup As clsRebar_bas)
-        Dim sv As Boolean = (clsfrm.CurrentLanguage = enumLanguage.Sv)
+    ''' <summary>Results part of the report.</summary>
+    Public Sub Result(lines As List(Of Integer), NoOfSections As Integer, fcdfat As Single, Stirrup As clsRebar_bas)
+        Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         Dim doc = synolorApp.Doc
         Dim nCyc As Single = NoOfCycles.num
         doc.AddRows(2)
@@ -419,7 +373,6 @@ Public Class clsFatigue
         Dim edges() As String = If(sv, {"Ök ", "Uk "}, {"Top", "Bot"})
         Dim r As structFatBend
 
-        ' Steel 6.8.5
         Dim e1() As Integer = {4, 8, 12, 20, 28, 36, 44, 52, 56}
         doc.AddRows(2)
         doc.AddText(If(sv, "Utmattning, armering 6.8.5....@", "Fatigue, reinforcement 6.8.5....@"))
@@ -441,7 +394,6 @@ Public Class clsFatigue
         Next
         doc.EndTable()
 
-        ' Concrete 6.8.7
         Dim e2() As Integer = {4, 8, 12, 20, 28, 35, 42, 50, 54, 58}
         doc.AddRows(2)
         doc.AddText(If(sv, "Utmattning, betong 6.8.7....@", "Fatigue, concrete 6.8.7....@"))
@@ -463,7 +415,6 @@ Public Class clsFatigue
         Next
         doc.EndTable()
 
-        ' Shear 6.8.7
         Dim rs As clsFatigueShear.structFatShear
         If Shear.Count > 0 Then
             Dim e3() As Integer = {4, 8, 16, 24, 31, 39, 45, 51, 56, 62, 68, 72, 76}
@@ -487,7 +438,6 @@ Public Class clsFatigue
             doc.EndTable()
         End If
 
-        ' Closing lines: one per section with NOK, naming the failed checks.
         doc.AddRows(1)
         Dim bAllOk As Boolean = True
         For i = 0 To StatusList.Count - 1
@@ -499,12 +449,12 @@ Public Class clsFatigue
         If bAllOk Then doc.AddText(If(sv, "Alla utmattningskontroller OK", "All fatigue checks OK"))
     End Sub
 
-    Private Shared Function OkText(ByVal st As enumFatStatus) As String
+    Private Shared Function OkText(st As enumFatStatus) As String
         Return If(CInt(st) Mod 2 = 1, "NOK", "OK")
     End Function
 
-    ''' <summary>Status text of calc.md §12.4.</summary>
-    Public Shared Function StatusText(ByVal st As enumFatStatus) As String
+    ''' <summary>Status text.</summary>
+    Public Shared Function StatusText(st As enumFatStatus) As String
         Dim sv As Boolean = (clsfrm.CurrentLanguage = enumLanguage.Sv)
         Select Case CInt(st) \ 2
             Case 0 : Return If(sv, "Armering 6.8.5", "Reinforcement 6.8.5")

@@ -1,35 +1,31 @@
 Imports System.Math
 
-''' <summary>
-''' Section routines shared by the ULS, SLS and fatigue calculations (calc.md §4): shape and gross
-''' properties, bar position, ULS stress block with axial force, elastic states I and II, anchorage
-''' length and the reinforcement the checks use. Units m, MN, MNm, MPa; z runs down from the top edge.
-''' </summary>
+''' <summary>Shared section routines (m, MN, MNm, MPa; z down from the top edge).</summary>
 Public Class clsSectionCalc
     Public h As Single
     Public bw As Single
-    Public bfTop As Single, tTop As Single, tsTop As Single
-    Public bfBottom As Single, tBottom As Single, tsBottom As Single
-    ''' <summary>Section type 1..10 (7 = slab strip, width 1 m).</summary>
+    Public bfTop, tTop, tsTop As Single
+    Public bfBottom, tBottom, tsBottom As Single
+    ''' <summary>Section type 1..10 (7 = slab strip).</summary>
     Public Typ As Integer = 1
-    ''' <summary>Eccentricity of the N axis below the centroid [m]: Mc = M + N·nexc.</summary>
+    ''' <summary>N axis below the centroid [m]: Mc = M + N·nexc.</summary>
     Public nexc As Single
     ''' <summary>scrd of the section [m].</summary>
     Public x As Single
-    ''' <summary>Gross properties: area [m²], centroid depth from the top [m], second moment [m4].</summary>
-    Public A As Single, zc As Single, I As Single
+    ''' <summary>Gross area [m²], centroid depth [m], second moment [m4].</summary>
+    Public A, zc, I As Single
 
     Public Sub New()
     End Sub
 
     ''' <summary>Rectangular section h × b.</summary>
-    Public Sub New(ByVal h As Single, ByVal b As Single)
+    Public Sub New(h As Single, b As Single)
         Me.h = h : Me.bw = b
         Gross()
     End Sub
 
-    ''' <summary>Section (line, i) of Geometry.path (GetMatt: r1(0) = h, r1(2) = bw, r1(3..5) top, r1(6..8) bottom).</summary>
-    Public Shared Function Load(ByVal line As Integer, ByVal i As Integer) As clsSectionCalc
+    ''' <summary>Section (line, i) of Geometry.path.</summary>
+    Public Shared Function Load(line As Integer, i As Integer) As clsSectionCalc
         Dim r1(8) As Single, iTyp As Integer, fNexc As Single, xkrd As Single
         synolorApp.Construction.Geometry.path.GetMatt(line, i, xkrd, enumEnvelope.min, iTyp, r1, fNexc)
         Dim s As New clsSectionCalc
@@ -47,8 +43,8 @@ Public Class clsSectionCalc
         Return s
     End Function
 
-    ''' <summary>Width b(z): top flange bf for z ≤ t, haunch bf → bw down to ts, web bw; mirrored at the bottom.</summary>
-    Public Function Width(ByVal z As Double) As Double
+    ''' <summary>Width b(z) with flanges and haunches.</summary>
+    Public Function Width(z As Double) As Double
         Dim b As Double = bw
         If bfTop > 0 And tTop > 0 Then
             If z <= tTop Then
@@ -68,21 +64,21 @@ Public Class clsSectionCalc
         Return b
     End Function
 
-    ''' <summary>Width at the top (bTop = True) or bottom edge [m].</summary>
-    Public Function EdgeWidth(ByVal bTop As Boolean) As Single
+    ''' <summary>Width at the top or bottom edge [m].</summary>
+    Public Function EdgeWidth(bTop As Boolean) As Single
         Return CSng(If(bTop, Width(0), Width(h)))
     End Function
 
-    ''' <summary>∫b dz, ∫b z dz, ∫b z² dz over [za, zb] (exact for the piecewise-linear width).</summary>
-    Public Sub Integrate(ByVal za As Double, ByVal zb As Double, ByRef Ar As Double, ByRef S As Double, ByRef I0 As Double)
+    ''' <summary>∫b dz, ∫b z dz, ∫b z² dz over [za, zb].</summary>
+    Public Sub Integrate(za As Double, zb As Double, ByRef Ar As Double, ByRef S As Double, ByRef I0 As Double)
         Ar = 0 : S = 0 : I0 = 0
         If zb <= za Then Return
         Dim pts As New List(Of Double) From {za, zb}
-        For Each p As Double In New Double() {tTop, tsTop, h - tsBottom, h - tBottom}
+        For Each p In New Double() {tTop, tsTop, h - tsBottom, h - tBottom}
             If p > za And p < zb Then pts.Add(p)
         Next
         pts.Sort()
-        For j As Integer = 0 To pts.Count - 2
+        For j = 0 To pts.Count - 2
             Dim z0 As Double = pts(j), L As Double = pts(j + 1) - pts(j)
             If L <= 0 Then Continue For
             Dim b0 As Double = Width(z0 + 0.000000001 * L), b1 As Double = Width(pts(j + 1) - 0.000000001 * L)
@@ -95,7 +91,7 @@ Public Class clsSectionCalc
 
     ''' <summary>Computes A, zc, I of the gross concrete section.</summary>
     Public Sub Gross()
-        Dim Ar As Double, S As Double, I0 As Double
+        Dim Ar, S, I0 As Double
         Integrate(0, h, Ar, S, I0)
         A = CSng(Ar)
         If Ar > 0 Then
@@ -106,9 +102,9 @@ Public Class clsSectionCalc
         End If
     End Sub
 
-    ''' <summary>Area of the strip of depth s from the top (bFromTop) or bottom edge, and its centroid distance from that edge.</summary>
-    Public Sub EdgeZone(ByVal bFromTop As Boolean, ByVal s As Double, ByRef Ar As Double, ByRef a As Double)
-        Dim S1 As Double, I0 As Double
+    ''' <summary>Area of an edge strip of depth s and its centroid distance.</summary>
+    Public Sub EdgeZone(bFromTop As Boolean, s As Double, ByRef Ar As Double, ByRef a As Double)
+        Dim S1, I0 As Double
         s = Min(Max(s, 0), h)
         If bFromTop Then
             Integrate(0, s, Ar, S1, I0)
@@ -119,15 +115,12 @@ Public Class clsSectionCalc
         End If
     End Sub
 
-    ''' <summary>
-    ''' Distance from face F to the centroid of its bars (§4.2): c + φw + φ/2 plus the layer offset
-    ''' Σ(j−1)(φ + sv)·n_j / Σn_j. Returns the number of layers.
-    ''' </summary>
-    Public Shared Function BarCentre(ByVal c As Single, ByVal fiw As Single, ByVal fi As Single, ByVal nBars As Integer, ByVal nPerLayer As Integer, ByVal sv As Single, ByRef layers As Integer) As Single
+    ''' <summary>Distance from a face to its bar centroid; layers returned.</summary>
+    Public Shared Function BarCentre(c As Single, fiw As Single, fi As Single, nBars As Integer, nPerLayer As Integer, sv As Single, ByRef layers As Integer) As Single
         If nPerLayer < 1 Then nPerLayer = 1
         layers = Max(1, CInt(Ceiling(nBars / nPerLayer)))
-        Dim sum As Double = 0, rest As Integer = nBars
-        For j As Integer = 1 To layers
+        Dim sum As Double, rest As Integer = nBars
+        For j = 1 To layers
             Dim nj As Integer = Min(nPerLayer, rest)
             sum += (j - 1) * (fi + sv) * nj
             rest -= nj
@@ -135,19 +128,15 @@ Public Class clsSectionCalc
         Return CSng(c + fiw + fi / 2 + If(nBars > 0, sum / nBars, 0))
     End Function
 
-    ''' <summary>Bars needed for As [m²] of diameter fi [m] (per metre for slab strips: As in m²/m).</summary>
-    Public Shared Function NoOfBars(ByVal As_ As Single, ByVal fi As Single) As Integer
+    ''' <summary>Bars of diameter fi [m] needed for As [m²].</summary>
+    Public Shared Function NoOfBars(As_ As Single, fi As Single) As Integer
         If fi <= 0 Or As_ <= 0 Then Return 0
         Return CInt(Ceiling(As_ / (PI * fi * fi / 4) - 0.000001))
     End Function
 
-    ''' <summary>
-    ''' ULS bending with axial force, rectangular stress block (§4.3). Mface [MNm] positive when face T is
-    ''' in tension, N [MN] tension positive, bBottomT = face T is the bottom, d/d2 [m] depths of the T and
-    ''' compression steel from the compressed edge. Returns As (T), As2 (compression steel) [m²] and x [m].
-    ''' </summary>
-    Public Function ULSAs(ByVal Mface As Single, ByVal N As Single, ByVal bBottomT As Boolean, ByVal d As Single, ByVal d2 As Single,
-                          ByVal fcd As Single, ByVal fyd As Single, ByVal Es As Single, ByVal lambda As Single, ByVal eta As Single, ByVal ecu3 As Single,
+    ''' <summary>ULS bending with axial force, stress block: AsT, As2 [m²], xu [m].</summary>
+    Public Function ULSAs(Mface As Single, N As Single, bBottomT As Boolean, d As Single, d2 As Single,
+                          fcd As Single, fyd As Single, Es As Single, lambda As Single, eta As Single, ecu3 As Single,
                           ByRef AsT As Single, ByRef As2 As Single, ByRef xu As Single) As enumRebarStatusCode
         AsT = 0 : As2 = 0 : xu = 0
         If fyd <= 0 Or fcd <= 0 Or h <= 0 Or bw <= 0 Or d <= 0 Or d > h Or d2 >= d Then Return enumRebarStatusCode.SectionError
@@ -161,13 +150,12 @@ Public Class clsSectionCalc
         End If
         Dim xlim As Double = ecu3 / (ecu3 + fyd / Es) * d
         If lambda * xlim > h Then Return enumRebarStatusCode.SectionError
-        Dim Cl As Double, al As Double
-        ' T at the bottom means the compressed edge is the top.
+        Dim Cl, al As Double
         Block(bBottomT, xlim, fcd, lambda, eta, Cl, al)
         Dim Mlim As Double = Cl * (d - al)
         If Ms <= Mlim Then
             Dim x0 As Double = 0, x1 As Double = xlim, C As Double, a As Double
-            For it As Integer = 1 To 60
+            For it = 1 To 60
                 Dim xm As Double = (x0 + x1) / 2
                 Block(bBottomT, xm, fcd, lambda, eta, C, a)
                 If C * (d - a) < Ms Then x0 = xm Else x1 = xm
@@ -185,37 +173,31 @@ Public Class clsSectionCalc
         Return enumRebarStatusCode.Ok
     End Function
 
-    ''' <summary>Concrete force C = η fcd ∫₀^{λx} b ds [MN] and its depth a [m] from the compressed edge.</summary>
-    Private Sub Block(ByVal bTopC As Boolean, ByVal xu As Double, ByVal fcd As Single, ByVal lambda As Single, ByVal eta As Single, ByRef C As Double, ByRef a As Double)
+    ''' <summary>Concrete force C [MN] and its depth a [m].</summary>
+    Private Sub Block(bTopC As Boolean, xu As Double, fcd As Single, lambda As Single, eta As Single, ByRef C As Double, ByRef a As Double)
         Dim Ar As Double
         EdgeZone(bTopC, lambda * xu, Ar, a)
         C = eta * fcd * Ar
     End Sub
 
-    ''' <summary>State I stresses at the edges [MPa, tension +] for N [MN] and Mc [MNm] about the centroid.</summary>
-    Public Sub StateI(ByVal N As Single, ByVal Mc As Single, ByRef sigTop As Single, ByRef sigBot As Single)
+    ''' <summary>State I edge stresses [MPa, tension +].</summary>
+    Public Sub StateI(N As Single, Mc As Single, ByRef sigTop As Single, ByRef sigBot As Single)
         sigTop = 0 : sigBot = 0
         If A <= 0 Or I <= 0 Then Return
         sigTop = N / A - Mc * zc / I
         sigBot = N / A + Mc * (h - zc) / I
     End Sub
 
-    ''' <summary>
-    ''' State II (§4.4): plane strains, concrete in compression only (Ec), steel Es in both layers (AsTop at
-    ''' aTop from the top, AsBot at aBot from the bottom). N [MN] tension +, Mc [MNm] about the centroid.
-    ''' Returns x = neutral-axis depth from the compressed edge (h: all compressed, 0: all in tension),
-    ''' steel and edge concrete stresses [MPa, tension +]. False when no equilibrium was found.
-    ''' </summary>
-    Public Function StateII(ByVal N As Single, ByVal Mc As Single, ByVal AsTop As Single, ByVal aTop As Single, ByVal AsBot As Single, ByVal aBot As Single,
-                            ByVal Ec As Single, ByVal Es As Single, ByRef xn As Single,
+    ''' <summary>State II stresses [MPa, tension +]; False without equilibrium.</summary>
+    Public Function StateII(N As Single, Mc As Single, AsTop As Single, aTop As Single, AsBot As Single, aBot As Single,
+                            Ec As Single, Es As Single, ByRef xn As Single,
                             ByRef sigsTop As Single, ByRef sigsBot As Single, ByRef sigcTop As Single, ByRef sigcBot As Single) As Boolean
         xn = 0 : sigsTop = 0 : sigsBot = 0 : sigcTop = 0 : sigcBot = 0
         If h <= 0 Or A <= 0 Or Ec <= 0 Then Return False
         If N = 0 And Mc = 0 Then Return True
-        Dim sT As Single, sB As Single
+        Dim sT, sB As Single
         StateI(N, Mc, sT, sB)
         If sT <= 0 And sB <= 0 Then
-            ' All compressed: uncracked section.
             xn = h : sigcTop = sT : sigcBot = sB
             sigsTop = Es / Ec * (sT + (sB - sT) * aTop / h)
             sigsBot = Es / Ec * (sB + (sT - sB) * aBot / h)
@@ -223,7 +205,6 @@ Public Class clsSectionCalc
         End If
         Dim zT As Double = aTop, zB As Double = h - aBot
         If sT > 0 And sB > 0 Then
-            ' All in tension: the steel alone carries N and Mc.
             Dim eb As Double = zB - zc, et As Double = zc - zT
             If eb + et > 0 Then
                 Dim FB As Double = (Mc + N * et) / (eb + et), FT As Double = N - FB
@@ -236,18 +217,18 @@ Public Class clsSectionCalc
             End If
         End If
         Dim bTopC As Boolean = sT < sB
-        Dim nx As Double, mx As Double, g0 As Double, gx As Double, xa As Double, xb As Double
+        Dim nx, mx, g0, gx, xa, xb As Double
         Dim steps As Integer = 200
         xa = h / steps / 100
         NM(bTopC, xa, AsTop, zT, AsBot, zB, Ec, Es, nx, mx)
         g0 = mx * N - nx * Mc
-        Dim found As Boolean = False
-        For k As Integer = 1 To steps
+        Dim found As Boolean
+        For k = 1 To steps
             xb = h * k / steps
             NM(bTopC, xb, AsTop, zT, AsBot, zB, Ec, Es, nx, mx)
             gx = mx * N - nx * Mc
             If Sign(gx) <> Sign(g0) Or gx = 0 Then
-                For it As Integer = 1 To 60
+                For it = 1 To 60
                     Dim xm As Double = (xa + xb) / 2
                     NM(bTopC, xm, AsTop, zT, AsBot, zB, Ec, Es, nx, mx)
                     Dim gm As Double = mx * N - nx * Mc
@@ -261,7 +242,6 @@ Public Class clsSectionCalc
             xa = xb : g0 = gx
         Next
         If Not found Then
-            ' No cracked equilibrium: keep the state I stresses.
             sigcTop = sT : sigcBot = sB
             sigsTop = Es / Ec * (sT + (sB - sT) * aTop / h)
             sigsBot = Es / Ec * (sB + (sT - sB) * aBot / h)
@@ -269,7 +249,6 @@ Public Class clsSectionCalc
         End If
         Dim kap As Double = (N * nx + Mc * mx) / (nx * nx + mx * mx)
         xn = CSng(xb)
-        ' Stress (tension +) at depth z: −E·κ·(x − s), s = distance from the compressed edge.
         Dim sjTop As Double = If(bTopC, zT, h - zT), sjBot As Double = If(bTopC, zB, h - zB)
         sigsTop = CSng(-Es * kap * (xb - sjTop))
         sigsBot = CSng(-Es * kap * (xb - sjBot))
@@ -277,9 +256,9 @@ Public Class clsSectionCalc
         Return True
     End Function
 
-    ''' <summary>Axial force n and moment m about the centroid per unit curvature for a neutral axis x from the compressed edge.</summary>
-    Private Sub NM(ByVal bTopC As Boolean, ByVal xn As Double, ByVal AsTop As Single, ByVal zT As Double, ByVal AsBot As Single, ByVal zB As Double,
-                   ByVal Ec As Single, ByVal Es As Single, ByRef n As Double, ByRef m As Double)
+    ''' <summary>n and m per unit curvature for neutral axis xn.</summary>
+    Private Sub NM(bTopC As Boolean, xn As Double, AsTop As Single, zT As Double, AsBot As Single, zB As Double,
+                   Ec As Single, Es As Single, ByRef n As Double, ByRef m As Double)
         Dim Ar As Double, S As Double, I0 As Double, xc As Double = Min(xn, h)
         If bTopC Then
             Integrate(0, xc, Ar, S, I0)
@@ -298,11 +277,8 @@ Public Class clsSectionCalc
         Next
     End Sub
 
-    ''' <summary>
-    ''' Design anchorage length lbd [m] (§4.5): lb,rqd = (φ/4)(fyd/fbd), fbd = 2.25 η1 η2 fctd,
-    ''' η1 = 0.7 for top bars, lb,min = max(0.3 lb,rqd, 10φ, 0.1 m).
-    ''' </summary>
-    Public Shared Function Lbd(ByVal fi As Single, ByVal fyd As Single, ByVal fctd As Single, ByVal bTopBar As Boolean) As Single
+    ''' <summary>Design anchorage length lbd [m].</summary>
+    Public Shared Function Lbd(fi As Single, fyd As Single, fctd As Single, bTopBar As Boolean) As Single
         If fi <= 0 Or fctd <= 0 Then Return 0
         Dim eta2 As Double = If(fi <= 0.032, 1.0, (0.132 - fi) / 0.1)
         Dim fbd As Double = 2.25 * If(bTopBar, 0.7, 1.0) * eta2 * fctd
@@ -310,11 +286,8 @@ Public Class clsSectionCalc
         Return CSng(Max(lbrqd, Max(0.3 * lbrqd, Max(10 * fi, 0.1))))
     End Function
 
-    ''' <summary>
-    ''' Reinforcement the verifications use at face env (§4.6) [m²]: the provided bars |CurveAsmm2| at
-    ''' the section when that face has bars, else max(ULS, SLS required As) of the line.
-    ''' </summary>
-    Public Shared Function AsCheck(ByVal line As Integer, ByVal i As Integer, ByVal env As enumEnvelope) As Single
+    ''' <summary>Checked reinforcement at face env [m²]: provided, else required.</summary>
+    Public Shared Function AsCheck(line As Integer, i As Integer, env As enumEnvelope) As Single
         Dim X As New List(Of Single), Y As New List(Of Single)
         Dim xs As Single = synolorApp.Construction.Geometry.path.GetScrd(line, i)
         Try
@@ -328,14 +301,14 @@ Public Class clsSectionCalc
         Return Max(uls, sls) / 1000000.0F
     End Function
 
-    ''' <summary>|Y| at x by linear interpolation of the curve (X ascending; the larger value at a jump).</summary>
-    Public Shared Function Interp(ByVal X As List(Of Single), ByVal Y As List(Of Single), ByVal xs As Single) As Single
-        Dim best As Single = 0, hit As Boolean = False
-        For k As Integer = 0 To X.Count - 1
+    ''' <summary>|Y| at xs, linearly interpolated.</summary>
+    Public Shared Function Interp(X As List(Of Single), Y As List(Of Single), xs As Single) As Single
+        Dim best As Single, hit As Boolean
+        For k = 0 To X.Count - 1
             If X(k) = xs Then best = Max(best, Abs(Y(k))) : hit = True
         Next
         If hit Then Return best
-        For k As Integer = 0 To X.Count - 2
+        For k = 0 To X.Count - 2
             If (X(k) < xs And xs < X(k + 1)) Then
                 Return Abs(Y(k)) + (Abs(Y(k + 1)) - Abs(Y(k))) * (xs - X(k)) / (X(k + 1) - X(k))
             End If

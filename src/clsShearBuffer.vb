@@ -1,22 +1,14 @@
-''' <summary>
-''' ULS shear results per (line, section), filled by clsULSShear.Calc, and the curves the shear
-''' diagrams draw from them. Forces are stored in MN, areas in m²/m; the curves give kN and mm²/m.
-''' Every getter appends to the caller's lists and appends nothing for a missing result.
-''' </summary>
+''' <summary>ULS shear results per (line, section) and their curves (kN, mm²/m).</summary>
 Public Class clsShearBuffer
 
-    ''' <summary>
-    ''' Status of one section: Ok, VRd,max exceeded (MAX) or provided stirrups below the demand (PRV).
-    ''' </summary>
+    ''' <summary>Status of one section.</summary>
     Public Enum enumShearStatus
         Ok
         VRdmaxExceeded
         AswProvTooSmall
     End Enum
 
-    ''' <summary>
-    ''' One section's result (m, MN, MPa, m²/m).
-    ''' </summary>
+    ''' <summary>One section's result (m, MN, MPa, m²/m).</summary>
     Public Structure structShearResult
         Public x As Single
         Public NEd As Single
@@ -53,50 +45,42 @@ Public Class clsShearBuffer
         End Get
     End Property
 
-    Public Sub Save(ByVal line As Integer, ByVal section As Integer, ByVal r As structShearResult)
+    Public Sub Save(line As Integer, section As Integer, r As structShearResult)
         m_Buffer(Key(line, section)) = r
     End Sub
 
-    Public Function TryGet(ByVal line As Integer, ByVal section As Integer, ByRef r As structShearResult) As Boolean
+    Public Function TryGet(line As Integer, section As Integer, ByRef r As structShearResult) As Boolean
         Return m_Buffer.TryGetValue(Key(line, section), r)
     End Function
 
-    ''' <summary>
-    ''' Required Asw/s [m²/m], cot θ and cot α of (line, section) for the shift rule; False when absent.
-    ''' </summary>
-    Public Function TryGetCot(ByVal line As Integer, ByVal section As Integer, ByRef Aswreq As Single, ByRef cotTheta As Single, ByRef cotAlpha As Single) As Boolean
+    ''' <summary>Asw/s [m²/m], cot θ, cot α for the shift rule.</summary>
+    Public Function TryGetCot(line As Integer, section As Integer, ByRef Aswreq As Single, ByRef cotTheta As Single, ByRef cotAlpha As Single) As Boolean
         Dim r As structShearResult
         If Not TryGet(line, section, r) Then Return False
         Aswreq = r.Aswreq : cotTheta = r.cotTeta : cotAlpha = r.cotAlfa
         Return True
     End Function
 
-    ''' <summary>
-    ''' True when a result is stored for at least one of the lines.
-    ''' </summary>
-    Public Function HasAny(ByVal lines As List(Of Integer)) As Boolean
+    ''' <summary>True when any of the lines has a result.</summary>
+    Public Function HasAny(lines As List(Of Integer)) As Boolean
         If lines Is Nothing Then Return False
-        For Each k As BufferKey In m_Buffer.Keys
+        For Each k In m_Buffer.Keys
             If lines.Contains(k.Line) Then Return True
         Next
         Return False
     End Function
 
-    ''' <summary>
-    ''' Required stirrups Asw/s in mm²/m, 0 when absent.
-    ''' </summary>
-    Public Function GetAsvmm2(ByVal line As Integer, ByVal section As Integer) As Single
+    ''' <summary>Required Asw/s [mm²/m].</summary>
+    Public Function GetAsvmm2(line As Integer, section As Integer) As Single
         Dim r As structShearResult
         If TryGet(line, section, r) Then Return r.Aswreq * 1000000.0F
         Return 0
     End Function
 
-    ''' <summary>
-    ''' Largest required Asw/s [mm²/m] over all lines, sections below NoOfSections; 0 if empty.
-    ''' </summary>
-    Public Function asvmax(ByVal NoOfSections As Integer) As Single
-        Dim m As Single = 0
-        For Each p As KeyValuePair(Of BufferKey, structShearResult) In m_Buffer
+    ''' <summary>Largest required Asw/s [mm²/m].</summary>
+    Public Function asvmax(NoOfSections As Integer) As Single
+        Dim m As Single
+        For Each p In m_Buffer
             If p.Key.Section < NoOfSections Then m = Math.Max(m, p.Value.Aswreq * 1000000.0F)
         Next
         Return m
@@ -104,59 +88,53 @@ Public Class clsShearBuffer
 
 #Region "Curves of one line"
     ''' <summary>VEd [kN].</summary>
-    Public Sub GetVd(ByVal line As Integer, ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    Public Sub GetVd(line As Integer, NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         LineCurve(line, NoOfSections, X, Y, AddressOf ValVd)
     End Sub
     ''' <summary>s·VRd,c [kN], s = sign of VEd.</summary>
-    Public Sub GetVc(ByVal line As Integer, ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    Public Sub GetVc(line As Integer, NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         LineCurve(line, NoOfSections, X, Y, AddressOf ValVc)
     End Sub
-    ''' <summary>s·VRd,c + VpEd [kN]: the VEd above which stirrups are needed.</summary>
-    Public Sub GetVcpi(ByVal line As Integer, ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    ''' <summary>s·VRd,c + VpEd [kN].</summary>
+    Public Sub GetVcpi(line As Integer, NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         LineCurve(line, NoOfSections, X, Y, AddressOf ValVcpi)
     End Sub
-    ''' <summary>s·VRd,s + VpEd [kN]: resistance of the provided stirrups.</summary>
-    Public Sub GetVs(ByVal line As Integer, ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    ''' <summary>s·VRd,s + VpEd [kN].</summary>
+    Public Sub GetVs(line As Integer, NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         LineCurve(line, NoOfSections, X, Y, AddressOf ValVs)
     End Sub
     ''' <summary>Required Asw/s [mm²/m].</summary>
-    Public Sub GetAsv(ByVal line As Integer, ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    Public Sub GetAsv(line As Integer, NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         LineCurve(line, NoOfSections, X, Y, AddressOf ValAsv)
     End Sub
 #End Region
 
 #Region "Curves over several lines"
-    Public Sub GetVdMax(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    Public Sub GetVdMax(lines As List(Of Integer), NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         Combined(lines, NoOfSections, X, Y, AddressOf ValVd, True)
     End Sub
-    Public Sub GetVdMedel(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    Public Sub GetVdMedel(lines As List(Of Integer), NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         Combined(lines, NoOfSections, X, Y, AddressOf ValVd, False)
     End Sub
-    Public Sub GetVcMedel(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    Public Sub GetVcMedel(lines As List(Of Integer), NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         Combined(lines, NoOfSections, X, Y, AddressOf ValVc, False)
     End Sub
-    Public Sub GetVsMedel(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    Public Sub GetVsMedel(lines As List(Of Integer), NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         Combined(lines, NoOfSections, X, Y, AddressOf ValVs, False)
     End Sub
 
-    ''' <summary>
-    ''' Max Asw/s [mm²/m] over the lines: exactly NoOfSections points when any line has results
-    ''' (a missing line or section counts 0), else nothing. Fatigue.Shear reuses this X.
-    ''' </summary>
-    Public Sub GetAsvMax(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    ''' <summary>Max Asw/s [mm²/m] over the lines.</summary>
+    Public Sub GetAsvMax(lines As List(Of Integer), NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         AsvCombined(lines, NoOfSections, X, Y, True)
     End Sub
-    ''' <summary>Mean Asw/s [mm²/m] over the lines, as GetAsvMax.</summary>
-    Public Sub GetAsvMedel(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    ''' <summary>Mean Asw/s [mm²/m] over the lines.</summary>
+    Public Sub GetAsvMedel(lines As List(Of Integer), NoOfSections As Integer, X As List(Of Single), Y As List(Of Single))
         AsvCombined(lines, NoOfSections, X, Y, False)
     End Sub
 #End Region
 
-    ''' <summary>
-    ''' x of section i for the combined curves: the stored x of the first line in the list with a
-    ''' result there, else the path's scrd of lines(0).
-    ''' </summary>
-    Public Function SectionX(ByVal lines As List(Of Integer), ByVal section As Integer) As Single
+    ''' <summary>x of a section for the combined curves.</summary>
+    Public Function SectionX(lines As List(Of Integer), section As Integer) As Single
         Dim r As structShearResult
         For Each l In lines
             If TryGet(l, section, r) Then Return r.x
@@ -164,33 +142,30 @@ Public Class clsShearBuffer
         Return synolorApp.Construction.Geometry.path.GetScrd(lines(0), section)
     End Function
 
-    Private Shared Function Key(ByVal line As Integer, ByVal section As Integer) As BufferKey
-        Dim k As BufferKey
-        k.Line = line
-        k.Section = section
-        Return k
+    Private Shared Function Key(line As Integer, section As Integer) As BufferKey
+        Return New BufferKey With {.Line = line, .Section = section}
     End Function
 
-    Private Shared Function Sign(ByVal r As structShearResult) As Single
+    Private Shared Function Sign(r As structShearResult) As Single
         Return If(r.VEd < 0, -1.0F, 1.0F)
     End Function
-    Private Shared Function ValVd(ByVal r As structShearResult) As Single
+    Private Shared Function ValVd(r As structShearResult) As Single
         Return r.VEd * 1000.0F
     End Function
-    Private Shared Function ValVc(ByVal r As structShearResult) As Single
+    Private Shared Function ValVc(r As structShearResult) As Single
         Return Sign(r) * r.VRdc * 1000.0F
     End Function
-    Private Shared Function ValVcpi(ByVal r As structShearResult) As Single
+    Private Shared Function ValVcpi(r As structShearResult) As Single
         Return (Sign(r) * r.VRdc + r.VpEd) * 1000.0F
     End Function
-    Private Shared Function ValVs(ByVal r As structShearResult) As Single
+    Private Shared Function ValVs(r As structShearResult) As Single
         Return (Sign(r) * r.VRds + r.VpEd) * 1000.0F
     End Function
-    Private Shared Function ValAsv(ByVal r As structShearResult) As Single
+    Private Shared Function ValAsv(r As structShearResult) As Single
         Return r.Aswreq * 1000000.0F
     End Function
 
-    Private Sub LineCurve(ByVal line As Integer, ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single), ByVal f As Func(Of structShearResult, Single))
+    Private Sub LineCurve(line As Integer, NoOfSections As Integer, X As List(Of Single), Y As List(Of Single), f As Func(Of structShearResult, Single))
         Dim r As structShearResult
         For i = 0 To NoOfSections - 1
             If TryGet(line, i, r) Then
@@ -200,11 +175,7 @@ Public Class clsShearBuffer
         Next
     End Sub
 
-    ''' <summary>
-    ''' Per section: Max = the value of largest magnitude over the lines with a result (sign kept),
-    ''' else the mean of those values; sections without any result are skipped.
-    ''' </summary>
-    Private Sub Combined(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single), ByVal f As Func(Of structShearResult, Single), ByVal bMax As Boolean)
+    Private Sub Combined(lines As List(Of Integer), NoOfSections As Integer, X As List(Of Single), Y As List(Of Single), f As Func(Of structShearResult, Single), bMax As Boolean)
         If lines Is Nothing OrElse lines.Count = 0 Then Exit Sub
         Dim r As structShearResult
         For i = 0 To NoOfSections - 1
@@ -225,7 +196,7 @@ Public Class clsShearBuffer
         Next
     End Sub
 
-    Private Sub AsvCombined(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single), ByVal bMax As Boolean)
+    Private Sub AsvCombined(lines As List(Of Integer), NoOfSections As Integer, X As List(Of Single), Y As List(Of Single), bMax As Boolean)
         If Not HasAny(lines) Then Exit Sub
         For i = 0 To NoOfSections - 1
             Dim sum As Single = 0, best As Single = 0

@@ -1,16 +1,9 @@
-''' <summary>
-''' ULS shear design to EN 1992-1-1 6.2.2 (members without shear reinforcement) and 6.2.3 (with
-''' stirrups at angle alpha). Forces come from Force (MN), results go to
-''' CurrentReinforcment.ShearBuffer.
-''' </summary>
+''' <summary>ULS shear design, EN 1992-1-1 6.2.2 and 6.2.3; results to ShearBuffer.</summary>
 Public Class clsULSShear
 
     Public Force As New clsSectionShearForce_bas
 
-    ''' <summary>
-    ''' Section data one shear check needs (m, m², MPa, MN). AlfaDeg = stirrup angle, TetaProvDeg =
-    ''' strut angle of the provided zone (0 = none), AswProv in m²/m.
-    ''' </summary>
+    ''' <summary>Section data of one shear check (m, m², MPa, MN; AswProv m²/m).</summary>
     Public Structure structShearInput
         Public bw As Single
         Public d As Single
@@ -25,19 +18,15 @@ Public Class clsULSShear
         Public TetaProvDeg As Single
     End Structure
 
-    ''' <summary>
-    ''' Forces of (line, section): kN and kNm for "kN"/"LOKN", else MN. A missing entry gives 0.
-    ''' </summary>
-    Public Sub Load(ByVal line As Integer, ByVal section As Integer, ByRef NEd As Single, ByRef MEd As Single, ByRef VEd As Single, Optional ByVal szEnhet As String = Nothing)
+    ''' <summary>Forces of (line, section); 0 when missing.</summary>
+    Public Sub Load(line As Integer, section As Integer, ByRef NEd As Single, ByRef MEd As Single, ByRef VEd As Single, Optional szEnhet As String = Nothing)
         Dim vp As Single
         NEd = 0 : MEd = 0 : VEd = 0
         If HasForce(line, section) Then Force.Load(line, section, NEd, MEd, VEd, vp, szEnhet)
     End Sub
 
-    ''' <summary>
-    ''' True when Force holds (line, section); Force.Load would show a message box otherwise.
-    ''' </summary>
-    Public Function HasForce(ByVal line As Integer, ByVal section As Integer) As Boolean
+    ''' <summary>True when Force holds (line, section).</summary>
+    Public Function HasForce(line As Integer, section As Integer) As Boolean
         Try
             Return section >= 0 AndAlso section < Force.count(line)
         Catch ex As KeyNotFoundException
@@ -46,7 +35,7 @@ Public Class clsULSShear
     End Function
 
 #Region "Input file"
-    ''' <summary>ULS shear has no parameters of its own (Construction keeps Force).</summary>
+    ''' <summary>No parameters of its own.</summary>
     Public Function Modifierad_SetIndataParam() As Boolean
         Return False
     End Function
@@ -60,9 +49,7 @@ Public Class clsULSShear
         Return Force.Valid() And synolorApp.Construction.CurrentReinforcment.ShearBuffer.Count > 0
     End Function
 
-    ''' <summary>
-    ''' Fills CurrentReinforcment.ShearBuffer for every line in Lines.ULSShear (cleared first).
-    ''' </summary>
+    ''' <summary>Fills ShearBuffer for the ULS shear lines.</summary>
     Public Sub Calc()
         Dim reinf As clsReinforcement = synolorApp.Construction.CurrentReinforcment
         reinf.ShearBuffer.Clear()
@@ -80,14 +67,10 @@ Public Class clsULSShear
         Next
     End Sub
 
-    ''' <summary>
-    ''' Gathers the section data of (line, section) from the model: web width, effective depth of
-    ''' the tension face (bottom when MEd ≥ 0), gross area, Asl after the ShearDim rows, materials
-    ''' and the stirrup zone at x.
-    ''' </summary>
-    Public Function SectionInput(ByVal line As Integer, ByVal section As Integer, ByVal MEd As Single) As structShearInput
+    ''' <summary>Section data of (line, section); tension face bottom when MEd ≥ 0.</summary>
+    Public Function SectionInput(line As Integer, section As Integer, MEd As Single) As structShearInput
         Dim inp As structShearInput
-        Dim cd As clsConcreteDesigner = synolorApp.Construction
+        Dim cd = synolorApp.Construction
         Dim env As enumEnvelope = If(MEd >= 0, enumEnvelope.max, enumEnvelope.min)
         Dim x As Single = cd.Geometry.path.GetScrd(line, section)
         Dim sc As clsSectionCalc = clsSectionCalc.Load(line, section)
@@ -99,11 +82,10 @@ Public Class clsULSShear
         inp.fcd = cd.ConcreteMaterial.fcd
         inp.fywd = cd.DimConcreteULS.Stirrup.fyd
         inp.Asl = Asl(line, section, env, x)
-        ' Stirrup angle and provided stirrups of the zone at x (90° and none without a zone).
         Dim fdiam, fAlfa, fTeta, fSkar As Single
         inp.AlfaDeg = 90
         If cd.CurrentReinforcment.AsShear.Data.GetAsShearDiamBeta(x, fdiam, fAlfa, fTeta, fSkar) AndAlso fAlfa > 0 Then inp.AlfaDeg = fAlfa
-        Dim fAsw As Single, fTetaP As Single = 0
+        Dim fAsw, fTetaP As Single
         If cd.CurrentReinforcment.AsShear.Data.GetAsShearTeta(x, fAsw, fTetaP) Then
             inp.AswProv = fAsw
             inp.TetaProvDeg = fTetaP
@@ -111,25 +93,18 @@ Public Class clsULSShear
         Return inp
     End Function
 
-    ''' <summary>
-    ''' Distance from the face of env (min top, max bottom) to its bar centroid [m]: h − d of the ULS
-    ''' result when stored, else one layer (cover + stirrup φ + φ/2).
-    ''' </summary>
-    Public Shared Function FaceDistance(ByVal line As Integer, ByVal section As Integer, ByVal env As enumEnvelope, ByVal sc As clsSectionCalc) As Single
-        Dim cd As clsConcreteDesigner = synolorApp.Construction
+    ''' <summary>Distance from face env to its bar centroid [m].</summary>
+    Public Shared Function FaceDistance(line As Integer, section As Integer, env As enumEnvelope, sc As clsSectionCalc) As Single
+        Dim cd = synolorApp.Construction
         Dim d As Single = cd.ULSBending.AsCalc.GetD(line, section, env)
         If d > 0 And d < sc.h Then Return sc.h - d
         Return cd.DimConcreteULS.Section.Cover(env = enumEnvelope.min) + cd.DimConcreteULS.Stirrup.fi + cd.DimConcreteULS.Bar(env).fi / 2
     End Function
 
-    ''' <summary>
-    ''' Longitudinal tensile reinforcement for rho_l [m²] (decision D3): the last ShearDim row whose
-    ''' 1-based range holds the section gives Aso, beta·As,req (ULS) or ki·Aso(provided, anchored);
-    ''' without a row the provided anchored bars (0 before bars exist).
-    ''' </summary>
-    Public Function Asl(ByVal line As Integer, ByVal section As Integer, ByVal env As enumEnvelope, ByVal x As Single) As Single
-        Dim cd As clsConcreteDesigner = synolorApp.Construction
-        Dim row As clsShearDim = Nothing
+    ''' <summary>Tensile reinforcement for rho_l [m²], from the last matching ShearDim row.</summary>
+    Public Function Asl(line As Integer, section As Integer, env As enumEnvelope, x As Single) As Single
+        Dim cd = synolorApp.Construction
+        Dim row As clsShearDim
         For Each sd In cd.CurrentReinforcment.ShearDimList
             If section + 1 >= sd.SectionFrom.num And section + 1 <= sd.SectionToo.num Then row = sd
         Next
@@ -142,10 +117,8 @@ Public Class clsULSShear
         Return aso
     End Function
 
-    ''' <summary>
-    ''' |CurveAsomm2| of the face at x [m²], interpolated on the curve's points.
-    ''' </summary>
-    Private Function AnchoredAs(ByVal line As Integer, ByVal env As enumEnvelope, ByVal x As Single) As Single
+    ''' <summary>|CurveAsomm2| of the face at x [m²].</summary>
+    Private Function AnchoredAs(line As Integer, env As enumEnvelope, x As Single) As Single
         Dim xs As New List(Of Single), ys As New List(Of Single)
         synolorApp.Construction.CurrentReinforcment.AsBending.CurveAsomm2(line, env, xs, ys)
         If xs.Count = 0 Then Return 0
@@ -159,11 +132,8 @@ Public Class clsULSShear
         Return Math.Abs(ys(ys.Count - 1)) / 1000000.0F
     End Function
 
-    ''' <summary>
-    ''' VRd,c of 6.2.2(1) (6.2.a/b) [MN] with NEd (tension +): k ≤ 2, rho_l ≤ 0.02,
-    ''' sigma_cp = min(-NEd/Ac, 0.2 fcd) (tension gives a negative value), never below 0.
-    ''' </summary>
-    Public Shared Function VRdc(ByVal inp As structShearInput, ByVal NEd As Single, Optional ByRef rhol As Single = 0, Optional ByRef sigmacp As Single = 0) As Single
+    ''' <summary>VRd,c (6.2.a/b) [MN], NEd tension +.</summary>
+    Public Shared Function VRdc(inp As structShearInput, NEd As Single, Optional ByRef rhol As Single = 0, Optional ByRef sigmacp As Single = 0) As Single
         If inp.bw <= 0 Or inp.d <= 0 Then Return 0
         Dim k As Double = Math.Min(1 + Math.Sqrt(0.2 / inp.d), 2.0)
         rhol = CSng(Math.Min(inp.Asl / (inp.bw * inp.d), 0.02))
@@ -173,21 +143,14 @@ Public Class clsULSShear
         Return CSng(Math.Max(Math.Max(v1, v2), 0))
     End Function
 
-    ''' <summary>
-    ''' VRd,max of (6.14) [MN] for cot θ, cot α (αcw = 1, ν = 0.6(1 − fck/250), z = 0.9d).
-    ''' </summary>
-    Public Shared Function VRdmax(ByVal inp As structShearInput, ByVal cotTeta As Double, ByVal cotAlfa As Double) As Single
+    ''' <summary>VRd,max (6.14) [MN].</summary>
+    Public Shared Function VRdmax(inp As structShearInput, cotTeta As Double, cotAlfa As Double) As Single
         Dim nu As Double = 0.6 * (1 - inp.fck / 250)
         Return CSng(inp.bw * 0.9 * inp.d * nu * inp.fcd * (cotTeta + cotAlfa) / (1 + cotTeta * cotTeta))
     End Function
 
-    ''' <summary>
-    ''' The shear check of one section, 6.2.2 and 6.2.3 (forces in MN, tension +). V' = VEd − VpEd.
-    ''' |V'| ≤ VRd,c: no stirrups, cot θ = 2.5. Else cot θ = the largest value in [1, 2.5] with
-    ''' |V'| ≤ VRd,max (cot θ = 1 and status MAX when none), Asw/s = |V'|/(z fywd (cot θ + cot α) sin α).
-    ''' The provided stirrups give VRd,s with their own θ (cot θ clipped to [1, 2.5]).
-    ''' </summary>
-    Public Shared Function ShearSection(ByVal inp As structShearInput, ByVal NEd As Single, ByVal VEd As Single, ByVal VpEd As Single) As clsShearBuffer.structShearResult
+    ''' <summary>Shear check of one section, 6.2.2/6.2.3 (MN, tension +).</summary>
+    Public Shared Function ShearSection(inp As structShearInput, NEd As Single, VEd As Single, VpEd As Single) As clsShearBuffer.structShearResult
         Dim r As New clsShearBuffer.structShearResult
         Dim alfa As Double = inp.AlfaDeg * Math.PI / 180
         Dim cotA As Double = If(Math.Abs(inp.AlfaDeg - 90) < 0.001, 0, 1 / Math.Tan(alfa))
@@ -207,7 +170,7 @@ Public Class clsULSShear
                 cotT = 1.0
                 r.Status = clsShearBuffer.enumShearStatus.VRdmaxExceeded
             Else
-                ' VRd,max falls with cot θ on [1, 2.5] (α ≤ 90°): bisection for VRd,max = |V'|.
+                ' Bisection for VRd,max = |V'|.
                 Dim lo As Double = 1.0, hi As Double = 2.5
                 For it = 1 To 60
                     Dim m As Double = (lo + hi) / 2
@@ -230,11 +193,9 @@ Public Class clsULSShear
         Return r
     End Function
 
-    ''' <summary>
-    ''' Report table of calc.md §14.5: one row per line and section.
-    ''' </summary>
-    Public Sub Result(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer)
-        Dim sv As Boolean = (clsfrm.CurrentLanguage = enumLanguage.Sv)
+    ''' <summary>Report table.</summary>
+    Public Sub Result(lines As List(Of Integer), NoOfSections As Integer)
+        Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         Dim buffer As clsShearBuffer = synolorApp.Construction.CurrentReinforcment.ShearBuffer
         Dim ends() As Integer = {4, 8, 14, 19, 24, 30, 37, 44, 51, 56, 62, 68, 75, 82, 86}
         Dim h1() As String = If(sv,
@@ -245,30 +206,30 @@ Public Class clsULSShear
             {" no", " no", "m", "mm", "%", "MPa", "kN", "kN", "kN", "θ", "mm2/m", "mm2/m", "kN", "kN", ""})
         Dim fmt() As String = {"A", "I4", "F6.2", "I5", "F5.2", "F6.2", "F7.1", "F7.1", "F7.1", "F5.2", "I6", "I6", "F7.1", "F7.1", "1X", "A"}
         Dim r As clsShearBuffer.structShearResult
-
-        synolorApp.Doc.AddRows(2)
-        synolorApp.Doc.AddText(If(sv, "ULS, Tvärkraft, 6.2.2 och 6.2.3....@", "ULS, Shear design, 6.2.2 and 6.2.3....@"))
-        synolorApp.Doc.BeginTable(5)
+        Dim doc = synolorApp.Doc
+        doc.AddRows(2)
+        doc.AddText(If(sv, "ULS, Tvärkraft, 6.2.2 och 6.2.3....@", "ULS, Shear design, 6.2.2 and 6.2.3....@"))
+        doc.BeginTable(5)
         For Each line In lines
             For i = 0 To NoOfSections - 1
                 If synolorApp.Construction.Reportstd.omUtSnitt(i) AndAlso buffer.TryGet(line, i, r) Then
-                    If synolorApp.Doc.PrintHeading(1) Then
-                        synolorApp.Doc.AddRows(1)
-                        synolorApp.Doc.AddText(HeadRow(h1, ends))
-                        synolorApp.Doc.AddText(HeadRow(h2, ends))
+                    If doc.PrintHeading(1) Then
+                        doc.AddRows(1)
+                        doc.AddText(HeadRow(h1, ends))
+                        doc.AddText(HeadRow(h2, ends))
                     End If
-                    synolorApp.Doc.AddWrite(fmt, New Object() {clsLines.desc4(line), i + 1, r.x, r.d * 1000, r.rhol * 100, r.sigmacp,
+                    doc.AddWrite(fmt, New Object() {clsLines.desc4(line), i + 1, r.x, r.d * 1000, r.rhol * 100, r.sigmacp,
                         r.VEd * 1000, r.VpEd * 1000, r.VRdc * 1000, r.cotTeta, r.Aswreq * 1000000.0, r.Aswprov * 1000000.0,
                         r.VRds * 1000, r.VRdmax * 1000, StatusCode(r.Status)})
                 End If
             Next
         Next
-        synolorApp.Doc.EndTable()
-        synolorApp.Doc.AddText(If(sv, "MAX = VRd,max överskriden, PRV = inlagd Asw/s < erforderlig",
-                                      "MAX = VRd,max exceeded, PRV = provided Asw/s < required"))
+        doc.EndTable()
+        doc.AddText(If(sv, "MAX = VRd,max överskriden, PRV = inlagd Asw/s < erforderlig",
+                           "MAX = VRd,max exceeded, PRV = provided Asw/s < required"))
     End Sub
 
-    Public Shared Function StatusCode(ByVal e As clsShearBuffer.enumShearStatus) As String
+    Public Shared Function StatusCode(e As clsShearBuffer.enumShearStatus) As String
         Select Case e
             Case clsShearBuffer.enumShearStatus.VRdmaxExceeded : Return "MAX"
             Case clsShearBuffer.enumShearStatus.AswProvTooSmall : Return "PRV"
@@ -276,10 +237,8 @@ Public Class clsULSShear
         End Select
     End Function
 
-    ''' <summary>
-    ''' A heading row with each name right-aligned to the end column of its value.
-    ''' </summary>
-    Public Shared Function HeadRow(ByVal names() As String, ByVal ends() As Integer) As String
+    ''' <summary>Heading row, names right-aligned to their end columns.</summary>
+    Public Shared Function HeadRow(names() As String, ends() As Integer) As String
         Dim s As String = ""
         For k = 0 To names.Length - 1
             Dim n As String = names(k)
