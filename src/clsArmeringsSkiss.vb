@@ -1,18 +1,9 @@
-''' <summary>
-''' Reinforcement sketch of the current line as an ASCII DXF (R12) file in millimetres: the beam's
-''' elevation outline, the provided bars and stirrup zones with their labels, and the length as a
-''' dimension line. Draw builds the entities from the model, writefile writes them to FilePath.
-''' </summary>
+''' <summary>Reinforcement sketch of the current line as an ASCII DXF (R12) file in mm.</summary>
 Public Class clsArmeringsSkiss
-
     Private Structure DxfEntity
         Dim Layer As enumDXF_Layers
         Dim bText As Boolean
-        Dim x1 As Double
-        Dim y1 As Double
-        Dim x2 As Double
-        Dim y2 As Double
-        Dim Hojd As Double
+        Dim x1, y1, x2, y2, Hojd As Double
         Dim Justering As enumHorizontalDxfText
         Dim Text As String
     End Structure
@@ -20,10 +11,7 @@ Public Class clsArmeringsSkiss
     Public FilePath As String = ""
     Private m_Entities As New List(Of DxfEntity)
 
-    ''' <summary>
-    ''' Builds the sketch from the model. Top bars are stacked in rows above the top edge, bottom
-    ''' bars below the bottom edge, the stirrup zones below them and the dimension line at the bottom.
-    ''' </summary>
+    ''' <summary>Builds the sketch from the model.</summary>
     Public Sub Draw()
         m_Entities.Clear()
         Dim reinf As clsReinforcement = synolorApp.Construction.CurrentReinforcment
@@ -41,7 +29,6 @@ Public Class clsArmeringsSkiss
             yTop.Add(hok * 1000.0)
             yBot.Add(-huk * 1000.0)
         Next
-        ' Outline: the top edge, the bottom edge and the two end faces.
         For s As Integer = 0 To xs.Count - 2
             AddLine(enumDXF_Layers.eDXF_Layer_Geometri, xs(s), yTop(s), xs(s + 1), yTop(s + 1))
             AddLine(enumDXF_Layers.eDXF_Layer_Geometri, xs(s), yBot(s), xs(s + 1), yBot(s + 1))
@@ -53,11 +40,10 @@ Public Class clsArmeringsSkiss
         Dim zTop As Double = If(yTop.Count > 0, yTop.Max(), 0.0)
         Dim zBot As Double = If(yBot.Count > 0, yBot.Min(), 0.0)
 
-        ' Bars, labelled as the main view labels them.
         Dim lstAntal As New List(Of Integer), lstAs As New List(Of Single), lstXBeg As New List(Of Single)
         Dim lstXEnd As New List(Of Single), lstDiam As New List(Of Single)
         reinf.AsBending.GetBendingList(lstAntal, lstAs, lstXBeg, lstXEnd, lstDiam)
-        ' Each bar goes in the first row of its edge where it overlaps no other bar.
+        ' First row of its edge where the bar overlaps none.
         Dim radTop As New List(Of List(Of Single())), radBot As New List(Of List(Of Single()))
         For i As Integer = 0 To lstAntal.Count - 1
             Dim rader As List(Of List(Of Single())) = If(lstAs(i) > 0, radTop, radBot)
@@ -80,7 +66,6 @@ Public Class clsArmeringsSkiss
             AddText((lstXBeg(i) + lstXEnd(i)) * 500.0, z + 0.4 * th, th, text)
         Next
 
-        ' Stirrup zones, one row below the bottom bars, with end ticks.
         Dim zZon As Double = zBot - (radBot.Count + 1) * gap
         With reinf.AsShear.Data
             For i As Integer = 0 To .count() - 1
@@ -94,7 +79,6 @@ Public Class clsArmeringsSkiss
             Next
         End With
 
-        ' The length as a dimension line with ticks and its text.
         Dim zMatt As Double = zZon - gap
         AddLine(enumDXF_Layers.eDXF_Layer_Geometri, 0, zMatt, L, zMatt)
         AddLine(enumDXF_Layers.eDXF_Layer_Geometri, -0.5 * th, zMatt - 0.5 * th, 0.5 * th, zMatt + 0.5 * th)
@@ -102,26 +86,20 @@ Public Class clsArmeringsSkiss
         AddText(L / 2, zMatt + 0.4 * th, th, Format(L, "0"))
     End Sub
 
-    Private Sub AddLine(ByVal layer As enumDXF_Layers, ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double)
+    Private Sub AddLine(layer As enumDXF_Layers, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
         m_Entities.Add(New DxfEntity With {.Layer = layer, .x1 = x1, .y1 = y1, .x2 = x2, .y2 = y2})
     End Sub
 
-    Private Sub AddText(ByVal x As Double, ByVal y As Double, ByVal hojd As Double, ByVal text As String)
+    Private Sub AddText(x As Double, y As Double, hojd As Double, text As String)
         m_Entities.Add(New DxfEntity With {.Layer = enumDXF_Layers.eDXF_Layer_Text, .bText = True, .x1 = x, .y1 = y,
                        .Hojd = hojd, .Justering = enumHorizontalDxfText.eDxf_Center, .Text = text})
     End Sub
 
-    ''' <summary>
-    ''' Layer name of the enum member without its prefix: eDXF_Layer_Armering gives "Armering".
-    ''' </summary>
-    Private Shared Function LayerName(ByVal layer As enumDXF_Layers) As String
+    Private Shared Function LayerName(layer As enumDXF_Layers) As String
         Return layer.ToString().Replace("eDXF_Layer_", "")
     End Function
 
-    ''' <summary>
-    ''' Writes the entities of the last Draw to FilePath: HEADER, TABLES (LTYPE CONTINUOUS and one
-    ''' LAYER per layer used), ENTITIES (LINE and TEXT), EOF.
-    ''' </summary>
+    ''' <summary>Writes the entities of the last Draw to FilePath.</summary>
     Public Sub writefile()
         Dim sb As New System.Text.StringBuilder()
         Dim minX As Double = 0, minY As Double = 0, maxX As Double = 0, maxY As Double = 0
@@ -172,11 +150,11 @@ Public Class clsArmeringsSkiss
         File.WriteAllText(FilePath, sb.ToString(), System.Text.Encoding.ASCII)
     End Sub
 
-    Private Shared Sub Grupp(ByVal sb As System.Text.StringBuilder, ByVal kod As Integer, ByVal varde As String)
+    Private Shared Sub Grupp(sb As System.Text.StringBuilder, kod As Integer, varde As String)
         sb.Append(kod.ToString().PadLeft(3)).Append(vbCrLf).Append(varde).Append(vbCrLf)
     End Sub
 
-    Private Shared Sub Grupp(ByVal sb As System.Text.StringBuilder, ByVal kod As Integer, ByVal varde As Double)
+    Private Shared Sub Grupp(sb As System.Text.StringBuilder, kod As Integer, varde As Double)
         Grupp(sb, kod, varde.ToString("0.0##", Globalization.CultureInfo.InvariantCulture))
     End Sub
 End Class

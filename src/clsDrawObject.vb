@@ -1,9 +1,4 @@
-''' <summary>
-''' One drawn item of a view or diagram. A primitive (Linje, Diagram, ArmJarn, ...) records its data
-''' relative to the origin O = (xstartpaper + xstartgeom, zstartpaper + zstartgeom), z downward;
-''' Plot draws it with the colour, thickness and text settings current at that time. An object with
-''' only a text draws that text at O.
-''' </summary>
+''' <summary>One drawn item, relative to O = (xstartpaper + xstartgeom, zstartpaper + zstartgeom), z down.</summary>
 Public Class clsDrawObject
     Private Enum enumKind
         eIngen
@@ -26,64 +21,54 @@ Public Class clsDrawObject
     Private Const Tol As Single = 3
     Private Const MaxKrd As Single = 1000000.0F
 
-    Private m_kind As enumKind = enumKind.eIngen
-    ''' <summary>Local points of lines, polylines, curves and the polygon.</summary>
+    Private m_kind As enumKind
     Private m_pts As PointF() = New PointF() {}
-    ''' <summary>Length in drawing units (scale applied) of bars, lines, axes and dimension lines.</summary>
     Private m_len As Single
     Private m_label As String = ""
     Private m_n As Integer
     Private m_tic As Single
     Private m_skala As Single
     Private m_textSide As Integer
-    Private m_trnKrd As New clsTrnKrd
-    ''' <summary>Text as filled outlines (printing: Mono's printer places DrawString text off the drawing).</summary>
+    ' Text as outlines when printing: Mono's printer puts DrawString text off the drawing.
     Private m_bTextPath As Boolean
 
-    Public Property xstartpaper As Single = 0
-    Public Property zstartpaper As Single = 0
-    Public Property xstartgeom As Single = 0
-    Public Property zstartgeom As Single = 0
-    ''' <summary>Size of symbols and of the automatic text size.</summary>
+    Public Property xstartpaper As Single
+    Public Property zstartpaper As Single
+    Public Property xstartgeom As Single
+    Public Property zstartgeom As Single
+    ''' <summary>Symbol size and automatic text size.</summary>
     Public Property PixelPerPappersmm As Single = 1
-    ''' <summary>Width of the window drawn in (stored only).</summary>
     Public Property xwindow As Single
-    Public Property LineColour As enumFarg = enumFarg.eBlack
+    Public Property LineColour As enumFarg
     Public Property FillColour As enumFarg = enumFarg.eTransparent
-    Public Property LinjeTjocklek As enumLinjeTjocklek = enumLinjeTjocklek.efin
-    ''' <summary>Em height in drawing units; 0 means 10 * PixelPerPappersmm.</summary>
-    Public Property TextSize As Single = 0
-    Public Property AlignHorizontalText As enumAlignHorizontalText = enumAlignHorizontalText.eLeft
-    Public Property AlignVerticalText As enumAlignVerticalText = enumAlignVerticalText.eBaseline
+    Public Property LinjeTjocklek As enumLinjeTjocklek
+    ''' <summary>Em height; 0 means 10 * PixelPerPappersmm.</summary>
+    Public Property TextSize As Single
+    Public Property AlignHorizontalText As enumAlignHorizontalText
+    Public Property AlignVerticalText As enumAlignVerticalText
     Public Property text As String = ""
-    ''' <summary>Index of the data row (bar, stirrup zone, fatigue segment) the object shows.</summary>
+    ''' <summary>Index of the data row the object shows.</summary>
     Public Property Id As Integer = -1
-    Public Property DiagramTyp As enumDiagramTyp = enumDiagramTyp.eingen
+    Public Property DiagramTyp As enumDiagramTyp
 
 #Region "Hit test"
-    ''' <summary>x of the origin O, in drawing units.</summary>
     Public ReadOnly Property lxstart As Single
         Get
             Return xstartpaper + xstartgeom
         End Get
     End Property
-    ''' <summary>z of the origin O, in drawing units.</summary>
     Public ReadOnly Property lzstart As Single
         Get
             Return zstartpaper + zstartgeom
         End Get
     End Property
-    ''' <summary>True when a point must go through TrnKrd before Klickad; no object sets it.</summary>
+    ''' <summary>True when a point must go through TrnKrd before Klickad.</summary>
     Public ReadOnly Property bTransform As Boolean
         Get
             Return False
         End Get
     End Property
-    Public ReadOnly Property TrnKrd As clsTrnKrd
-        Get
-            Return m_trnKrd
-        End Get
-    End Property
+    Public ReadOnly Property TrnKrd As New clsTrnKrd
     Public ReadOnly Property bArmJarn As Boolean
         Get
             Return m_kind = enumKind.eArmJarn
@@ -100,11 +85,8 @@ Public Class clsDrawObject
         End Get
     End Property
 
-    ''' <summary>
-    ''' True if the local point (relative to O, drawing units) hits a bar (with its label above),
-    ''' a stirrup zone, the beam polygon or a line. Other kinds are never hit.
-    ''' </summary>
-    Public Function Klickad(ByVal x As Integer, ByVal y As Integer) As Boolean
+    ''' <summary>True if the local point hits a bar, zone, polygon or line.</summary>
+    Public Function Klickad(x As Integer, y As Integer) As Boolean
         Try
             Select Case m_kind
                 Case enumKind.eArmJarn, enumKind.eBygel
@@ -130,20 +112,18 @@ Public Class clsDrawObject
 #End Region
 
 #Region "Primitives"
-    ''' <summary>Horizontal line from O, lengd * scale long.</summary>
-    Public Sub Linje(ByVal scale As Single, ByVal lengd As Single)
+    Public Sub Linje(scale As Single, lengd As Single)
         m_kind = enumKind.eLinje
         m_len = lengd * scale
     End Sub
 
-    ''' <summary>Open polyline through (x*scale, z*scale); the lists are copied.</summary>
-    Public Sub PolyLinje(ByVal scale As Single, ByVal x As List(Of Single), ByVal z As List(Of Single))
+    Public Sub PolyLinje(scale As Single, x As List(Of Single), z As List(Of Single))
         m_kind = enumKind.ePolyLinje
         m_pts = Punkter(x, z, scale, scale)
     End Sub
 
-    ''' <summary>Filled polygon through (xy(0,k), xy(1,k)) * scale for k = iFirst..iLast.</summary>
-    Public Sub Geometri(ByVal iFirst As Integer, ByVal scale As Single, ByVal xy(,) As Single, ByVal iLast As Integer, ByVal bFlag As Boolean)
+    ''' <summary>Filled polygon through xy(.,k) * scale, k = iFirst..iLast.</summary>
+    Public Sub Geometri(iFirst As Integer, scale As Single, xy(,) As Single, iLast As Integer, bFlag As Boolean)
         m_kind = enumKind.eGeometri
         Dim lst As New List(Of PointF)
         If xy IsNot Nothing Then
@@ -154,80 +134,78 @@ Public Class clsDrawObject
         m_pts = lst.ToArray()
     End Sub
 
-    ''' <summary>Curve through (x*xscale, -y*yscale): values are plotted upward. The lists are copied.</summary>
-    Public Sub Diagram(ByVal typ As enumDiagramTyp, ByVal xscale As Single, ByVal yscale As Single, ByVal x As List(Of Single), ByVal y As List(Of Single))
+    ''' <summary>Curve through (x*xscale, -y*yscale).</summary>
+    Public Sub Diagram(typ As enumDiagramTyp, xscale As Single, yscale As Single, x As List(Of Single), y As List(Of Single))
         m_kind = enumKind.eDiagram
         m_pts = Punkter(x, y, xscale, -yscale)
     End Sub
 
-    ''' <summary>Dimension line of lengd * scale with its label (text, or the length in m) above (0) or below (1).</summary>
-    Public Sub MattLinjexy(ByVal scale As Single, ByVal lengd As Single, Optional ByVal text As String = "", Optional ByVal textSide As Integer = 0)
+    ''' <summary>Dimension line, label (text or length in m) above (0) or below (1).</summary>
+    Public Sub MattLinjexy(scale As Single, lengd As Single, Optional text As String = "", Optional textSide As Integer = 0)
         m_kind = enumKind.eMattLinje
         m_len = lengd * scale
         m_label = If(String.IsNullOrEmpty(text), lengd.ToString("0.00") & " m", text)
         m_textSide = textSide
     End Sub
 
-    ''' <summary>Support triangle with its apex at O, labelled text and n under it.</summary>
-    Public Sub Upplag(ByVal n As Integer, ByVal text As String)
+    ''' <summary>Support triangle, apex at O, labelled text and n.</summary>
+    Public Sub Upplag(n As Integer, text As String)
         m_kind = enumKind.eUpplag
         m_label = text & n.ToString()
     End Sub
 
-    ''' <summary>A cross at O marking a section.</summary>
     Public Sub Kryss()
         m_kind = enumKind.eKryss
     End Sub
 
-    ''' <summary>Legend row n: a colour box in LineColour and the text.</summary>
-    Public Sub Legend(ByVal n As Integer, ByVal text As String)
+    ''' <summary>Legend row n: colour box and text.</summary>
+    Public Sub Legend(n As Integer, text As String)
         m_kind = enumKind.eLegend
         m_n = n
         m_label = If(text, "")
     End Sub
 
-    ''' <summary>Frame round legend rows 0..n; text (the last row) sets the width.</summary>
-    Public Sub LegendRam(ByVal n As Integer, ByVal text As String)
+    ''' <summary>Frame round legend rows 0..n; text sets the width.</summary>
+    Public Sub LegendRam(n As Integer, text As String)
         m_kind = enumKind.eLegendRam
         m_n = n
         m_label = If(text, "")
     End Sub
 
-    ''' <summary>Horizontal axis from O, lengd * scale long.</summary>
-    Public Sub Xaxel(ByVal scale As Single, ByVal lengd As Single)
+    Public Sub Xaxel(scale As Single, lengd As Single)
         m_kind = enumKind.eXaxel
         m_len = lengd * scale
     End Sub
 
-    ''' <summary>Vertical value axis of lengd value units (negative downward) with ticks every tic, labelled to the right.</summary>
-    Public Sub Zaxel(ByVal skala As Single, ByVal tic As Single, ByVal lengd As Single)
+    ''' <summary>Vertical value axis of lengd units, labelled ticks every tic.</summary>
+    Public Sub Zaxel(skala As Single, tic As Single, lengd As Single)
         m_kind = enumKind.eZaxel
         m_skala = skala
         m_tic = tic
         m_len = lengd
     End Sub
 
-    ''' <summary>Frame round the whole window (absolute, O is ignored).</summary>
-    Public Sub PappersRam(ByVal xwindow As Integer, ByVal zwindow As Integer)
+    ''' <summary>Frame round the window (O ignored).</summary>
+    Public Sub PappersRam(xwindow As Integer, zwindow As Integer)
         m_kind = enumKind.ePappersRam
         m_pts = {New PointF(0, 0), New PointF(xwindow - 1, 0), New PointF(xwindow - 1, zwindow - 1), New PointF(0, zwindow - 1), New PointF(0, 0)}
     End Sub
 
-    ''' <summary>A longitudinal bar of lengd * scale with its label; right-click opens the bar.</summary>
-    Public Sub ArmJarn(ByVal scale As Single, ByVal lengd As Single, ByVal text As String)
+    ''' <summary>A bar with its label.</summary>
+    Public Sub ArmJarn(scale As Single, lengd As Single, text As String)
         m_kind = enumKind.eArmJarn
         m_len = lengd * scale
         m_label = If(text, "")
     End Sub
 
-    ''' <summary>A stirrup zone of lengd * scale with its label; right-click opens the zone.</summary>
-    Public Sub Bygel(ByVal scale As Single, ByVal lengd As Single, ByVal text As String)
+    ''' <summary>A stirrup zone with its label.</summary>
+    Public Sub Bygel(scale As Single, lengd As Single, text As String)
         m_kind = enumKind.eBygel
         m_len = lengd * scale
         m_label = If(text, "")
     End Sub
 
-    Private Shared Function Punkter(ByVal x As List(Of Single), ByVal y As List(Of Single), ByVal xscale As Single, ByVal yscale As Single) As PointF()
+    Private Shared Function Punkter(x As List(Of Single), y As List(Of Single), xscale As Single, yscale As Single) As PointF()
         Dim lst As New List(Of PointF)
         If x IsNot Nothing AndAlso y IsNot Nothing Then
             For k As Integer = 0 To Math.Min(x.Count, y.Count) - 1
@@ -245,28 +223,25 @@ Public Class clsDrawObject
         Return If(ts > 0, ts, 10)
     End Function
 
-    Private Shared Function Ok(ByVal p As PointF) As Boolean
+    Private Shared Function Ok(p As PointF) As Boolean
         Return Not (Single.IsNaN(p.X) OrElse Single.IsNaN(p.Y) OrElse Single.IsInfinity(p.X) OrElse Single.IsInfinity(p.Y))
     End Function
 
-    Private Shared Function Klamp(ByVal p As PointF) As PointF
+    Private Shared Function Klamp(p As PointF) As PointF
         Return New PointF(Math.Max(-MaxKrd, Math.Min(MaxKrd, p.X)), Math.Max(-MaxKrd, Math.Min(MaxKrd, p.Y)))
     End Function
 
-    Private Shared Function Rena(ByVal pts As IEnumerable(Of PointF)) As PointF()
+    Private Shared Function Rena(pts As IEnumerable(Of PointF)) As PointF()
         Return pts.Where(AddressOf Ok).Select(AddressOf Klamp).ToArray()
     End Function
 
-    Private Shared Sub Linjer(ByVal g As Graphics, ByVal pen As Pen, ByVal ParamArray pts As PointF())
+    Private Shared Sub Linjer(g As Graphics, pen As Pen, ParamArray pts As PointF())
         Dim p As PointF() = Rena(pts)
         If p.Length >= 2 Then g.DrawLines(pen, p)
     End Sub
 
-    ''' <summary>
-    ''' Draws the object. For the printer (bPrinter) text is drawn as outlines, which follow the page
-    ''' transform as the lines do.
-    ''' </summary>
-    Public Sub Plot(ByVal g As Graphics, ByVal bScreen As Boolean, ByVal bPrinter As Boolean)
+    ''' <summary>Draws the object; text as outlines for the printer.</summary>
+    Public Sub Plot(g As Graphics, bScreen As Boolean, bPrinter As Boolean)
         If m_kind = enumKind.eIngen AndAlso String.IsNullOrEmpty(text) Then Return
         m_bTextPath = bPrinter
         Dim st As Drawing2D.GraphicsState = Nothing
@@ -352,8 +327,7 @@ Public Class clsDrawObject
         End Try
     End Sub
 
-    ''' <summary>Draws s with its box placed at (x, z) by the two alignments.</summary>
-    Private Sub SkrivText(ByVal g As Graphics, ByVal font As Font, ByVal brush As Brush, ByVal s As String, ByVal x As Single, ByVal z As Single, ByVal ah As enumAlignHorizontalText, ByVal av As enumAlignVerticalText)
+    Private Sub SkrivText(g As Graphics, font As Font, brush As Brush, s As String, x As Single, z As Single, ah As enumAlignHorizontalText, av As enumAlignVerticalText)
         If String.IsNullOrEmpty(s) OrElse Single.IsNaN(x) OrElse Single.IsNaN(z) Then Return
         Dim sz As SizeF = TextBox(g, font, s)
         Select Case ah
@@ -379,14 +353,13 @@ Public Class clsDrawObject
         End If
     End Sub
 
-    Private Shared Function TextPath(ByVal font As Font, ByVal s As String) As Drawing2D.GraphicsPath
+    Private Shared Function TextPath(font As Font, s As String) As Drawing2D.GraphicsPath
         Dim gp As New Drawing2D.GraphicsPath()
         gp.AddString(s, font.FontFamily, CInt(FontStyle.Regular), font.Size, New PointF(0, 0), StringFormat.GenericDefault)
         Return gp
     End Function
 
-    ''' <summary>Size of the text box of s in drawing units (from the outline when printing).</summary>
-    Private Function TextBox(ByVal g As Graphics, ByVal font As Font, ByVal s As String) As SizeF
+    Private Function TextBox(g As Graphics, font As Font, s As String) As SizeF
         If Not m_bTextPath Then Return g.MeasureString(s, font)
         Dim ff As FontFamily = font.FontFamily
         Using gp As Drawing2D.GraphicsPath = TextPath(font, s)

@@ -1,14 +1,9 @@
-''' <summary>
-''' The rows of a text file, read at once and handed out one by one (CSV import).
-''' </summary>
+''' <summary>The rows of a text file, handed out one by one.</summary>
 Public Class clsFileXMLBuffert
     Public Property FilePath As String
     Private m_szRows As New List(Of String)
     Private m_iRow As Integer
 
-    ''' <summary>
-    ''' Reads all rows of FilePath; a missing file gives no rows.
-    ''' </summary>
     Public Sub ReadFile()
         m_szRows.Clear()
         m_iRow = 0
@@ -21,9 +16,7 @@ Public Class clsFileXMLBuffert
         m_iRow = 0
     End Sub
 
-    ''' <summary>
-    ''' The next row in szRow; False after the last.
-    ''' </summary>
+    ''' <summary>The next row; False after the last.</summary>
     Public Function GetRow(ByRef szRow As String) As Boolean
         If m_iRow >= m_szRows.Count Then Return False
         szRow = m_szRows(m_iRow)

@@ -1,19 +1,11 @@
-''' <summary>
-''' Moment reductions over supports (Construction.ForceReduction): one row per section that is a
-''' support on any line. IndexMEdRed, read by clsSectionForce_bas.GetDimMd, is keyed by section
-''' only, so a reduction applies on every line.
-''' </summary>
+''' <summary>Moment reductions over supports; IndexMEdRed applies on every line.</summary>
 Public Class clsForceReduction
     Public list As New List(Of clsForceRowReduction)
     Public Shared IndexMEdRed As New Dictionary(Of Integer, clsForceRowReduction)
-    Private m_iSavedCount As Integer = 0
+    Private m_iSavedCount As Integer
 
-    ''' <summary>
-    ''' Makes one row per support section of path (new rows with no reduction, rows of sections no
-    ''' longer supports dropped) and keeps RedSection and RedSection+1 inside the line.
-    ''' NoOfSections defaults to Construction.NoOfSections.
-    ''' </summary>
-    Public Sub Synchronize(ByVal path As clsGeometryPath, Optional ByVal NoOfSections As Integer = -1)
+    ''' <summary>One row per support section of path.</summary>
+    Public Sub Synchronize(path As clsGeometryPath, Optional NoOfSections As Integer = -1)
         If NoOfSections < 0 Then NoOfSections = synolorApp.Construction.NoOfSections.num
         Dim supports As New SortedSet(Of Integer)
         Dim iLine As Integer = path.Line
@@ -36,9 +28,6 @@ Public Class clsForceReduction
         m_iSavedCount = list.Count
     End Sub
 
-    ''' <summary>
-    ''' Rebuilds IndexMEdRed from the rows that reduce.
-    ''' </summary>
     Public Sub UpdateIndex()
         IndexMEdRed.Clear()
         For Each r In list

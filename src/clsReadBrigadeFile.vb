@@ -1,20 +1,12 @@
-''' <summary>
-''' The XML result file of the FE program (Construction.ReadBrigadeFile). Reads it into the force
-''' holders, the lines and the plan shapes, and keeps it beside the input file as a sibling .xml.
-''' Input is Nothing in manual mode.
-''' </summary>
+''' <summary>The FE result XML, kept beside the input file; Input is Nothing in manual mode.</summary>
 Public Class clsReadBrigadeFile
     Public Property FileName As String = ""
     Public Property Input As Input
-    ''' <summary>
-    ''' Lines (indices) that have the result in the file.
-    ''' </summary>
+    ''' <summary>Lines that have the result in the file.</summary>
     Public HasULSBending, HasULSShear, HasSLS, HasFatigue As New List(Of Integer)
     Private Shared ReadOnly FatTypes As String() = {"Fat_Perm", "Fat_Var", "Fat_Cyclic"}
 
-    ''' <summary>
-    ''' Back to manual mode: no file, no lines from a file.
-    ''' </summary>
+    ''' <summary>Back to manual mode.</summary>
     Public Sub Clear()
         Input = Nothing
         FileName = ""
@@ -24,11 +16,8 @@ Public Class clsReadBrigadeFile
         HasFatigue.Clear()
     End Sub
 
-    ''' <summary>
-    ''' Returns "" for a file the model can use, else why it is refused: no lines, a line with
-    ''' fewer than two sections, unequal section counts or more sections than maxSections.
-    ''' </summary>
-    Public Shared Function CheckInput(ByVal inp As Input, ByVal maxSections As Integer) As String
+    ''' <summary>"" for a usable file, else why it is refused.</summary>
+    Public Shared Function CheckInput(inp As Input, maxSections As Integer) As String
         If inp Is Nothing OrElse inp.Lines Is Nothing OrElse inp.Lines.Length = 0 Then Return "The file holds no lines of sections."
         Dim n As Integer = SectionCount(inp.Lines(0))
         For l = 0 To inp.Lines.Length - 1
@@ -40,22 +29,19 @@ Public Class clsReadBrigadeFile
         Return ""
     End Function
 
-    Private Shared Function SectionCount(ByVal line As BrigadeLine) As Integer
+    Private Shared Function SectionCount(line As BrigadeLine) As Integer
         If line.Sections Is Nothing Then Return 0
         Return line.Sections.Length
     End Function
 
-    ''' <summary>
-    ''' Reads the file, refuses it with a message if it does not fit, else fills the model from it
-    ''' and recalculates.
-    ''' </summary>
-    Public Function ReadSectionForceFile(ByVal c As clsConcreteDesigner, ByVal szFileName As String) As Boolean
+    ''' <summary>Reads the file into the model and recalculates.</summary>
+    Public Function ReadSectionForceFile(c As clsConcreteDesigner, szFileName As String) As Boolean
         If Not ReadAndDistribute(c, szFileName) Then Return False
         c.CheckModifierad(True)
         Return True
     End Function
 
-    Private Function ReadAndDistribute(ByVal c As clsConcreteDesigner, ByVal szFileName As String) As Boolean
+    Private Function ReadAndDistribute(c As clsConcreteDesigner, szFileName As String) As Boolean
         Dim szFel As String
         Try
             Dim inp As Input = clsBrigadeReaderHelper.GetInputObject(szFileName)
@@ -72,11 +58,7 @@ Public Class clsReadBrigadeFile
         Return False
     End Function
 
-    ''' <summary>
-    ''' Lines, forces (AddMax into every holder, a zero entry where a result is missing) and plan
-    ''' shapes from inp. The path takes scrd, coordinates and supports from Input when rebuilt.
-    ''' </summary>
-    Private Sub Distribute(ByVal c As clsConcreteDesigner, ByVal inp As Input)
+    Private Sub Distribute(c As clsConcreteDesigner, inp As Input)
         Input = inp
         HasULSBending.Clear()
         HasULSShear.Clear()
@@ -88,7 +70,7 @@ Public Class clsReadBrigadeFile
         Next
         clsLines.Init(names)
 
-        ' Order of the lists below: ULS, SLS_K, SLS_QP, fatigue bending Perm/Var/Cyclic, fatigue shear.
+        ' ULS, SLS_K, SLS_QP, fatigue bending Perm/Var/Cyclic, fatigue shear.
         Dim holders As clsSectionForce_bas() = {c.ULSBending.Force, c.SLSCrackControl.Force, c.SLSCrackWidth.Force,
             c.Fatigue.PermBending, c.Fatigue.VarBending, c.Fatigue.CyclicBending,
             c.Fatigue.PermShear, c.Fatigue.VarShear, c.Fatigue.CyclicShear}
@@ -100,7 +82,7 @@ Public Class clsReadBrigadeFile
         c.ULSShear.Force.SetAndGetIndataParam = False
 
         For l = 0 To inp.Lines.Length - 1
-            ' Ascending sections: the holders' Count keeps the last section added.
+            ' Ascending: Count keeps the last section added.
             For s = 0 To inp.Lines(l).Sections.Length - 1
                 Dim lists(8) As List(Of clsSectionForce_bas.structSectionForce_NMV)
                 For i = 0 To 8
@@ -160,31 +142,22 @@ Public Class clsReadBrigadeFile
         End With
     End Sub
 
-    ''' <summary>
-    ''' Appends the Mmax/Mmin pair of r (both must be there).
-    ''' </summary>
-    Private Shared Sub AddM(ByVal r As BrigadeResult, ByVal list As List(Of clsSectionForce_bas.structSectionForce_NMV))
+    Private Shared Sub AddM(r As BrigadeResult, list As List(Of clsSectionForce_bas.structSectionForce_NMV))
         If r.Mmax IsNot Nothing AndAlso r.Mmin IsNot Nothing Then clsBrigadeReaderHelper.CreateStruct(r.Mmax, r.Mmin, list)
     End Sub
 
-    Private Shared Sub Flag(ByVal lines As List(Of Integer), ByVal line As Integer, ByVal bHas As Boolean)
+    Private Shared Sub Flag(lines As List(Of Integer), line As Integer, bHas As Boolean)
         If bHas AndAlso Not lines.Contains(line) Then lines.Add(line)
     End Sub
 
-    ''' <summary>
-    ''' The sibling .xml of the open input file, "" when no input file is open.
-    ''' </summary>
     Private Shared Function SiblingXml() As String
         Dim szInput As String = synolorApp.CurrentInputFile
         If String.IsNullOrEmpty(szInput) Then Return ""
         Return Path.ChangeExtension(szInput, ".xml")
     End Function
 
-    ''' <summary>
-    ''' Writes the file read (Input) beside the input file, which has just been saved, so that
-    ''' File > Open finds it. Nothing in manual mode.
-    ''' </summary>
-    Public Sub SaveBrigadeFile(ByVal c As clsConcreteDesigner, ByVal bSaveAs As Boolean)
+    ''' <summary>Writes Input beside the input file.</summary>
+    Public Sub SaveBrigadeFile(c As clsConcreteDesigner, bSaveAs As Boolean)
         Dim szTarget As String = SiblingXml()
         If Input Is Nothing OrElse szTarget = "" Then Exit Sub
         If bSaveAs OrElse Not File.Exists(szTarget) OrElse Not String.Equals(szTarget, FileName, StringComparison.OrdinalIgnoreCase) Then
@@ -197,12 +170,8 @@ Public Class clsReadBrigadeFile
         End If
     End Sub
 
-    ''' <summary>
-    ''' On File > Open, after the holders have read their own input: the sibling .xml, if there
-    ''' is one, fills the model as a read does (without recalculating); else manual mode (one
-    ''' line, no plan shapes).
-    ''' </summary>
-    Public Sub GetIndataParam(ByVal c As clsConcreteDesigner)
+    ''' <summary>On File > Open: the sibling .xml, else manual mode.</summary>
+    Public Sub GetIndataParam(c As clsConcreteDesigner)
         Dim szXml As String = SiblingXml()
         If szXml <> "" AndAlso File.Exists(szXml) AndAlso ReadAndDistribute(c, szXml) Then Exit Sub
         Clear()

@@ -1,8 +1,4 @@
-''' <summary>
-''' Reads the fields of a CSV row by column name: ColName names column Col, Init maps the names
-''' onto the header row (trimmed, case-insensitive), GetColValue returns the field of a named
-''' column. The separator is ';' if the header has one, else ',', else Tab.
-''' </summary>
+''' <summary>CSV fields by column name; separator ';', ',' or Tab.</summary>
 Public Class clsReadCsvValues
     Private m_szNames As String() = {}
     Private m_iMap As Integer() = {}
@@ -11,9 +7,6 @@ Public Class clsReadCsvValues
     Private m_iCol As Integer
     Private m_chSep As Char = ";"c
 
-    ''' <summary>
-    ''' Number of named columns.
-    ''' </summary>
     Public Property Cols As Integer
         Get
             Return m_iCols
@@ -25,9 +18,7 @@ Public Class clsReadCsvValues
         End Set
     End Property
 
-    ''' <summary>
-    ''' Current column; an index beyond Cols adds columns.
-    ''' </summary>
+    ''' <summary>Current column; beyond Cols adds columns.</summary>
     Public Property Col As Integer
         Get
             Return m_iCol
@@ -44,7 +35,7 @@ Public Class clsReadCsvValues
         End Set
     End Property
 
-    Public Sub Init(ByVal szHeader As String)
+    Public Sub Init(szHeader As String)
         If szHeader.Contains(";") Then
             m_chSep = ";"c
         ElseIf szHeader.Contains(",") Then
@@ -66,14 +57,12 @@ Public Class clsReadCsvValues
         Next
     End Sub
 
-    Public Sub ValuesFormCsvString(ByVal szRow As String)
+    Public Sub ValuesFormCsvString(szRow As String)
         m_szValues = szRow.Split(m_chSep)
     End Sub
 
-    ''' <summary>
-    ''' The trimmed field of column iCol in the last row, "" if the header lacks it or the row is short.
-    ''' </summary>
-    Public Function GetColValue(ByVal iCol As Integer) As String
+    ''' <summary>Trimmed field of column iCol in the last row, or "".</summary>
+    Public Function GetColValue(iCol As Integer) As String
         If iCol < 0 OrElse iCol >= m_iCols OrElse m_iMap(iCol) < 0 OrElse m_iMap(iCol) >= m_szValues.Length Then Return ""
         Return m_szValues(m_iMap(iCol)).Trim()
     End Function

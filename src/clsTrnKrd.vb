@@ -1,9 +1,5 @@
-''' <summary>
-''' Coordinate transform of a drawn object, from the global (window) frame to the object's local
-''' frame. Nothing sets a transform, so it is the identity.
-''' </summary>
+''' <summary>Transform from the window frame to an object's local frame; the identity.</summary>
 Public Class clsTrnKrd
-    ''' <summary>Maps a global point to the local frame in place.</summary>
     Public Sub lTrnKrdGL(ByRef x As Integer, ByRef y As Integer)
     End Sub
 End Class

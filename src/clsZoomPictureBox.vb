@@ -1,64 +1,49 @@
-''' <summary>
-''' Zoom and pan state of the main view's picture box. The zoom is a pure scale applied to the
-''' Graphics; the pan (Imgx, Imgy) is in drawing units and reaches the drawing as xstart/zstart.
-''' </summary>
+''' <summary>Zoom and pan of the main view's picture box.</summary>
 Public Class clsZoomPictureBox
     Implements IMessageFilter
     Private Const ZoomMin As Single = 0.1F
     Private Const ZoomMax As Single = 50.0F
 
     Private m_pict As PictureBox
-    Private m_holder As Panel
     Private m_zoomStart As Single
     Private m_zoomStep As Single
-    Private m_zoom As Single
     Private m_form As Form
     Private m_dragStart As Point
-    Private m_bDrag As Boolean = False
+    Private m_bDrag As Boolean
 
-    ''' <summary>Pan offset in drawing units, added to every position.</summary>
-    Public Property Imgx As Single = 0
-    Public Property Imgy As Single = 0
-    ''' <summary>Height kept outside the picture box by the main window (stored only).</summary>
+    ''' <summary>Pan offset in drawing units.</summary>
+    Public Property Imgx As Single
+    Public Property Imgy As Single
     Public Property pictBoxHolderPanelHeight As Integer
 
-    Public Sub New(ByVal pict As PictureBox, ByVal holder As Panel, ByVal zoomStart As Single, ByVal zoomStep As Single)
+    Public Sub New(pict As PictureBox, holder As Panel, zoomStart As Single, zoomStep As Single)
         m_pict = pict
-        m_holder = holder
         m_zoomStart = Clamp(If(zoomStart > 0, zoomStart, 1.0F))
         m_zoomStep = zoomStep
-        m_zoom = m_zoomStart
+        _zoom = m_zoomStart
     End Sub
 
-    ''' <summary>Current zoom factor (device pixels per drawing unit).</summary>
+    ''' <summary>Device pixels per drawing unit.</summary>
     Public ReadOnly Property zoom As Single
-        Get
-            Return m_zoom
-        End Get
-    End Property
 
-    Private Shared Function Clamp(ByVal z As Single) As Single
+    Private Shared Function Clamp(z As Single) As Single
         If Single.IsNaN(z) Then Return 1.0F
         Return Math.Max(ZoomMin, Math.Min(ZoomMax, z))
     End Function
 
-    ''' <summary>Applies the zoom as a pure scale (no translation, so the hit test stays simple).</summary>
-    Public Sub ScaleTransform(ByVal g As Graphics)
-        g.ScaleTransform(m_zoom, m_zoom)
+    Public Sub ScaleTransform(g As Graphics)
+        g.ScaleTransform(_zoom, _zoom)
     End Sub
 
-    ''' <summary>Back to the given zoom (or the start zoom for a value of 0 or less) and no pan.</summary>
-    Public Sub reset(ByVal newZoom As Single)
-        m_zoom = If(newZoom > 0, Clamp(newZoom), m_zoomStart)
+    ''' <summary>Back to newZoom (start zoom if &lt;= 0) and no pan.</summary>
+    Public Sub reset(newZoom As Single)
+        _zoom = If(newZoom > 0, Clamp(newZoom), m_zoomStart)
         Imgx = 0
         Imgy = 0
         If m_pict IsNot Nothing Then m_pict.Invalidate()
     End Sub
 
-    ''' <summary>
-    ''' Hooks the wheel and left-button drag on the picture box. The wheel is taken from the message
-    ''' loop: Mono sends it to the focused window, which after a closed dialog need not be this form.
-    ''' </summary>
+    ''' <summary>Hooks wheel (message filter: Mono sends it to the focused window) and drag.</summary>
     Public Sub InitializeMouseHandlers()
         If m_pict Is Nothing Then Return
         m_form = m_pict.FindForm()
@@ -68,18 +53,18 @@ Public Class clsZoomPictureBox
         AddHandler m_pict.MouseUp, AddressOf OnMouseUp
     End Sub
 
-    ''' <summary>Zooms by (1+zoomStep)^(delta/120) about the client point c, keeping it fixed.</summary>
-    Public Sub ZoomAt(ByVal c As Point, ByVal delta As Integer)
-        Dim z0 As Single = m_zoom
+    ''' <summary>Zooms by (1+zoomStep)^(delta/120) keeping client point c fixed.</summary>
+    Public Sub ZoomAt(c As Point, delta As Integer)
+        Dim z0 As Single = _zoom
         Dim z1 As Single = Clamp(CSng(z0 * Math.Pow(1 + m_zoomStep, delta / 120.0)))
         If z1 = z0 Then Return
         Imgx += c.X / z1 - c.X / z0
         Imgy += c.Y / z1 - c.Y / z0
-        m_zoom = z1
+        _zoom = z1
         m_pict.Invalidate()
     End Sub
 
-    ''' <summary>Zooms on a wheel message while the pointer is over the picture and no modal window is open.</summary>
+    ' Wheel over the picture, no other modal window open.
     Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
         Const WM_MOUSEWHEEL As Integer = &H20A
         If m.Msg <> WM_MOUSEWHEEL OrElse m_pict.IsDisposed OrElse Not m_pict.Visible Then Return False
@@ -103,8 +88,8 @@ Public Class clsZoomPictureBox
 
     Private Sub OnMouseMove(sender As Object, e As MouseEventArgs)
         If m_bDrag AndAlso (e.Button And MouseButtons.Left) = MouseButtons.Left Then
-            Imgx += (e.X - m_dragStart.X) / m_zoom
-            Imgy += (e.Y - m_dragStart.Y) / m_zoom
+            Imgx += (e.X - m_dragStart.X) / _zoom
+            Imgy += (e.Y - m_dragStart.Y) / _zoom
             m_dragStart = e.Location
             m_pict.Invalidate()
         Else

@@ -1,11 +1,5 @@
-''' <summary>
-''' Bending reinforcement requirement (eBendingDemand), opened as a modal window from the main window.
-''' </summary>
+''' <summary>Bending reinforcement requirement window.</summary>
 Public Class frmAsDiagram
-    Public Sub New()
-        InitializeComponent()
-    End Sub
-
     Protected Overrides ReadOnly Property Kind As enumGraphics
         Get
             Return enumGraphics.eBendingDemand

@@ -1,11 +1,5 @@
-''' <summary>
-''' Bending reinforcement specification (eBendingSpecification), opened as a modal window from the main window.
-''' </summary>
+''' <summary>Bending reinforcement specification window.</summary>
 Public Class frmBojArmeringsSpec
-    Public Sub New()
-        InitializeComponent()
-    End Sub
-
     Protected Overrides ReadOnly Property Kind As enumGraphics
         Get
             Return enumGraphics.eBendingSpecification

@@ -1,9 +1,4 @@
-''' <summary>
-''' Common part of the six diagram windows: a white picture box that draws one clsGraphics
-''' diagram over its whole client area, and a menu with Settings (where the diagram has a settings
-''' dialog), Edit (where the window arranges bars or stirrups), Copy and Close. Each window's
-''' InitializeComponent sets its name, title and which menu items show.
-''' </summary>
+''' <summary>Base of the diagram windows.</summary>
 Public MustInherit Class frmDiagram_bas
     Private drawObjects As New List(Of clsDrawObject)
 
@@ -14,14 +9,11 @@ Public MustInherit Class frmDiagram_bas
     ''' <summary>The diagram this window draws.</summary>
     Protected MustOverride ReadOnly Property Kind As enumGraphics
 
-    ''' <summary>Opens the window's settings dialog; the diagram is redrawn afterwards.</summary>
+    ''' <summary>Opens the settings dialog.</summary>
     Protected Overridable Sub ShowSettings()
     End Sub
 
-    ''' <summary>
-    ''' Rebuilds the diagram for the current size on every paint. Diagram is set before each Create
-    ''' because the graphics object is shared with the main view and the print path.
-    ''' </summary>
+    ' Diagram set each time: Graphics is shared with the main view and printing.
     Private Sub pict_Paint(sender As Object, e As PaintEventArgs) Handles pict.Paint
         e.Graphics.Clear(Color.White)
         drawObjects.Clear()
@@ -49,11 +41,10 @@ Public MustInherit Class frmDiagram_bas
         pict.Invalidate()
     End Sub
 
-    ''' <summary>Opens the dialog that edits what the window arranges (bars or stirrup zones).</summary>
+    ''' <summary>Opens the dialog editing the bars or stirrup zones.</summary>
     Protected Overridable Sub EditData()
     End Sub
 
-    ''' <summary>After the edit the model is recalculated and the diagram redrawn.</summary>
     Private Sub mnuEdit_Click(sender As Object, e As EventArgs) Handles mnuEdit.Click
         EditData()
         synolorApp.Construction.CheckModifierad(False)

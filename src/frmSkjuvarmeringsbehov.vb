@@ -1,11 +1,5 @@
-''' <summary>
-''' Stirrups requirement (eShearDemand), opened as a modal window from the main window.
-''' </summary>
+''' <summary>Stirrups requirement window.</summary>
 Public Class frmSkjuvarmeringsbehov
-    Public Sub New()
-        InitializeComponent()
-    End Sub
-
     Protected Overrides ReadOnly Property Kind As enumGraphics
         Get
             Return enumGraphics.eShearDemand

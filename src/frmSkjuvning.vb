@@ -1,11 +1,5 @@
-''' <summary>
-''' Shear design (eShearCurves), opened as a modal window from the main window.
-''' </summary>
+''' <summary>Shear design window.</summary>
 Public Class frmSkjuvning
-    Public Sub New()
-        InitializeComponent()
-    End Sub
-
     Protected Overrides ReadOnly Property Kind As enumGraphics
         Get
             Return enumGraphics.eShearCurves

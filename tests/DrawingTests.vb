@@ -1,11 +1,7 @@
-''' <summary>
-''' Drawing: the hit test of the main view, the value axis scale, the print page list, the zoom and
-''' the curves plotted by clsDrawObject.
-''' </summary>
+''' <summary>Drawing: hit test, value axis, print pages, zoom and plotted curves.</summary>
 Public Class DrawingTests
-
-    ''' <summary>Converts a window pixel to the object's local frame as frmMain's right-click does.</summary>
-    Private Shared Function Hit(ByVal d As clsDrawObject, ByVal px As Integer, ByVal py As Integer, ByVal zoom As Single) As Boolean
+    ' Window pixel to local frame, as frmMain's right-click.
+    Private Shared Function Hit(d As clsDrawObject, px As Integer, py As Integer, zoom As Single) As Boolean
         Dim x As Integer = CInt(px / zoom - d.lxstart)
         Dim y As Integer = CInt(py / zoom - d.lzstart)
         If d.bTransform Then d.TrnKrd.lTrnKrdGL(x, y)
@@ -14,12 +10,12 @@ Public Class DrawingTests
 
     <Fact>
     Public Sub Klickad_FindsBarStirrupAndBeamThroughTheirOrigin_AndNothingElse()
-        ' A bar 4 m long at 50 units/m, starting 2 m in, lifted 30 units: O = (10 + 100, 200 - 30).
+        ' O = (10 + 100, 200 - 30), 4 m * 50.
         Dim bar As New clsDrawObject With {.xstartpaper = 10, .xstartgeom = 100, .zstartpaper = 200, .zstartgeom = -30, .TextSize = 10}
         bar.ArmJarn(50, 4, "5 16 4000")
         Assert.True(bar.bArmJarn)
         Assert.False(bar.bBygel Or bar.bGeometri)
-        ' At zoom 2 the pixel (2*150, 2*165) is on the label above the bar, 5 units over it.
+        ' Zoom 2: (2*150, 2*165) is on the label, 5 over the bar.
         Assert.True(Hit(bar, 300, 330, 2))
         Assert.True(Hit(bar, 2 * 310, 2 * 170, 2))   ' right end
         Assert.False(Hit(bar, 2 * 320, 2 * 170, 2))  ' beyond the end
@@ -31,7 +27,7 @@ Public Class DrawingTests
         Assert.True(zone.bBygel)
         Assert.True(Hit(zone, 15, 100, 1))
 
-        ' Beam polygon, z down: top at 0, bottom 1 m deep at 20 units/m, 10 m long.
+        ' Beam 10 x 1 m at 20 units/m.
         Dim xy(1, 5) As Single
         xy(0, 1) = 0 : xy(1, 1) = 0 : xy(0, 2) = 0 : xy(1, 2) = 1
         xy(0, 3) = 10 : xy(1, 3) = 1 : xy(0, 4) = 10 : xy(1, 4) = 0
@@ -43,7 +39,7 @@ Public Class DrawingTests
         Assert.False(Hit(beam, 150, 90, 1))
         Assert.False(Hit(beam, 260, 110, 1))
 
-        ' Curves, crosses, axes, legends and text are never hit, so they cannot hide the beam.
+        ' Other kinds are never hit.
         Dim others As New List(Of clsDrawObject)
         Dim o As clsDrawObject
         o = New clsDrawObject : o.Kryss() : others.Add(o)
@@ -61,7 +57,7 @@ Public Class DrawingTests
     <Fact>
     Public Sub SetSkala_RoundTicksAndOneScaleForBothSides()
         Dim s As New clsSkalan
-        ' Two-sided: -1500..2000 -> step 500, axes -1500 and 2000, 45 % of 400 for the larger side.
+        ' -1500..2000: step 500, 0.45 * 400 / 2000.
         s.SetSkala(400, 2, {-1500, 2000})
         Assert.Equal(500.0F, s.TicMax)
         Assert.Equal(-500.0F, s.TicMin)
@@ -70,7 +66,7 @@ Public Class DrawingTests
         Assert.Equal(0.09F, s.Skala, 5)
         Assert.True(s.MinAxel And s.MaxAxel)
 
-        ' One-sided max only: 70 % of the length; 730 -> step 200 (730/4 rounds up to 200), axis 800.
+        ' 730: 730/4 -> step 200, axis 800, 0.7 * 1000.
         s.SetSkala(1000, 1, {730})
         Assert.Equal(200.0F, s.TicMax)
         Assert.Equal(800.0F, s.LengdMax)
@@ -79,12 +75,12 @@ Public Class DrawingTests
         Assert.True(s.MaxAxel)
         Assert.False(s.MinAxel)
 
-        ' A step of 2.5 x 10^k: 9 / 4 = 2.25 -> 2.5, axis 10.
+        ' 9 / 4 = 2.25 -> 2.5, axis 10.
         s.SetSkala(100, 2, {0, 9})
         Assert.Equal(2.5F, s.TicMax)
         Assert.Equal(10.0F, s.LengdMax)
 
-        ' No data: the sentinels (min above max) and NaN do not throw; NaN alone gives no axes.
+        ' Sentinels and NaN.
         s.SetSkala(500, 2, {99999000.0F, -99999000.0F})
         Assert.True(s.MinAxel And s.MaxAxel)
         s.SetSkala(500, 2, {Single.NaN, 0})
@@ -99,12 +95,11 @@ Public Class DrawingTests
         Dim ys As New List(Of Single) From {50, 50}
         Dim d As New clsDrawObject With {.xstartpaper = 10, .zstartpaper = 100, .LineColour = enumFarg.eRed, .LinjeTjocklek = enumLinjeTjocklek.etjock}
         d.Diagram(enumDiagramTyp.eas2, 10, 1, xs, ys)
-        ' The callers refill the same lists straight after the call.
         xs.Clear() : ys.Clear()
         Using bmp As New Bitmap(200, 200), g As Graphics = Graphics.FromImage(bmp)
             g.Clear(Color.White)
             d.Plot(g, True, False)
-            ' y = 50 plots 50 units above the baseline z = 100.
+            ' y = 50 -> z = 100 - 50.
             Dim p As Color = bmp.GetPixel(60, 50)
             Assert.True(p.R > 200 And p.G < 80 And p.B < 80, p.ToString())
             Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(60, 150).ToArgb())
@@ -117,7 +112,7 @@ Public Class DrawingTests
             Dim zoom As New clsZoomPictureBox(pict, Nothing, 1.0F, 0.07F)
             zoom.Imgx = 30 : zoom.Imgy = -12
             Dim c As New Point(500, 240)
-            ' The drawing point under c: pixel = zoom * (Imgx + u).
+            ' pixel = zoom * (Imgx + u).
             Dim ux As Single = c.X / zoom.zoom - zoom.Imgx
             Dim uz As Single = c.Y / zoom.zoom - zoom.Imgy
             zoom.ZoomAt(c, 3 * 120)
@@ -152,7 +147,7 @@ Public Class DrawingTests
         Assert.Equal(New List(Of Integer) From {1}, gr.PageNumbers)
     End Sub
 
-    ''' <summary>A manual model: 5 sections over 20 m, 0.5 x 0.3, a sagging moment, generated bars, one stirrup zone.</summary>
+    ' 5 sections over 20 m, 0.5 x 0.3, generated bars, one stirrup zone.
     Private Shared Function Model() As clsConcreteDesigner
         basSynolorApp.synolorApp = New clscaeApp()
         Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
@@ -176,8 +171,8 @@ Public Class DrawingTests
         Return c
     End Function
 
-    ''' <summary>frmMain's right-click loop: the topmost object hit at the pixel, or Nothing.</summary>
-    Private Shared Function Topmost(ByVal objs As List(Of clsDrawObject), ByVal px As Integer, ByVal py As Integer) As clsDrawObject
+    ' frmMain's right-click: the topmost object hit.
+    Private Shared Function Topmost(objs As List(Of clsDrawObject), px As Integer, py As Integer) As clsDrawObject
         For i As Integer = objs.Count - 1 To 0 Step -1
             If Hit(objs(i), px, py, 1) Then Return objs(i)
         Next
@@ -192,13 +187,11 @@ Public Class DrawingTests
         Dim bars = objs.Where(Function(o) o.bArmJarn).ToList()
         Assert.Equal(c.CurrentReinforcment.AsBending.BendingList.Count, bars.Count)
         Assert.True(bars.Count > 0)
-        ' A point just above the start of the first (top) bar is that bar, with its list index.
         Dim b = bars.First()
         Dim hitBar = Topmost(objs, CInt(b.lxstart + 5), CInt(b.lzstart - 2))
         Assert.NotNull(hitBar)
         Assert.True(hitBar.bArmJarn)
         Assert.Equal(b.Id, hitBar.Id)
-        ' The stirrup zone from 2 to 5 m, and the beam at 10 m just under its top line.
         Dim z = objs.Single(Function(o) o.bBygel)
         Assert.Equal(0, Topmost(objs, CInt(z.lxstart + 10), CInt(z.lzstart)).Id)
         Dim s As Single = c.Graphics.XYScaleMain
@@ -206,7 +199,6 @@ Public Class DrawingTests
         Dim hitBeam = Topmost(objs, CInt(beam.lxstart + 10 * s), CInt(beam.lzstart + 3))
         Assert.True(hitBeam IsNot Nothing AndAlso hitBeam.bGeometri)
 
-        ' Each diagram window's kind gives a drawing of a valid model.
         For Each k In {enumGraphics.eMomentGraph, enumGraphics.eBendingDemand, enumGraphics.eBendingSpecification,
                        enumGraphics.eShearCurves, enumGraphics.eShearDemand}
             objs.Clear()
@@ -214,7 +206,6 @@ Public Class DrawingTests
             c.Graphics.Create(800, 500, objs)
             Assert.True(objs.Count > 10, k.ToString())
         Next
-        ' After a diagram the main view still puts the bars by the sign of their area.
         objs.Clear()
         c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 1, objs)
         Assert.Equal(bars.Select(Function(o) o.lzstart), objs.Where(Function(o) o.bArmJarn).Select(Function(o) o.lzstart))

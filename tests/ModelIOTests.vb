@@ -1,10 +1,6 @@
-''' <summary>
-''' Model IO: the XML result file into the force holders, its refusal, the force reductions over
-''' supports, the CSV import of stirrup zones and the input-file round trip of the forces.
-''' </summary>
+''' <summary>Model IO: result XML, its refusal, force reductions, CSV import and input-file round trip.</summary>
 Public Class ModelIOTests
-
-    Private Shared Function DataFile(ByVal name As String) As String
+    Private Shared Function DataFile(name As String) As String
         Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
         Do While dir IsNot Nothing
             Dim f As String = Path.Combine(dir, "tests", "data", name)
@@ -14,7 +10,6 @@ Public Class ModelIOTests
         Throw New FileNotFoundException(name)
     End Function
 
-    ''' <summary>A new app with tests/data/twolines.xml read.</summary>
     Private Shared Function ReadTwoLines() As clsConcreteDesigner
         basSynolorApp.synolorApp = New clscaeApp()
         Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
@@ -29,11 +24,10 @@ Public Class ModelIOTests
         Assert.Equal("Girder 2", clsLines.desc(1))
         Assert.EndsWith("twolines.xml", c.ReadBrigadeFile.FileName)
 
-        ' Line 0, section 1 has two ULS combinations: the max envelope comes from ULS1 (M 900),
-        ' the min one from ULS2 (M -200), each with its own N and V.
+        ' Max from ULS1 (M 900), min from ULS2 (M -200).
         Dim fe = c.ULSBending.Force.GetForce(0, 1)
         Assert.Equal({20.0F, -200.0F, -10.0F, -50.0F, 900.0F, 20.0F}, {fe.NEdmin, fe.MEdmin, fe.VEdmin, fe.NEdmax, fe.MEdmax, fe.VEdmax})
-        ' Shear keeps the set with the largest |V|: ULS2's Vmin (-180, Vp 12); stored in MN.
+        ' Largest |V|: ULS2's Vmin (-180, Vp 12), in MN.
         Dim n, m, v, vp As Single
         c.ULSShear.Force.Load(0, 1, n, m, v, vp)
         Assert.Equal({0.005F, 0.05F, -0.18F, 0.012F}, {n, m, v, vp})
@@ -47,7 +41,7 @@ Public Class ModelIOTests
             Assert.False(h.SetAndGetIndataParam)
         Next
         Assert.Equal(5, c.ULSShear.Force.count(1))
-        ' Results missing in the file read as zeros; fatigue shear comes from Vmax/Vmin.
+        ' Missing results read as zeros.
         Assert.Equal(0.0F, c.SLSCrackControl.Force.GetForce(1, 1).MEdmax)
         Assert.Equal(400.0F, c.SLSCrackWidth.Force.GetForce(1, 1).MEdmax)
         Assert.Equal(300.0F, c.Fatigue.CyclicBending.GetForce(0, 1).MEdmax)
@@ -57,7 +51,6 @@ Public Class ModelIOTests
         Assert.Equal({0}, c.ReadBrigadeFile.HasULSShear.ToArray())
         Assert.Equal({0, 1}, c.ReadBrigadeFile.HasSLS.ToArray())
         Assert.Equal({0, 1}, c.ReadBrigadeFile.HasFatigue.ToArray())
-        ' Two shell elements (the beam element is skipped) over six nodes.
         Assert.Equal(2, c.Geometry.Shapes.List.Count)
         Assert.Equal({2, 3, 6, 5}, c.Geometry.Shapes.List(1).Nodes.ToArray())
         Assert.Equal(10.0, c.Geometry.Shapes.NodeRepresentations(5).xcoord)
@@ -76,7 +69,6 @@ Public Class ModelIOTests
     <Fact>
     Public Sub ForceReduction_Rb8_SupportEdge_FEElementEdge_ThroughGetDimMd()
         Dim c = ReadTwoLines()
-        ' One row per support section (0, 10 and 20 m), none reducing.
         Assert.Equal({0, 2, 4}, c.ForceReduction.list.Select(Function(r) r.Section).ToArray())
         Dim row = c.ForceReduction.list(1)
         Assert.Equal(enumForceRowReduction.None, row.eMoment)
@@ -98,13 +90,12 @@ Public Class ModelIOTests
         Md(0, enumForceRowReduction.rb8, True)
         Assert.Equal(-1.15F, mmin, 4)
         Assert.Equal(-0.23F, mmax, 4)
-        ' Support edge 0.2 m before section 2 (9.8 m), between -200 at 5 m and -1200 at 10 m.
+        ' Edge at 9.8 m between -200 (5 m) and -1200 (10 m).
         Md(0, enumForceRowReduction.SupportEdge, True)
         Assert.Equal(-1.16F, mmin, 4)
         Assert.Equal(-0.156F, mmax, 4)
         Md(0, enumForceRowReduction.SupportEdge, False)
         Assert.Equal(-0.24F, mmin, 4)
-        ' FE element edge: the moments of RedSection; the row applies on every line.
         Md(0, enumForceRowReduction.FE_ElementEdge, True)
         Assert.Equal({-0.2F, 0.9F}, {mmin, mmax})
         Md(1, enumForceRowReduction.FE_ElementEdge, True)
@@ -124,7 +115,6 @@ Public Class ModelIOTests
         data.Load(1)
         Assert.Equal({4.0F, 10.0F, 0.01F, 4.0F}, {data.xBeg.num, data.xEnd.num, data.Diameter.num, data.AntalSkar.num})
 
-        ' Comma header, a column the header lacks, a short row.
         Dim csv As New clsReadCsvValues With {.Cols = 1}
         csv.Col = 0 : csv.ColName = "b"
         csv.Col = 2 : csv.ColName = "zz"
@@ -158,7 +148,7 @@ Public Class ModelIOTests
             Assert.Equal(enumForceRowReduction.SupportEdge, row.eMoment)
             Assert.Equal(0.5F, row.UpplagsBredd.num)
 
-            ' Without the sibling the input file opens in manual mode: one line, no plan shapes.
+            ' No sibling: manual mode.
             File.Delete(xml)
             Assert.True(basSynolorApp.synolorApp.ReadInputfile(syn))
             Assert.Null(c2.ReadBrigadeFile.Input)
@@ -169,7 +159,6 @@ Public Class ModelIOTests
             File.Delete(xml)
         End Try
 
-        ' Manual shear forces keep VpEd through the input parameters.
         Dim h As New clsSectionShearForce_bas With {.SetAndGetIndataParam = True}
         h.VEd.num = 100 : h.VpEd.num = 25
         h.Save(0)
