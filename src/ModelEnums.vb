@@ -1,16 +1,11 @@
-''' <summary>
-''' Edge of a bar: eok = top (ök), euk = bottom (uk), ebyg = stirrups. eok is 0, so a never-set
-''' enumKant reads as top.
-''' </summary>
+''' <summary>Bar edge: eok top (0, the default), euk bottom, ebyg stirrups.</summary>
 Public Enum enumKant
     eok
     euk
     ebyg
 End Enum
 
-''' <summary>
-''' Load type of a clsSectionForce_bas holder.
-''' </summary>
+''' <summary>Load type of a clsSectionForce_bas holder.</summary>
 Public Enum enumSectionForceType
     ULSBending
     SLSCrackControl
@@ -31,9 +26,7 @@ Public Enum enumSectionShearForceType
     ULSShear
 End Enum
 
-''' <summary>
-''' Which value of a clsShearDim row is active: Aso, beta or ki.
-''' </summary>
+''' <summary>Active value of a clsShearDim row.</summary>
 Public Enum enumShearDim
     eAso
     eBeta

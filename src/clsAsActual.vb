@@ -1,14 +1,7 @@
-''' <summary>
-''' Report of the provided bending reinforcement against the demand, per section of the current
-''' line (calc.md §8, §14.4).
-''' </summary>
+''' <summary>Provided bending reinforcement against demand (calc.md §8, §14.4).</summary>
 Public Class clsAsActual
-    ''' <summary>
-    ''' Required = max(|shifted ULS curve|, |SLS crack-width curve|) combined over the lines (max or
-    ''' mean by ifBendingAverage); provided = |CurveAsmm2| of the current line; OK when provided ≥
-    ''' required − 0.5 mm².
-    ''' </summary>
-    Public Sub Report(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer, ByVal Section As Object)
+    ''' <summary>OK when provided ≥ required − 0.5 mm².</summary>
+    Public Sub Report(lines As List(Of Integer), NoOfSections As Integer, Section As Object)
         Dim c As clsConcreteDesigner = synolorApp.Construction
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         Dim doc = synolorApp.Doc
@@ -34,7 +27,7 @@ Public Class clsAsActual
                         c.SLSCrackWidth.AsCalc.MaxAsmm2(e, sls, NoOfSections, slsX(e), slsY(e))
                     End If
                 End If
-            Catch ex As Exception
+            Catch
             End Try
         Next
         doc.BeginTable(5)
@@ -49,11 +42,7 @@ Public Class clsAsActual
             Next
             If doc.PrintHeading(1) Then
                 doc.AddRows(1)
-                If sv Then
-                    doc.AddText("Snr       x  Ök erf  inlagd      Uk erf  inlagd")
-                Else
-                    doc.AddText("Sect      x Top req    prov     Bot req    prov")
-                End If
+                doc.AddText(If(sv, "Snr       x  Ök erf  inlagd      Uk erf  inlagd", "Sect      x Top req    prov     Bot req    prov"))
                 doc.AddText(" no       m     mm2     mm2         mm2     mm2")
             End If
             doc.AddWrite(New String() {"I4", "F7.2", "I8", "I8", "1X", "A", "I8", "I8", "1X", "A"},

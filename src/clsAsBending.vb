@@ -1,16 +1,10 @@
-''' <summary>
-''' Provided longitudinal reinforcement: the bar list, the provided-area curves (with anchorage
-''' build-up, EN 1992-1-1 8.4 and 9.2.1.3) and the generation of bars from the demand.
-''' </summary>
+''' <summary>Provided longitudinal bars and cover curves (EN 1992-1-1 8.4, 9.2.1.3).</summary>
 Public Class clsAsBending
     Public BendingList As New clsBendingList
     Public Actual As New clsAsActual
     Private Const ftol As Single = 0.001
 
-    ''' <summary>
-    ''' Appends one entry per bar group in list order: count (beam) or spacing (slab), signed area
-    ''' m² (+ top, − bottom; per metre on a slab strip), start, end and diameter (m).
-    ''' </summary>
+    ''' <summary>Per bar group: count, signed area m² (+ top), start, end, diameter.</summary>
     Public Sub GetBendingList(ByRef lstAntal As List(Of Integer), ByRef lstAs As List(Of Single), ByRef lstXBeg As List(Of Single), ByRef lstXEnd As List(Of Single), ByRef lstDiam As List(Of Single))
         Dim bBalk As Boolean = synolorApp.Construction.Geometry.path.omBalk
         For i = 0 To BendingList.Count - 1
@@ -23,19 +17,16 @@ Public Class clsAsBending
         Next
     End Sub
 
-    Private Shared Function KantOf(ByVal e As enumEnvelope) As enumKant
+    Private Shared Function KantOf(e As enumEnvelope) As enumKant
         Return If(e = enumEnvelope.min, enumKant.eok, enumKant.euk)
     End Function
 
-    Private Shared Function Sign(ByVal e As enumEnvelope) As Single
+    Private Shared Function Sign(e As enumEnvelope) As Single
         Return If(e = enumEnvelope.min, 1.0F, -1.0F)
     End Function
 
-    ''' <summary>
-    ''' Design anchorage length lbd (m) of a bar, EN 1992-1-1 8.4.2-8.4.4: lb,rqd = φ/4·fyd/fbd,
-    ''' fbd = 2.25·η1·η2·fctd (η1 = 0.7 top, 1.0 bottom), lb,min = max(0.3 lb,rqd, 10φ, 0.1 m).
-    ''' </summary>
-    Public Function Lbd(ByVal diam As Single, ByVal kant As enumKant) As Single
+    ''' <summary>Anchorage length lbd (m), EN 1992-1-1 8.4.</summary>
+    Public Function Lbd(diam As Single, kant As enumKant) As Single
         Dim fyd As Single = 435.0F
         Dim fctd As Single = 1.2F
         Try
@@ -45,7 +36,7 @@ Public Class clsAsBending
                 Dim f As Single = .ConcreteMaterial.fctd
                 If f > 0 Then fctd = f
             End With
-        Catch ex As Exception
+        Catch
         End Try
         Dim eta1 As Single = If(kant = enumKant.eok, 0.7F, 1.0F)
         Dim eta2 As Single = If(diam <= 0.032F, 1.0F, (132.0F - diam * 1000.0F) / 100.0F)
@@ -54,17 +45,13 @@ Public Class clsAsBending
         Return Math.Max(lbrqd, Math.Max(0.3F * lbrqd, Math.Max(10.0F * diam, 0.1F)))
     End Function
 
-    Private Sub Range(ByVal line As Integer, ByRef x0 As Single, ByRef xn As Single)
+    Private Sub Range(line As Integer, ByRef x0 As Single, ByRef xn As Single)
         Dim N As Integer = synolorApp.Construction.CurrentReinforcment.NoOfSections
         x0 = synolorApp.Construction.Geometry.path.GetScrd(line, 0)
         xn = synolorApp.Construction.Geometry.path.GetScrd(line, Math.Max(N - 1, 0))
     End Sub
 
-    ''' <summary>
-    ''' Force build-up factor of a bar at x: linear over lbd from an end inside the beam; a bar
-    ''' that runs to a beam end is anchored beyond it.
-    ''' </summary>
-    Private Function Factor(ByVal b As clsBendingList.structBar, ByVal x As Single, ByVal lb As Single, ByVal x0 As Single, ByVal xn As Single) As Single
+    Private Function Factor(b As clsBendingList.structBar, x As Single, lb As Single, x0 As Single, xn As Single) As Single
         If x < b.xBeg - ftol OrElse x > b.xEnd + ftol Then Return 0
         Dim f As Single = 1
         If b.xBeg > x0 + ftol Then f = Math.Min(f, (x - b.xBeg) / lb)
@@ -72,15 +59,12 @@ Public Class clsAsBending
         Return Math.Max(0, Math.Min(1, f))
     End Function
 
-    ''' <summary>
-    ''' Provided area (mm², signed: + top for min, − bottom for max) at x on line, from the bars
-    ''' with their anchorage build-up.
-    ''' </summary>
-    Public Function AsAtmm2(ByVal line As Integer, ByVal e As enumEnvelope, ByVal x As Single) As Single
+    ''' <summary>Provided area at x (mm², + top/min, − bottom/max).</summary>
+    Public Function AsAtmm2(line As Integer, e As enumEnvelope, x As Single) As Single
         Return Sign(e) * ProvidedAt(BarsOf(KantOf(e)), line, x) * 1000000.0F
     End Function
 
-    Private Function BarsOf(ByVal kant As enumKant) As List(Of clsBendingList.structBar)
+    Private Function BarsOf(kant As enumKant) As List(Of clsBendingList.structBar)
         Dim l As New List(Of clsBendingList.structBar)
         For i = 0 To BendingList.Count - 1
             If BendingList.Bar(i).Kant = kant Then l.Add(BendingList.Bar(i))
@@ -88,7 +72,7 @@ Public Class clsAsBending
         Return l
     End Function
 
-    Private Function ProvidedAt(ByVal bars As List(Of clsBendingList.structBar), ByVal line As Integer, ByVal x As Single) As Single
+    Private Function ProvidedAt(bars As List(Of clsBendingList.structBar), line As Integer, x As Single) As Single
         Dim x0, xn As Single
         Range(line, x0, xn)
         Dim bBalk As Boolean = synolorApp.Construction.Geometry.path.omBalk
@@ -99,10 +83,7 @@ Public Class clsAsBending
         Return a
     End Function
 
-    ''' <summary>
-    ''' Sorted x of the sections of line and of the bar break points, within the line.
-    ''' </summary>
-    Private Function Points(ByVal bars As List(Of clsBendingList.structBar), ByVal line As Integer, ByVal bRamps As Boolean) As List(Of Single)
+    Private Function Points(bars As List(Of clsBendingList.structBar), line As Integer, bRamps As Boolean) As List(Of Single)
         Dim x0, xn As Single
         Range(line, x0, xn)
         Dim pts As New SortedSet(Of Single)
@@ -120,11 +101,8 @@ Public Class clsAsBending
         Return pts.ToList()
     End Function
 
-    ''' <summary>
-    ''' Provided-reinforcement cover curve of side e (min = top, max = bottom) on line: mm², signed,
-    ''' at the sections and every bar break point (calc.md §8).
-    ''' </summary>
-    Public Sub CurveAsmm2(ByVal line As Integer, ByVal e As enumEnvelope, ByRef ScrdX As List(Of Single), ByRef AsY As List(Of Single))
+    ''' <summary>Provided cover curve of side e (mm², signed; calc.md §8).</summary>
+    Public Sub CurveAsmm2(line As Integer, e As enumEnvelope, ByRef ScrdX As List(Of Single), ByRef AsY As List(Of Single))
         Dim bars As List(Of clsBendingList.structBar) = BarsOf(KantOf(e))
         For Each x In Points(bars, line, True)
             ScrdX.Add(x)
@@ -132,11 +110,8 @@ Public Class clsAsBending
         Next
     End Sub
 
-    ''' <summary>
-    ''' Anchored tensile reinforcement Aso at x (mm², signed): bars covering x that extend at least
-    ''' lbd + d beyond it on one side (6.2.2(1)); d = 0.9 h of the nearest section.
-    ''' </summary>
-    Public Function AsoAtmm2(ByVal line As Integer, ByVal e As enumEnvelope, ByVal x As Single) As Single
+    ''' <summary>Aso at x (mm², signed): bars reaching lbd + 0.9 h past x (6.2.2(1)).</summary>
+    Public Function AsoAtmm2(line As Integer, e As enumEnvelope, x As Single) As Single
         Dim x0, xn As Single
         Range(line, x0, xn)
         Dim bBalk As Boolean = synolorApp.Construction.Geometry.path.omBalk
@@ -152,7 +127,7 @@ Public Class clsAsBending
         Return Sign(e) * a * 1000000.0F
     End Function
 
-    Private Function Height(ByVal line As Integer, ByVal x As Single) As Single
+    Private Function Height(line As Integer, x As Single) As Single
         Dim best As Single = Single.MaxValue, h As Single = 0
         For s = 0 To synolorApp.Construction.CurrentReinforcment.NoOfSections - 1
             Dim r As structGeomSection = synolorApp.Construction.Geometry.path.Record(line, s)
@@ -164,20 +139,16 @@ Public Class clsAsBending
         Return h
     End Function
 
-    ''' <summary>
-    ''' Aso curve of side e on line (mm², signed) at the sections and the bar ends.
-    ''' </summary>
-    Public Sub CurveAsomm2(ByVal line As Integer, ByVal e As enumEnvelope, ByRef ScrdX As List(Of Single), ByRef AsY As List(Of Single))
+    ''' <summary>Aso curve of side e (mm², signed).</summary>
+    Public Sub CurveAsomm2(line As Integer, e As enumEnvelope, ByRef ScrdX As List(Of Single), ByRef AsY As List(Of Single))
         For Each x In Points(BarsOf(KantOf(e)), line, False)
             ScrdX.Add(x)
             AsY.Add(AsoAtmm2(line, e, x))
         Next
     End Sub
 
-    ''' <summary>
-    ''' Linear interpolation of |Y| at x (0 outside or when empty).
-    ''' </summary>
-    Public Shared Function Interpolate(ByVal X As List(Of Single), ByVal Y As List(Of Single), ByVal xv As Single) As Single
+    ''' <summary>Interpolated |Y| at x; 0 outside.</summary>
+    Public Shared Function Interpolate(X As List(Of Single), Y As List(Of Single), xv As Single) As Single
         Dim n As Integer = Math.Min(X.Count, Y.Count)
         If n = 0 Then Return 0
         If xv <= X(0) Then Return If(xv < X(0) - ftol, 0, Math.Abs(Y(0)))
@@ -191,12 +162,7 @@ Public Class clsAsBending
         Return If(xv > X(n - 1) + ftol, 0, Math.Abs(Y(n - 1)))
     End Function
 
-    ''' <summary>
-    ''' Replaces the bars by groups that cover the demand of the current line on each edge in use:
-    ''' the shifted ULS curve and the SLS crack-width curve (mm²). Diameter and bars per layer
-    ''' (slab: spacing) come from the material and rebar-layer inputs; each group reaches lbd past
-    ''' the part it covers.
-    ''' </summary>
+    ''' <summary>Generates bars covering the current line's demand.</summary>
     Public Sub Generate()
         Dim c As clsConcreteDesigner = synolorApp.Construction
         Dim line As Integer = c.CurrentReinforcment.Lines.current
@@ -215,7 +181,7 @@ Public Class clsAsBending
                 Dim r As clsRebar_bas = If(kant = enumKant.eok, c.DimConcreteULS.AsTop, c.DimConcreteULS.AsBottom)
                 If r.fi > 0 Then diam = r.fi
                 nLayer = If(kant = enumKant.eok, c.DimConcreteULS.Section.nPerLayerTop.num, c.DimConcreteULS.Section.nPerLayerBottom.num)
-            Catch ex As Exception
+            Catch
             End Try
             For Each b In Cover(line, kant, diam, nLayer, DX, DY, SX, SY)
                 BendingList.Add(b)
@@ -224,13 +190,9 @@ Public Class clsAsBending
         c.UpdateAsBendingMaxmm2()
     End Sub
 
-    ''' <summary>
-    ''' Bar groups of one edge covering max(|D|, |S|) (two demand curves, mm²) on line: each round
-    ''' adds, over every stretch still short, a group of half the bars the stretch lacks at most
-    ''' (at most nLayer), reaching lbd past the stretch, so that the groups step with the demand.
-    ''' </summary>
-    Public Function Cover(ByVal line As Integer, ByVal kant As enumKant, ByVal diam As Single, ByVal nLayer As Integer,
-                          ByVal DX As List(Of Single), ByVal DY As List(Of Single), ByVal SX As List(Of Single), ByVal SY As List(Of Single)) As List(Of clsBendingList.structBar)
+    ''' <summary>Bar groups of one edge covering max(|D|, |S|) (mm²).</summary>
+    Public Function Cover(line As Integer, kant As enumKant, diam As Single, nLayer As Integer,
+                          DX As List(Of Single), DY As List(Of Single), SX As List(Of Single), SY As List(Of Single)) As List(Of clsBendingList.structBar)
         Dim bBalk As Boolean = synolorApp.Construction.Geometry.path.omBalk
         If nLayer <= 0 Then nLayer = If(bBalk, 4, 150)
         Dim x0, xn As Single
@@ -275,7 +237,7 @@ Public Class clsAsBending
             End While
             If Not added Then Exit For
             For Each nb In newBars
-                ' A group over the same stretch as an earlier one joins it while a layer holds both.
+                ' Join a group over the same stretch while a layer holds both.
                 Dim j As Integer = result.FindIndex(Function(r) bBalk AndAlso r.xBeg = nb.xBeg AndAlso r.xEnd = nb.xEnd AndAlso r.Antal + nb.Antal <= nLayer)
                 If j >= 0 Then
                     Dim m As clsBendingList.structBar = result(j)

@@ -1,17 +1,10 @@
-''' <summary>
-''' Provided stirrups: the zones (Data), the x of the last click on the beam, the provided-stirrup
-''' curve and the stirrup drawn in the section at that x.
-''' </summary>
+''' <summary>Provided stirrups: zones, curve, section drawing.</summary>
 Public Class clsAsShear
     Public Data As New clsAsShearBuffer
-    ''' <summary>
-    ''' x of the section shown by dlgTvarsnittVisa (m once GenereraTvarsnittVisa has run).
-    ''' </summary>
+    ''' <summary>x (m) of the section in dlgTvarsnittVisa.</summary>
     Public Property KlickadX As Single
 
-    ''' <summary>
-    ''' Appends, per section of the current line, x and the provided Asw/s in mm²/m.
-    ''' </summary>
+    ''' <summary>Appends x and provided Asw/s (mm²/m) per section.</summary>
     Public Sub GenTackKurvamm2(ByRef ScrdX As List(Of Single), ByRef AsvY As List(Of Single))
         Dim line As Integer = synolorApp.Construction.CurrentReinforcment.Lines.current
         For s = 0 To synolorApp.Construction.CurrentReinforcment.NoOfSections - 1
@@ -23,12 +16,8 @@ Public Class clsAsShear
         Next
     End Sub
 
-    ''' <summary>
-    ''' Draws the stirrup of the zone covering KlickadX as a closed line inside the section (h, bw in
-    ''' mm; x from the centre line, z down from the top edge): the legs at the side cover, the top
-    ''' and bottom at the cover of those edges. Nothing when no zone covers KlickadX.
-    ''' </summary>
-    Public Sub DrawStirrups(ByVal h As Single, ByVal bw As Single, ByVal AsTop As clsRebar_bas, ByVal AsBottom As clsRebar_bas, ByVal xstart As Integer, ByVal zstart As Integer, ByVal xyscale As Single, ByVal drawObjects As List(Of clsDrawObject))
+    ''' <summary>Draws the stirrup at KlickadX (h, bw in mm).</summary>
+    Public Sub DrawStirrups(h As Single, bw As Single, AsTop As clsRebar_bas, AsBottom As clsRebar_bas, xstart As Integer, zstart As Integer, xyscale As Single, drawObjects As List(Of clsDrawObject))
         Dim fdiam, fbeta, fteta, fskar As Single
         If Not Data.GetAsShearDiamBeta(KlickadX, fdiam, fbeta, fteta, fskar) Then Exit Sub
         Dim hm As Single = h / 1000.0F, bm As Single = bw / 1000.0F
@@ -37,9 +26,7 @@ Public Class clsAsShear
         Dim zb As Single = hm - c.CoverOf(enumKant.euk) - fdiam / 2
         Dim xs As Single = bm / 2 - c.CoverOf(enumKant.ebyg) - fdiam / 2
         If xs <= 0 OrElse zb <= zt Then Exit Sub
-        Dim dr As New clsDrawObject
-        dr.xstartpaper = xstart
-        dr.zstartpaper = zstart
+        Dim dr As New clsDrawObject With {.xstartpaper = xstart, .zstartpaper = zstart}
         dr.PolyLinje(xyscale, New List(Of Single) From {-xs, xs, xs, -xs, -xs}, New List(Of Single) From {zt, zt, zb, zb, zt})
         dr.LineColour = enumFarg.eGreen
         dr.LinjeTjocklek = enumLinjeTjocklek.etjock

@@ -1,25 +1,19 @@
-''' <summary>
-''' The provided longitudinal bars, one row per bar group: count (beam) or spacing in mm (slab
-''' strip), diameter, start and end (m) and edge. Load/Save move a row to and from the current-bar
-''' fields that the dialogs edit.
-''' </summary>
+''' <summary>Provided bar groups (slab: Antal = spacing mm).</summary>
 Public Class clsBendingList
     Public Structure structBar
         Dim Antal As Integer
-        Dim Diam As Single
-        Dim xBeg As Single
-        Dim xEnd As Single
+        Dim Diam, xBeg, xEnd As Single
         Dim Kant As enumKant
     End Structure
 
     Public Antal As New clsHelTal(1, 9999, 2)
     Public Diam As New clsFlyttal(0.004, 0.063, "0.000", 0.016)
-    Public xBeg As New clsFlyttal(-9999, 9999, "0.00", 0)
+    Public xBeg As New clsFlyttal(-9999, 9999, "0.00")
     Public xEnd As New clsFlyttal(-9999, 9999, "0.00", 1)
     Public Kant As enumKant = enumKant.euk
 
     Private m_Bars As New List(Of structBar)
-    Private m_bModified As Boolean = False
+    Private m_bModified As Boolean
 
     Public ReadOnly Property Count As Integer
         Get
@@ -27,24 +21,20 @@ Public Class clsBendingList
         End Get
     End Property
 
-    Public Function Bar(ByVal id As Integer) As structBar
+    Public Function Bar(id As Integer) As structBar
         Return m_Bars(id)
     End Function
 
-    ''' <summary>
-    ''' Copies row id into the fields; an id past the end leaves them as they are.
-    ''' </summary>
-    Public Sub Load(ByVal id As Integer)
+    ''' <summary>Copies row id into the fields.</summary>
+    Public Sub Load(id As Integer)
         If id < 0 OrElse id >= m_Bars.Count Then Exit Sub
         Dim b As structBar = m_Bars(id)
         Antal.num = b.Antal : Diam.num = b.Diam : xBeg.num = b.xBeg : xEnd.num = b.xEnd : Kant = b.Kant
         Antal.Modifierad() : Diam.Modifierad() : xBeg.Modifierad() : xEnd.Modifierad()
     End Sub
 
-    ''' <summary>
-    ''' Writes the fields to row id (id = Count appends); marks the list modified when it changed.
-    ''' </summary>
-    Public Sub Save(ByVal id As Integer)
+    ''' <summary>Writes the fields to row id (Count appends).</summary>
+    Public Sub Save(id As Integer)
         If id < 0 OrElse id > m_Bars.Count Then Exit Sub
         Dim b As New structBar With {.Antal = Antal.num, .Diam = Diam.num, .xBeg = Math.Min(xBeg.num, xEnd.num), .xEnd = Math.Max(xBeg.num, xEnd.num), .Kant = Kant}
         If id = m_Bars.Count Then
@@ -56,12 +46,12 @@ Public Class clsBendingList
         End If
     End Sub
 
-    Public Sub Add(ByVal b As structBar)
+    Public Sub Add(b As structBar)
         m_Bars.Add(b)
         m_bModified = True
     End Sub
 
-    Public Sub Delete(ByVal id As Integer)
+    Public Sub Delete(id As Integer)
         If id < 0 OrElse id >= m_Bars.Count Then Exit Sub
         m_Bars.RemoveAt(id)
         m_bModified = True
@@ -72,48 +62,31 @@ Public Class clsBendingList
         m_Bars.Clear()
     End Sub
 
-    ''' <summary>
-    ''' Bars per metre width of row b on a slab strip (Antal = spacing in mm), else the count.
-    ''' </summary>
-    Public Shared Function BarsPerUnit(ByVal b As structBar, ByVal bBalk As Boolean) As Single
+    ''' <summary>Bars per metre on a slab strip, else the count.</summary>
+    Public Shared Function BarsPerUnit(b As structBar, bBalk As Boolean) As Single
         If bBalk Then Return b.Antal
         If b.Antal <= 0 Then Return 0
         Return 1000.0F / b.Antal
     End Function
 
-    ''' <summary>
-    ''' Area of row b in m² (per metre width on a slab strip), unsigned.
-    ''' </summary>
-    Public Shared Function Area(ByVal b As structBar, ByVal bBalk As Boolean) As Single
+    ''' <summary>Area of row b in m² (slab: per metre).</summary>
+    Public Shared Function Area(b As structBar, bBalk As Boolean) As Single
         Return BarsPerUnit(b, bBalk) * CSng(Math.PI) * b.Diam * b.Diam / 4
     End Function
 
-    ''' <summary>
-    ''' Label of row id, as the main view writes it, with the edge: "3 Φ16 L=5000 top".
-    ''' </summary>
-    Public Function Desc(ByVal id As Integer) As String
+    ''' <summary>Label of row id: "3 Φ16 L=5000 (0.00-5.00 m) top".</summary>
+    Public Function Desc(id As Integer) As String
         If id < 0 OrElse id >= m_Bars.Count Then Return ""
         Dim b As structBar = m_Bars(id)
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         Dim fi As String = Convert.ToChar(934) & (b.Diam * 1000).ToString("0")
-        Dim s As String
-        If synolorApp.Construction.Geometry.path.omBalk Then
-            s = b.Antal.ToString("0") & " " & fi
-        Else
-            s = fi & " s" & b.Antal.ToString("0")
-        End If
+        Dim s As String = If(synolorApp.Construction.Geometry.path.omBalk, b.Antal.ToString("0") & " " & fi, fi & " s" & b.Antal.ToString("0"))
         s &= " L=" & ((b.xEnd - b.xBeg) * 1000).ToString("0") & " (" & b.xBeg.ToString("0.00") & "-" & b.xEnd.ToString("0.00") & " m) "
-        If b.Kant = enumKant.eok Then
-            s &= If(sv, "ök", "top")
-        Else
-            s &= If(sv, "uk", "bottom")
-        End If
-        Return s
+        If b.Kant = enumKant.eok Then Return s & If(sv, "ök", "top")
+        Return s & If(sv, "uk", "bottom")
     End Function
 
-    ''' <summary>
-    ''' Steel weight of all rows in kg (7850 kg/m³; per metre width on a slab strip).
-    ''' </summary>
+    ''' <summary>Steel weight in kg (7850 kg/m³).</summary>
     Public ReadOnly Property Weight As Single
         Get
             Dim bBalk As Boolean = synolorApp.Construction.Geometry.path.omBalk

@@ -1,22 +1,15 @@
-''' <summary>
-''' The model of one beam or slab (synolorApp.Construction): basic data, cross-section and path,
-''' section forces, reinforcement, the calculations and their results, the result file, the
-''' report, the drawing and the DXF sketch. Built while synolorApp is still Nothing, so no
-''' constructor in here touches synolorApp.
-''' </summary>
+''' <summary>One beam or slab model; constructors run before synolorApp is set.</summary>
 Public Class clsConcreteDesigner
     Public NoOfSections As New clsHelTal(2, 999, 11)
     Public Length As New clsFlyttal(0.1, 9999.0, "##0.00", 20.0)
-    Public omSLSCrackControl As New clsCheckJN(True)
-    Public omSLSCrackWidth As New clsCheckJN(True)
+    Public omSLSCrackControl As New clsCheckJN
+    Public omSLSCrackWidth As New clsCheckJN
     Public omFatigue As New clsCheckJN(False)
     Public omGeometri As New clsCheckJN(False)
-    ''' <summary>
-    ''' Edges in use (dlgBetong): top bars, bottom bars, stirrups.
-    ''' </summary>
-    Public omArmeringOk As New clsCheckJN(True)
-    Public omArmeringUk As New clsCheckJN(True)
-    Public omBygel As New clsCheckJN(True)
+    ''' <summary>Edges in use: top bars, bottom bars, stirrups.</summary>
+    Public omArmeringOk As New clsCheckJN
+    Public omArmeringUk As New clsCheckJN
+    Public omBygel As New clsCheckJN
 
     Public Geometry As New clsGeometry
     Public Tvarsnitt As New clsTvarsnitt
@@ -40,19 +33,17 @@ Public Class clsConcreteDesigner
     Public ArmeringsSkiss As New clsArmeringsSkiss
     Public Language As New clsLanguage
 
-    Private m_bValid As Boolean = False
-    Private m_bDirty As Boolean = False
-    Private m_szToolTip As String = Nothing
+    Private m_bValid As Boolean
+    Private m_bDirty As Boolean
+    Private m_szToolTip As String
     Private m_fAsBendingMaxmm2 As Single = 1000
 
     Public Sub New()
-        ' The diagrams divide by Lengd before the first recalculation (section preview).
+        ' Diagrams divide by Lengd before the first recalculation.
         CurrentReinforcment.Lengd = Length.num
     End Sub
 
-    ''' <summary>
-    ''' Result of the last recalculation; False on a new model.
-    ''' </summary>
+    ''' <summary>Result of the last recalculation.</summary>
     Public ReadOnly Property Valid As Boolean
         Get
             Return m_bValid
@@ -64,9 +55,7 @@ Public Class clsConcreteDesigner
         Return "Right-click a bar, a stirrup zone or the beam"
     End Function
 
-    ''' <summary>
-    ''' Hint for the object under the mouse, or the error of the last recalculation.
-    ''' </summary>
+    ''' <summary>Mouse hint or the last recalculation error.</summary>
     Public ReadOnly Property ToolTipMsg As String
         Get
             If m_szToolTip Is Nothing Then Return DefaultToolTip()
@@ -92,19 +81,13 @@ Public Class clsConcreteDesigner
         End Get
     End Property
 
-    ''' <summary>
-    ''' Greatest |As| (mm²) of the demand and provided curves, cached by CheckModifierad; the scale
-    ''' of the bending diagrams.
-    ''' </summary>
+    ''' <summary>Greatest |As| (mm²) of the curves; bending diagram scale.</summary>
     Public ReadOnly Property AsBendingMaxmm2 As Single
         Get
             Return m_fAsBendingMaxmm2
         End Get
     End Property
 
-    ''' <summary>
-    ''' The nine bending-type force holders (ULS, SLS, six fatigue).
-    ''' </summary>
     Private ReadOnly Property ForceHolders As clsSectionForce_bas()
         Get
             Return {ULSBending.Force, SLSCrackControl.Force, SLSCrackWidth.Force,
@@ -113,10 +96,8 @@ Public Class clsConcreteDesigner
         End Get
     End Property
 
-    ''' <summary>
-    ''' Cover (m) of an edge to the stirrup (eok top, euk bottom, ebyg the sides).
-    ''' </summary>
-    Public Function CoverOf(ByVal kant As enumKant) As Single
+    ''' <summary>Cover (m) of an edge to the stirrup.</summary>
+    Public Function CoverOf(kant As enumKant) As Single
         With DimConcreteULS.Section
             Select Case kant
                 Case enumKant.eok : Return .cTop.num
@@ -132,12 +113,8 @@ Public Class clsConcreteDesigner
                omFatigue.Modifierad() Or omGeometri.Modifierad() Or omArmeringOk.Modifierad() Or omArmeringUk.Modifierad() Or omBygel.Modifierad()
     End Function
 
-    ''' <summary>
-    ''' Writes what changed to the input parameters and, when anything changed (or bForce), rebuilds
-    ''' the model and runs the calculations (ULS bending, shear, SLS crack width, crack control,
-    ''' fatigue). Valid tells the outcome.
-    ''' </summary>
-    Public Sub CheckModifierad(ByVal bForce As Boolean)
+    ''' <summary>Stores changed input; recalculates on a change or bForce.</summary>
+    Public Sub CheckModifierad(bForce As Boolean)
         Dim b As Boolean = bForce Or m_bDirty
         m_bDirty = False
         Dim own As Boolean = OwnModifierad()
@@ -174,9 +151,6 @@ Public Class clsConcreteDesigner
         Graphics.Diagram = enumGraphics.ePaintMain_std
     End Sub
 
-    ''' <summary>
-    ''' Lines, path, holders and reductions for N sections over L; False when N &lt; 2 or L ≤ 0.
-    ''' </summary>
     Private Function Rebuild() As Boolean
         Dim N As Integer, L As Single
         Dim bXml As Boolean = ReadBrigadeFile.Input IsNot Nothing
@@ -184,7 +158,6 @@ Public Class clsConcreteDesigner
             Dim inp = ReadBrigadeFile.Input
             If inp.Lines.Length = 0 Then Return False
             N = inp.Lines(0).Sections.Length
-            L = 0
             For Each ln In inp.Lines
                 For Each sec In ln.Sections
                     L = Math.Max(L, sec.Scrd)
@@ -236,15 +209,12 @@ Public Class clsConcreteDesigner
         Return True
     End Function
 
-    Private Shared Sub MaxAbs(ByRef m As Single, ByVal Y As List(Of Single))
+    Private Shared Sub MaxAbs(ByRef m As Single, Y As List(Of Single))
         For Each v In Y
             If Not Single.IsNaN(v) AndAlso Not Single.IsInfinity(v) Then m = Math.Max(m, Math.Abs(v))
         Next
     End Sub
 
-    ''' <summary>
-    ''' Refreshes AsBendingMaxmm2 after the bars changed outside a recalculation.
-    ''' </summary>
     Friend Sub UpdateAsBendingMaxmm2()
         m_fAsBendingMaxmm2 = ComputeAsBendingMaxmm2()
     End Sub
@@ -264,7 +234,7 @@ Public Class clsConcreteDesigner
                 For Each l In lines.SLSBending
                     SLSCrackWidth.AsCalc.Asmm2(e, l, N, X, Y)
                 Next
-            Catch ex As Exception
+            Catch
             End Try
             CurrentReinforcment.AsBending.CurveAsmm2(lines.current, e, X, Y)
             CurrentReinforcment.AsBending.CurveAsomm2(lines.current, e, X, Y)
@@ -276,11 +246,8 @@ Public Class clsConcreteDesigner
 #End Region
 
 #Region "Mouse"
-    ''' <summary>
-    ''' Text for the object under the mouse (hit test as the right-click in frmMain), "" when
-    ''' none; ToolTipMsg gets a hint for that object.
-    ''' </summary>
-    Public Function MouseMove(ByVal xs As Single, ByVal ys As Single, ByVal drawObjects As List(Of clsDrawObject)) As String
+    ''' <summary>Text for the object under the mouse; sets ToolTipMsg.</summary>
+    Public Function MouseMove(xs As Single, ys As Single, drawObjects As List(Of clsDrawObject)) As String
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         For i = drawObjects.Count - 1 To 0 Step -1
             Dim dr As clsDrawObject = drawObjects(i)
@@ -309,11 +276,8 @@ Public Class clsConcreteDesigner
         Return ""
     End Function
 
-    ''' <summary>
-    ''' Fills ActualSection, AsShear.KlickadX and DrawReinforcement with the section of the current
-    ''' line nearest to x (pixels from the beam start at the main view's scale).
-    ''' </summary>
-    Public Sub GenereraTvarsnittVisa(ByVal x As Integer)
+    ''' <summary>Section nearest x (pixels) into ActualSection and its bars.</summary>
+    Public Sub GenereraTvarsnittVisa(x As Integer)
         Dim scale As Single = Graphics.XYScaleMain
         Dim xkrd As Single = If(scale > 0, x / scale, 0)
         xkrd = Math.Max(0, Math.Min(CurrentReinforcment.Lengd, xkrd))
@@ -333,7 +297,7 @@ Public Class clsConcreteDesigner
             Dim nLayer As Integer = 4
             Try
                 nLayer = If(kant = enumKant.eok, DimConcreteULS.Section.nPerLayerTop.num, DimConcreteULS.Section.nPerLayerBottom.num)
-            Catch ex As Exception
+            Catch
             End Try
             Dim layers As New List(Of Integer)
             Dim fi As Single = 0
@@ -360,12 +324,7 @@ Public Class clsConcreteDesigner
             Dim side As Single = CoverOf(enumKant.ebyg) + fiw + fi / 2
             Dim avail As Single = Math.Max(0, bw - 2 * side)
             For j = 0 To layers.Count - 1
-                Dim z As Single
-                If kant = enumKant.eok Then
-                    z = CoverOf(enumKant.eok) + fiw + fi / 2 + j * gap
-                Else
-                    z = h - CoverOf(enumKant.euk) - fiw - fi / 2 - j * gap
-                End If
+                Dim z As Single = If(kant = enumKant.eok, CoverOf(enumKant.eok) + fiw + fi / 2 + j * gap, h - CoverOf(enumKant.euk) - fiw - fi / 2 - j * gap)
                 Dim n As Integer = layers(j)
                 For k = 0 To n - 1
                     Dim xb As Single = If(n = 1, 0, -avail / 2 + k * avail / (n - 1))
@@ -377,22 +336,17 @@ Public Class clsConcreteDesigner
 #End Region
 
 #Region "Files"
-    ''' <summary>
-    ''' Reads a result file (XML) into lines, path, holders and shapes, then recalculates.
-    ''' </summary>
-    Public Function ReadSectionForceFile(ByVal szFileName As String) As Boolean
+    ''' <summary>Reads a result file (XML).</summary>
+    Public Function ReadSectionForceFile(szFileName As String) As Boolean
         m_bDirty = True
         Return ReadBrigadeFile.ReadSectionForceFile(Me, szFileName)
     End Function
 
-    Public Sub SaveBrigadeFile(ByVal bSaveAs As Boolean)
+    Public Sub SaveBrigadeFile(bSaveAs As Boolean)
         ReadBrigadeFile.SaveBrigadeFile(Me, bSaveAs)
     End Sub
 
-    ''' <summary>
-    ''' Writes the reinforcement sketch to a temporary DXF file and opens it with the system's
-    ''' program for DXF files; without one, a message names the file.
-    ''' </summary>
+    ''' <summary>Writes the sketch to a temp DXF file and opens it.</summary>
     Public Sub ShowDxf()
         If Not Valid Then Exit Sub
         Dim szPath As String = Path.Combine(Path.GetTempPath(), "synolor.dxf")
@@ -406,18 +360,13 @@ Public Class clsConcreteDesigner
         End Try
         Try
             Process.Start(New ProcessStartInfo(szPath) With {.UseShellExecute = True})
-        Catch ex As Exception
-            If clsfrm.CurrentLanguage = enumLanguage.Sv Then
-                MsgBox("Skissen är skriven till " & szPath & " (inget program för DXF-filer hittades).", MsgBoxStyle.Information)
-            Else
-                MsgBox("The sketch was written to " & szPath & " (no program for DXF files was found).", MsgBoxStyle.Information)
-            End If
+        Catch
+            MsgBox(If(clsfrm.CurrentLanguage = enumLanguage.Sv, "Skissen är skriven till " & szPath & " (inget program för DXF-filer hittades).",
+                      "The sketch was written to " & szPath & " (no program for DXF files was found)."), MsgBoxStyle.Information)
         End Try
     End Sub
 
-    ''' <summary>
-    ''' The report (print preview): runs a pending recalculation, then writes every part.
-    ''' </summary>
+    ''' <summary>Recalculates if pending, then writes the report.</summary>
     Public Sub WriteReport()
         CheckModifierad(False)
         Reportstd.UtResConDes(CurrentReinforcment.Lines, CurrentReinforcment.NoOfSections, ConcreteMaterial, DimConcreteULS, DimConcreteSLS)
@@ -425,9 +374,6 @@ Public Class clsConcreteDesigner
 #End Region
 
 #Region "Input file"
-    ''' <summary>
-    ''' The J/N flags with their key and id.
-    ''' </summary>
     Private Function Flags() As Tuple(Of enumInPar, Integer, clsCheckJN)()
         Return {Tuple.Create(enumInPar.eGrunddata_omSLSCrackControl, 0, omSLSCrackControl), Tuple.Create(enumInPar.eGrunddata_omSLSCrackWidth, 0, omSLSCrackWidth),
                 Tuple.Create(enumInPar.eGrunddata_omFatigue, 0, omFatigue), Tuple.Create(enumInPar.eGrunddata_omGeometri, 0, omGeometri),
@@ -455,10 +401,7 @@ Public Class clsConcreteDesigner
         End With
     End Sub
 
-    ''' <summary>
-    ''' Reads the whole model from synolorApp.InputParam (after File > Open), then the result file
-    ''' beside the input file if there is one; the next CheckModifierad recalculates.
-    ''' </summary>
+    ''' <summary>Reads the model from InputParam and its result file.</summary>
     Public Sub GetIndataParam()
         GetOwnParam()
         Tvarsnitt.GetIndataParam()
@@ -481,9 +424,7 @@ Public Class clsConcreteDesigner
         m_bDirty = True
     End Sub
 
-    ''' <summary>
-    ''' Writes the whole model to synolorApp.InputParam (before File > Save).
-    ''' </summary>
+    ''' <summary>Writes the model to InputParam.</summary>
     Public Sub SetIndataParam()
         SetOwnParam()
         Tvarsnitt.SetIndataParam()

@@ -1,11 +1,8 @@
-''' <summary>
-''' The bars of Construction.ActualSection (x from the centre line, z down from the top edge, fi
-''' the diameter; all m), drawn as small filled circles.
-''' </summary>
+''' <summary>Bars of ActualSection (m), drawn as circles.</summary>
 Public Class clsDrawReinforcement
     Public Bars As New List(Of TypeBar)
 
-    Public Sub DrawBars(ByVal xstart As Integer, ByVal zstart As Integer, ByVal xyscale As Single, ByVal drawObjects As List(Of clsDrawObject))
+    Public Sub DrawBars(xstart As Integer, zstart As Integer, xyscale As Single, drawObjects As List(Of clsDrawObject))
         Const nPoints As Integer = 12
         For Each bar As TypeBar In Bars
             Dim r As Single = Math.Max(bar.fi / 2, 1.5F / Math.Max(xyscale, 0.001F))
@@ -15,9 +12,7 @@ Public Class clsDrawReinforcement
                 xy(0, k + 1) = bar.xkrd + r * CSng(Math.Cos(a))
                 xy(1, k + 1) = bar.zkrd + r * CSng(Math.Sin(a))
             Next
-            Dim dr As New clsDrawObject
-            dr.xstartpaper = xstart
-            dr.zstartpaper = zstart
+            Dim dr As New clsDrawObject With {.xstartpaper = xstart, .zstartpaper = zstart}
             dr.Geometri(1, xyscale, xy, nPoints + 1, False)
             dr.FillColour = enumFarg.eRed
             dr.LineColour = enumFarg.eRed

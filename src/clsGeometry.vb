@@ -1,44 +1,33 @@
-''' <summary>
-''' The geometry of the model: the path of sections (path), the plan shapes read from the result
-''' file (Shapes) and the plan-view pictures of the reinforcement demand.
-''' </summary>
+''' <summary>Path, plan shapes and plan-view demand pictures.</summary>
 Public Class clsGeometry
     Public path As New clsGeometryPath
     Public Shapes As New clsShapes
-    Public ifULSBendingMax As New clsCheckJN(True)
-    Public ifULSBendingMin As New clsCheckJN(True)
+    Public ifULSBendingMax As New clsCheckJN
+    Public ifULSBendingMin As New clsCheckJN
     Public ifSLSCrackWidthmax As New clsCheckJN(False)
     Public ifSLSCrackWidthmin As New clsCheckJN(False)
-    ''' <summary>
-    ''' Colour of each class; Legend holds the upper bound of each class (mm² or mm²/m).
-    ''' </summary>
+    ''' <summary>Class colours; Legend holds the upper bounds.</summary>
     Public Colourmap As New List(Of enumFarg)
     Public Legend As New List(Of Single)
 
-    ''' <summary>
-    ''' True when plan shapes were read (the plan pages need them).
-    ''' </summary>
+    ''' <summary>True when plan shapes were read.</summary>
     Public ReadOnly Property Valid As Boolean
         Get
             Return Shapes.List.Count > 0
         End Get
     End Property
 
-    ''' <summary>
-    ''' Eight classes up to AsBendingMaxmm2 rounded up to 100.
-    ''' </summary>
+    ''' <summary>Eight classes up to AsBendingMaxmm2.</summary>
     Public Sub as_init()
         InitClasses(synolorApp.Construction.AsBendingMaxmm2)
     End Sub
 
-    ''' <summary>
-    ''' Eight classes up to the greatest stirrup demand rounded up to 100.
-    ''' </summary>
+    ''' <summary>Eight classes up to the greatest stirrup demand.</summary>
     Public Sub asv_init()
         InitClasses(synolorApp.Construction.ShearBuffer.asvmax(synolorApp.Construction.CurrentReinforcment.NoOfSections))
     End Sub
 
-    Private Sub InitClasses(ByVal maxValue As Single)
+    Private Sub InitClasses(maxValue As Single)
         Dim top As Single = CSng(Math.Ceiling(Math.Max(maxValue, 1.0F) / 100.0) * 100.0)
         Colourmap.Clear()
         Legend.Clear()
@@ -49,7 +38,7 @@ Public Class clsGeometry
         Next
     End Sub
 
-    Private Function ClassColour(ByVal value As Single) As enumFarg
+    Private Function ClassColour(value As Single) As enumFarg
         For k = 0 To Legend.Count - 1
             If value <= Legend(k) Then Return Colourmap(k)
         Next
@@ -57,10 +46,7 @@ Public Class clsGeometry
         Return Colourmap(Colourmap.Count - 1)
     End Function
 
-    ''' <summary>
-    ''' Plan coordinates (u, v) of a section in the view of Shapes.ViewGeometry.
-    ''' </summary>
-    Private Sub Project(ByVal line As Integer, ByVal section As Integer, ByRef u As Single, ByRef v As Single)
+    Private Sub Project(line As Integer, section As Integer, ByRef u As Single, ByRef v As Single)
         Dim r As structGeomSection = path.Record(line, section)
         Select Case Shapes.ViewGeometry
             Case enumViewGeometry.xz
@@ -72,25 +58,19 @@ Public Class clsGeometry
         End Select
     End Sub
 
-    Private Sub Segment(ByVal line As Integer, ByVal s As Integer, ByVal colour As enumFarg, ByVal xwindow As Integer, ByVal xstart As Integer, ByVal zstart As Integer, ByVal xyscale As Single, ByVal drawObjects As List(Of clsDrawObject))
+    Private Sub Segment(line As Integer, s As Integer, colour As enumFarg, xwindow As Integer, xstart As Integer, zstart As Integer, xyscale As Single, drawObjects As List(Of clsDrawObject))
         Dim u0, v0, u1, v1 As Single
         Project(line, s, u0, v0)
         Project(line, s + 1, u1, v1)
-        Dim dr As New clsDrawObject
-        dr.xwindow = xwindow
-        dr.xstartpaper = xstart + Shapes.xstartpaper
-        dr.zstartpaper = zstart + Shapes.zstartpaper
+        Dim dr As New clsDrawObject With {.xwindow = xwindow, .xstartpaper = xstart + Shapes.xstartpaper, .zstartpaper = zstart + Shapes.zstartpaper}
         dr.PolyLinje(xyscale, New List(Of Single) From {u0, u1}, New List(Of Single) From {v0, v1})
         dr.LineColour = colour
         dr.LinjeTjocklek = enumLinjeTjocklek.egrov
         drawObjects.Add(dr)
     End Sub
 
-    ''' <summary>
-    ''' Colours each segment of every ULS line by the greatest |As| of the envelopes chosen by the
-    ''' four flags (SLS only for SLS lines).
-    ''' </summary>
-    Public Sub amount_as(ByVal ULS As clsAsCalc, ByVal SLS As clsAsCalc, ByVal xwindow As Integer, ByVal zwindow As Integer, ByVal xstart As Integer, ByVal zstart As Integer, ByVal xyscale As Single, ByVal drawObjects As List(Of clsDrawObject))
+    ''' <summary>Colours ULS segments by the greatest chosen |As|.</summary>
+    Public Sub amount_as(ULS As clsAsCalc, SLS As clsAsCalc, xwindow As Integer, zwindow As Integer, xstart As Integer, zstart As Integer, xyscale As Single, drawObjects As List(Of clsDrawObject))
         Dim lines As clsLines = synolorApp.Construction.CurrentReinforcment.Lines
         Dim N As Integer = synolorApp.Construction.CurrentReinforcment.NoOfSections
         For Each line In lines.ULSBending
@@ -106,10 +86,8 @@ Public Class clsGeometry
         Next
     End Sub
 
-    ''' <summary>
-    ''' As above for one envelope (max if bMax, else min), ULS and SLS together.
-    ''' </summary>
-    Public Sub amount_as(ByVal ULS As clsAsCalc, ByVal SLS As clsAsCalc, ByVal bMax As Boolean, ByVal xwindow As Integer, ByVal zwindow As Integer, ByVal xstart As Integer, ByVal zstart As Integer, ByVal xyscale As Single, ByVal drawObjects As List(Of clsDrawObject))
+    ''' <summary>As above for one envelope.</summary>
+    Public Sub amount_as(ULS As clsAsCalc, SLS As clsAsCalc, bMax As Boolean, xwindow As Integer, zwindow As Integer, xstart As Integer, zstart As Integer, xyscale As Single, drawObjects As List(Of clsDrawObject))
         Dim lines As clsLines = synolorApp.Construction.CurrentReinforcment.Lines
         Dim N As Integer = synolorApp.Construction.CurrentReinforcment.NoOfSections
         Dim env As enumEnvelope = If(bMax, enumEnvelope.max, enumEnvelope.min)
@@ -123,10 +101,8 @@ Public Class clsGeometry
         Next
     End Sub
 
-    ''' <summary>
-    ''' Colours each segment of every shear line by the stirrup demand (mm²/m).
-    ''' </summary>
-    Public Sub amount_asv(ByVal buffer As clsShearBuffer, ByVal xwindow As Integer, ByVal zwindow As Integer, ByVal xstart As Integer, ByVal zstart As Integer, ByVal xyscale As Single, ByVal drawObjects As List(Of clsDrawObject))
+    ''' <summary>Colours shear segments by stirrup demand.</summary>
+    Public Sub amount_asv(buffer As clsShearBuffer, xwindow As Integer, zwindow As Integer, xstart As Integer, zstart As Integer, xyscale As Single, drawObjects As List(Of clsDrawObject))
         Dim lines As clsLines = synolorApp.Construction.CurrentReinforcment.Lines
         Dim N As Integer = synolorApp.Construction.CurrentReinforcment.NoOfSections
         For Each line In lines.ULSShear
@@ -136,17 +112,12 @@ Public Class clsGeometry
         Next
     End Sub
 
-    ''' <summary>
-    ''' The name of each line at its first section.
-    ''' </summary>
-    Public Sub linno(ByVal xwindow As Integer, ByVal zwindow As Integer, ByVal xstart As Integer, ByVal zstart As Integer, ByVal xyscale As Single, ByVal drawObjects As List(Of clsDrawObject))
+    ''' <summary>Line names at their first section.</summary>
+    Public Sub linno(xwindow As Integer, zwindow As Integer, xstart As Integer, zstart As Integer, xyscale As Single, drawObjects As List(Of clsDrawObject))
         For l = 0 To clsLines.Count - 1
             Dim u, v As Single
             Project(l, 0, u, v)
-            Dim dr As New clsDrawObject
-            dr.xwindow = xwindow
-            dr.xstartpaper = xstart + Shapes.xstartpaper + u * xyscale
-            dr.zstartpaper = zstart + Shapes.zstartpaper + v * xyscale
+            Dim dr As New clsDrawObject With {.xwindow = xwindow, .xstartpaper = xstart + Shapes.xstartpaper + u * xyscale, .zstartpaper = zstart + Shapes.zstartpaper + v * xyscale}
             dr.AlignHorizontalText = enumAlignHorizontalText.eRight
             dr.LineColour = enumFarg.eBlack
             dr.text = clsLines.desc(l)
@@ -154,20 +125,15 @@ Public Class clsGeometry
         Next
     End Sub
 
-    ''' <summary>
-    ''' The chosen line as one thick pink polyline through all its sections.
-    ''' </summary>
-    Public Sub path_selected(ByVal xwindow As Integer, ByVal zwindow As Integer, ByVal xstart As Integer, ByVal zstart As Integer, ByVal xyscale As Single, ByVal line As Integer, ByVal drawObjects As List(Of clsDrawObject))
+    ''' <summary>The chosen line, thick pink.</summary>
+    Public Sub path_selected(xwindow As Integer, zwindow As Integer, xstart As Integer, zstart As Integer, xyscale As Single, line As Integer, drawObjects As List(Of clsDrawObject))
         Dim us As New List(Of Single), vs As New List(Of Single)
         For s = 0 To synolorApp.Construction.CurrentReinforcment.NoOfSections - 1
             Dim u, v As Single
             Project(line, s, u, v)
             us.Add(u) : vs.Add(v)
         Next
-        Dim dr As New clsDrawObject
-        dr.xwindow = xwindow
-        dr.xstartpaper = xstart + Shapes.xstartpaper
-        dr.zstartpaper = zstart + Shapes.zstartpaper
+        Dim dr As New clsDrawObject With {.xwindow = xwindow, .xstartpaper = xstart + Shapes.xstartpaper, .zstartpaper = zstart + Shapes.zstartpaper}
         dr.PolyLinje(xyscale, us, vs)
         dr.LineColour = enumFarg.eDeepPink
         dr.LinjeTjocklek = enumLinjeTjocklek.etjock

@@ -1,19 +1,11 @@
-''' <summary>
-''' Geometry of one section of a line: curve coordinate, distances from the result line up to the
-''' top edge (hok) and down to the bottom edge (huk), eccentricity of N, section type and
-''' dimensions, plan coordinates and the support flag (all m).
-''' </summary>
+''' <summary>One section of a line (m); hok/huk from the result line.</summary>
 Public Structure structGeomSection
     Dim scrd, hok, huk, Nexc, bw, bfo, tfo, tso, bfu, tfu, tsu, X, Y, Z As Single
     Dim Typ As Integer
     Dim Support As Boolean
 End Structure
 
-''' <summary>
-''' The sections of every line (Geometry.path). Build makes them from the result file or from
-''' Length/NoOfSections and the cross-section; with omGeometri the table is the user's and is kept
-''' in the input file.
-''' </summary>
+''' <summary>Sections of every line; with omGeometri a user table.</summary>
 Public Class clsGeometryPath
     Public scrd As New clsFlyttal(-9999, 9999, "0.000")
     Public hok As New clsFlyttal(-9999, 9999, "0.000")
@@ -31,44 +23,33 @@ Public Class clsGeometryPath
 
     Private m_Records As New Dictionary(Of BufferKey, structGeomSection)
     Private m_Default As New structGeomSection With {.hok = 1, .bw = 0.5, .Typ = 1}
-    Private m_bEnabled As Boolean = False
-    Private m_bModified As Boolean = False
+    Private m_bEnabled As Boolean
+    Private m_bModified As Boolean
 
-    Private Shared Function Key(ByVal iLine As Integer, ByVal iSection As Integer) As BufferKey
+    Private Shared Function Key(iLine As Integer, iSection As Integer) As BufferKey
         Return New BufferKey With {.Line = iLine, .Section = iSection}
     End Function
 
-    ''' <summary>
-    ''' Record of (line, section); a missing one reads as the cross-section at x = 0.
-    ''' </summary>
-    Public Function Record(ByVal iLine As Integer, ByVal iSection As Integer) As structGeomSection
+    ''' <summary>Record of (line, section), else the cross-section.</summary>
+    Public Function Record(iLine As Integer, iSection As Integer) As structGeomSection
         Dim r As structGeomSection
         If m_Records.TryGetValue(Key(iLine, iSection), r) Then Return r
         Return m_Default
     End Function
 
-    ''' <summary>
-    ''' Number of records (all lines).
-    ''' </summary>
+    ''' <summary>Records over all lines.</summary>
     Public ReadOnly Property Count As Integer
         Get
             Return m_Records.Count
         End Get
     End Property
 
-    ''' <summary>
-    ''' Builds every (line, section): positions and supports from the result file when one is
-    ''' read, else evenly over L with supports at both ends; dimensions from the user's table when
-    ''' omGeometri (missing rows from tv), else from tv (reference = soffit: hok = h, huk = 0).
-    ''' </summary>
-    Public Sub Build(ByVal N As Integer, ByVal L As Single, ByVal omGeometri As Boolean, ByVal tv As clsTvarsnitt, ByVal xml As clsReadBrigadeFile)
-        Dim gen As New structGeomSection
-        gen.hok = tv.h.num : gen.huk = 0 : gen.Nexc = 0 : gen.Typ = tv.Typ
-        gen.bw = tv.bw.num
-        gen.bfo = tv.bfo.num : gen.tfo = tv.tfo.num : gen.tso = tv.tso.num
-        gen.bfu = tv.bfu.num : gen.tfu = tv.tfu.num : gen.tsu = tv.tsu.num
+    ''' <summary>Builds every (line, section) from the result file or evenly over L.</summary>
+    Public Sub Build(N As Integer, L As Single, omGeometri As Boolean, tv As clsTvarsnitt, xml As clsReadBrigadeFile)
+        Dim gen As New structGeomSection With {.hok = tv.h.num, .Typ = tv.Typ, .bw = tv.bw.num, .bfo = tv.bfo.num, .tfo = tv.tfo.num,
+            .tso = tv.tso.num, .bfu = tv.bfu.num, .tfu = tv.tfu.num, .tsu = tv.tsu.num}
         m_Default = gen
-        ' Switching the table on starts it from the cross-section; only the user's table is kept.
+        ' Only the user's table is kept; switched on, it starts from tv.
         Dim bKeep As Boolean = omGeometri AndAlso m_bEnabled
         m_bEnabled = omGeometri
         Dim bXml As Boolean = xml IsNot Nothing AndAlso xml.Input IsNot Nothing
@@ -99,10 +80,8 @@ Public Class clsGeometryPath
         If Line >= nLines Or Line < 0 Then Line = 0
     End Sub
 
-    ''' <summary>
-    ''' Copies record (Line, iSection) into the fields without marking them modified.
-    ''' </summary>
-    Public Sub Load(ByVal iSection As Integer)
+    ''' <summary>Loads record (Line, iSection) into the fields unmodified.</summary>
+    Public Sub Load(iSection As Integer)
         Dim r As structGeomSection = Record(Line, iSection)
         scrd.num = r.scrd : hok.num = r.hok : huk.num = r.huk : Nexc.num = r.Nexc
         bw.num = r.bw : bfo.num = r.bfo : tfo.num = r.tfo : tso.num = r.tso
@@ -111,18 +90,14 @@ Public Class clsGeometryPath
         FieldsModifierad()
     End Sub
 
-    ''' <summary>
-    ''' Pure getter for the report: hok, huk, scrd, Nexc and Typ of (iLine, iSection).
-    ''' </summary>
-    Public Sub Load(ByVal iLine As Integer, ByVal iSection As Integer, ByRef hok As Single, ByRef huk As Single, ByRef scrd As Single, ByRef Nexc As Single, ByRef Typ As Integer)
+    ''' <summary>hok, huk, scrd, Nexc, Typ of a record.</summary>
+    Public Sub Load(iLine As Integer, iSection As Integer, ByRef hok As Single, ByRef huk As Single, ByRef scrd As Single, ByRef Nexc As Single, ByRef Typ As Integer)
         Dim r As structGeomSection = Record(iLine, iSection)
         hok = r.hok : huk = r.huk : scrd = r.scrd : Nexc = r.Nexc : Typ = r.Typ
     End Sub
 
-    ''' <summary>
-    ''' Writes the fields to record (Line, iSection) and marks the table modified.
-    ''' </summary>
-    Public Sub Save(ByVal iSection As Integer)
+    ''' <summary>Saves the fields to record (Line, iSection).</summary>
+    Public Sub Save(iSection As Integer)
         Dim r As structGeomSection = Record(Line, iSection)
         r.scrd = scrd.num : r.hok = hok.num : r.huk = huk.num : r.Nexc = Nexc.num
         r.bw = bw.num : r.bfo = bfo.num : r.tfo = tfo.num : r.tso = tso.num
@@ -139,20 +114,17 @@ Public Class clsGeometryPath
                bfu.Modifierad() Or tfu.Modifierad() Or tsu.Modifierad() Or Typ.Modifierad()
     End Function
 
-    Public Function GetScrd(ByVal iLine As Integer, ByVal iSection As Integer) As Single
+    Public Function GetScrd(iLine As Integer, iSection As Integer) As Single
         Return Record(iLine, iSection).scrd
     End Function
 
-    ''' <summary>
-    ''' Section of (iLine, iSection): r1 = h, hok, bw, bfo, tfo, tso, bfu, tfu, tsu (m). The
-    ''' envelope does not change the section.
-    ''' </summary>
-    Public Sub GetMatt(ByVal iLine As Integer, ByVal iSection As Integer, ByVal e As enumEnvelope, ByRef Typ As Integer, ByRef r1() As Single, ByRef Nexc As Single)
+    ''' <summary>r1 = h, hok, bw, bfo, tfo, tso, bfu, tfu, tsu (m); e unused.</summary>
+    Public Sub GetMatt(iLine As Integer, iSection As Integer, e As enumEnvelope, ByRef Typ As Integer, ByRef r1() As Single, ByRef Nexc As Single)
         Dim x As Single
         GetMatt(iLine, iSection, x, e, Typ, r1, Nexc)
     End Sub
 
-    Public Sub GetMatt(ByVal iLine As Integer, ByVal iSection As Integer, ByRef xkrd As Single, ByVal e As enumEnvelope, ByRef Typ As Integer, ByRef r1() As Single, ByRef Nexc As Single)
+    Public Sub GetMatt(iLine As Integer, iSection As Integer, ByRef xkrd As Single, e As enumEnvelope, ByRef Typ As Integer, ByRef r1() As Single, ByRef Nexc As Single)
         Dim r As structGeomSection = Record(iLine, iSection)
         If r1 Is Nothing OrElse r1.Length < 9 Then ReDim Preserve r1(8)
         r1(0) = r.hok + r.huk : r1(1) = r.hok : r1(2) = r.bw
@@ -163,13 +135,11 @@ Public Class clsGeometryPath
         xkrd = r.scrd
     End Sub
 
-    Public Function isSupport(ByVal iSection As Integer) As Boolean
+    Public Function isSupport(iSection As Integer) As Boolean
         Return Record(Line, iSection).Support
     End Function
 
-    ''' <summary>
-    ''' Greatest height hok + huk over all records.
-    ''' </summary>
+    ''' <summary>Greatest hok + huk.</summary>
     Public ReadOnly Property MaxHojd As Single
         Get
             Dim m As Single = 0
@@ -180,18 +150,14 @@ Public Class clsGeometryPath
         End Get
     End Property
 
-    ''' <summary>
-    ''' False for a slab strip (type 7), where bars are given by spacing.
-    ''' </summary>
+    ''' <summary>False for a slab strip (type 7).</summary>
     Public ReadOnly Property omBalk As Boolean
         Get
             Return Record(Line, 0).Typ <> 7
         End Get
     End Property
 
-    ''' <summary>
-    ''' True when the per-section table is the user's (omGeometri) and built.
-    ''' </summary>
+    ''' <summary>True for a built user table.</summary>
     Public Function Valid() As Boolean
         Return m_bEnabled AndAlso Count > 0
     End Function
@@ -208,9 +174,7 @@ Public Class clsGeometryPath
         enumInPar.eGeometri_rad_kol_tso, enumInPar.eGeometri_rad_kol_bfu, enumInPar.eGeometri_rad_kol_tfu, enumInPar.eGeometri_rad_kol_tsu,
         enumInPar.eGeometri_rad_kol_Typ, enumInPar.eGeometri_rad_kol_Upplag}
 
-    ''' <summary>
-    ''' Writes the table (id = line, row = section) when it is the user's.
-    ''' </summary>
+    ''' <summary>Writes the user table (id = line, row = section).</summary>
     Public Sub SetIndataParam()
         If Not m_bEnabled Then Exit Sub
         Dim counts As New Dictionary(Of Integer, Integer)
@@ -227,9 +191,7 @@ Public Class clsGeometryPath
         Next
     End Sub
 
-    ''' <summary>
-    ''' Reads the user's table; the next Build keeps its rows when omGeometri.
-    ''' </summary>
+    ''' <summary>Reads the user table.</summary>
     Public Sub GetIndataParam()
         m_Records.Clear()
         Dim l As Integer = 0

@@ -1,19 +1,11 @@
 Imports System.Globalization
 Imports System.Threading
 
-''' <summary>
-''' Switches the user-interface language (Swedish or English).
-''' </summary>
+''' <summary>Switches the UI language.</summary>
 Public Class clsLanguage
-    ''' <summary>
-    ''' "sv" gives Swedish, anything else English; the thread's UI culture follows.
-    ''' </summary>
-    Public Sub ChangeLanguage(ByVal frm As Form, ByVal szLang As String)
-        If LCase(szLang) = "sv" Then
-            clsfrm.CurrentLanguage = enumLanguage.Sv
-        Else
-            clsfrm.CurrentLanguage = enumLanguage.En
-        End If
+    ''' <summary>"sv" gives Swedish, else English.</summary>
+    Public Sub ChangeLanguage(frm As Form, szLang As String)
+        clsfrm.CurrentLanguage = If(LCase(szLang) = "sv", enumLanguage.Sv, enumLanguage.En)
         Try
             Thread.CurrentThread.CurrentUICulture = New CultureInfo(szLang)
         Catch ex As CultureNotFoundException

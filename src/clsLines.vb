@@ -1,7 +1,4 @@
-''' <summary>
-''' The lines (result paths of sections) of the model. The names and the count are shared; an
-''' instance holds, per check, the lines that have results for it and the current line.
-''' </summary>
+''' <summary>Lines: shared names; per check the lines with results.</summary>
 Public Class clsLines
     Private Shared m_Names As New List(Of String) From {"Line 1"}
 
@@ -18,34 +15,25 @@ Public Class clsLines
         End Get
     End Property
 
-    ''' <summary>
-    ''' Sets the line names (and so Count). Empty or Nothing names read as "Line n".
-    ''' </summary>
-    Public Shared Sub Init(ByVal names As IList(Of String))
+    ''' <summary>Sets the line names.</summary>
+    Public Shared Sub Init(names As IList(Of String))
         m_Names = New List(Of String)
         If names IsNot Nothing Then m_Names.AddRange(names)
     End Sub
 
-    ''' <summary>
-    ''' Name of line i: the file's name, else "Line i+1".
-    ''' </summary>
-    Public Shared Function desc(ByVal i As Integer) As String
+    ''' <summary>Name of line i, else "Line i+1".</summary>
+    Public Shared Function desc(i As Integer) As String
         If i >= 0 AndAlso i < m_Names.Count AndAlso Not String.IsNullOrEmpty(m_Names(i)) Then Return m_Names(i)
         Return "Line " & (i + 1).ToString()
     End Function
 
-    ''' <summary>
-    ''' Line number in exactly four characters, for the report's "Line no" column.
-    ''' </summary>
-    Public Shared Function desc4(ByVal i As Integer) As String
+    ''' <summary>Line number in four characters.</summary>
+    Public Shared Function desc4(i As Integer) As String
         Return Right(Space(4) & CStr(i + 1), 4)
     End Function
 
-    ''' <summary>
-    ''' Fills the per-check lists: All = every line, the others from the given lists; current is
-    ''' clamped to the lines.
-    ''' </summary>
-    Public Sub Fill(ByVal lstUls As IEnumerable(Of Integer), ByVal lstShear As IEnumerable(Of Integer), ByVal lstSls As IEnumerable(Of Integer), ByVal lstFat As IEnumerable(Of Integer))
+    ''' <summary>Fills the per-check lists; clamps current.</summary>
+    Public Sub Fill(lstUls As IEnumerable(Of Integer), lstShear As IEnumerable(Of Integer), lstSls As IEnumerable(Of Integer), lstFat As IEnumerable(Of Integer))
         All.Clear() : ULSBending.Clear() : ULSShear.Clear() : SLSBending.Clear() : Fatigue.Clear()
         For i = 0 To Count - 1
             All.Add(i)

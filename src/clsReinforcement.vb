@@ -1,8 +1,4 @@
-''' <summary>
-''' The reinforcement of the model (Construction.CurrentReinforcment): lines, length and number of
-''' sections, provided bars and stirrups, the shear results, the shear-design choices per section
-''' range and the diagram options.
-''' </summary>
+''' <summary>The model's reinforcement, lines and options.</summary>
 Public Class clsReinforcement
     Public Lines As New clsLines
     Public Lengd As Single
@@ -12,9 +8,9 @@ Public Class clsReinforcement
     Public ShearBuffer As New clsShearBuffer
     Public ShearDimList As New List(Of clsShearDim)
     Public ifBendingAverage As New clsCheckJN(False)
-    Public ifShearMax As New clsCheckJN(True)
+    Public ifShearMax As New clsCheckJN
     Public ifShearAverage As New clsCheckJN(False)
-    Private m_iOldShearDimCount As Integer = 0
+    Private m_iOldShearDimCount As Integer
 
     Public Function Modifierad_SetIndataParam() As Boolean
         Dim bFlags As Boolean = ifBendingAverage.Modifierad() Or ifShearMax.Modifierad() Or ifShearAverage.Modifierad()

@@ -1,54 +1,37 @@
-''' <summary>
-''' A cross-section: type (1..10 in the report's order) and its dimensions in m. Construction.Tvarsnitt
-''' is the user's constant section, Construction.ActualSection the section at a clicked x.
-''' </summary>
+''' <summary>A cross-section: type 1..10, dimensions (m).</summary>
 Public Class clsTvarsnitt
     Public Typ As Integer = 1
     Public h As New clsFlyttal(0.01, 20.0, "0.000", 1.0)
     Public bw As New clsFlyttal(0.01, 50.0, "0.000", 0.5)
-    Public bfo As New clsFlyttal(0, 50.0, "0.000", 0)
-    Public tfo As New clsFlyttal(0, 20.0, "0.000", 0)
-    Public tso As New clsFlyttal(0, 20.0, "0.000", 0)
-    Public bfu As New clsFlyttal(0, 50.0, "0.000", 0)
-    Public tfu As New clsFlyttal(0, 20.0, "0.000", 0)
-    Public tsu As New clsFlyttal(0, 20.0, "0.000", 0)
+    Public bfo As New clsFlyttal(0, 50.0, "0.000")
+    Public tfo As New clsFlyttal(0, 20.0, "0.000")
+    Public tso As New clsFlyttal(0, 20.0, "0.000")
+    Public bfu As New clsFlyttal(0, 50.0, "0.000")
+    Public tfu As New clsFlyttal(0, 20.0, "0.000")
+    Public tsu As New clsFlyttal(0, 20.0, "0.000")
     Private m_xyscale As Single = 1
     Private m_iOldTyp As Integer = 1
 
-    ''' <summary>
-    ''' Pixels per metre, set by SetScale.
-    ''' </summary>
+    ''' <summary>Pixels per metre, set by SetScale.</summary>
     Public ReadOnly Property xyscale As Single
         Get
             Return m_xyscale
         End Get
     End Property
 
-    ''' <summary>
-    ''' Half the height in pixels.
-    ''' </summary>
+    ''' <summary>Half the height in pixels.</summary>
     Public ReadOnly Property zmitt As Single
         Get
             Return h.num / 2 * m_xyscale
         End Get
     End Property
 
-    ''' <summary>
-    ''' Fits h by the widest part into xw by zw pixels.
-    ''' </summary>
-    Public Sub SetScale(ByVal xw As Single, ByVal zw As Single)
+    ''' <summary>Fits the section into xw by zw pixels.</summary>
+    Public Sub SetScale(xw As Single, zw As Single)
         Dim b As Single = Math.Max(bw.num, Math.Max(bfo.num, bfu.num))
-        If b <= 0 OrElse h.num <= 0 Then
-            m_xyscale = 1
-        Else
-            m_xyscale = Math.Min(xw / b, zw / h.num)
-        End If
+        m_xyscale = If(b <= 0 OrElse h.num <= 0, 1, Math.Min(xw / b, zw / h.num))
     End Sub
 
-    ''' <summary>
-    ''' Width of the top and bottom flange and the depth where each haunch meets the web.
-    ''' Rectangle and slab strip have no flanges.
-    ''' </summary>
     Private Sub Flanges(ByRef bt As Single, ByRef tt As Single, ByRef st As Single, ByRef bb As Single, ByRef tb As Single, ByRef sb As Single)
         Dim hasFlanges As Boolean = Typ <> 1 AndAlso Typ <> 7
         bt = bw.num : tt = 0 : st = 0 : bb = bw.num : tb = 0 : sb = 0
@@ -60,11 +43,8 @@ Public Class clsTvarsnitt
         End If
     End Sub
 
-    ''' <summary>
-    ''' Adds the outline as a filled polygon: x from the centre line, z down from the top edge,
-    ''' both scaled by xyscale.
-    ''' </summary>
-    Public Sub Graphics(ByVal xstart As Integer, ByVal zstart As Integer, ByVal drawObjects As List(Of clsDrawObject))
+    ''' <summary>Adds the outline as a filled polygon.</summary>
+    Public Sub Graphics(xstart As Integer, zstart As Integer, drawObjects As List(Of clsDrawObject))
         Dim bt, tt, st, bb, tb, sb As Single
         Flanges(bt, tt, st, bb, tb, sb)
         Dim hh As Single = h.num
@@ -77,19 +57,15 @@ Public Class clsTvarsnitt
             xy(0, 2 * n - k) = -px(k) : xy(1, 2 * n - k) = pz(k)
         Next
         xy(0, 2 * n + 1) = xy(0, 1) : xy(1, 2 * n + 1) = xy(1, 1)
-        Dim dr As New clsDrawObject
-        dr.xstartpaper = xstart
-        dr.zstartpaper = zstart
+        Dim dr As New clsDrawObject With {.xstartpaper = xstart, .zstartpaper = zstart}
         dr.Geometri(1, m_xyscale, xy, 2 * n + 1, False)
         dr.FillColour = enumFarg.eLGrey
         dr.LineColour = enumFarg.eBlack
         drawObjects.Add(dr)
     End Sub
 
-    ''' <summary>
-    ''' Takes the dimensions of a path record (h = hok + huk).
-    ''' </summary>
-    Public Sub CopyFrom(ByVal rec As structGeomSection)
+    ''' <summary>Takes the dimensions of a path record.</summary>
+    Public Sub CopyFrom(rec As structGeomSection)
         Typ = rec.Typ
         h.num = rec.hok + rec.huk
         bw.num = rec.bw
@@ -126,9 +102,7 @@ Public Class clsTvarsnitt
         Next
     End Sub
 
-    ''' <summary>
-    ''' Reads the section when the file has one; otherwise the values stay.
-    ''' </summary>
+    ''' <summary>Reads the section if the file has one.</summary>
     Public Sub GetIndataParam()
         With synolorApp.InputParam
             If Not .GetOmIndataDefinierat(enumInPar.eTvarsnitt_Typ, 0, 0) Then Exit Sub

@@ -1,14 +1,11 @@
-''' <summary>
-''' Model core: the input-file round trip of the model's own parts, the built path, bars and
-''' stirrup zones, the recalculation's validity and the generation of bars from a demand.
-''' </summary>
+''' <summary>Model core: input file, path, bars, stirrups, generation.</summary>
 Public Class ModelTests
 
-    ''' <summary>A new app with a manual model of n sections over l metres, rebuilt.</summary>
-    Private Shared Function Manual(ByVal n As Integer, ByVal l As Single) As clsConcreteDesigner
-        basSynolorApp.synolorApp = New clscaeApp()
+    ''' <summary>New app with a rebuilt manual model: n sections over l m.</summary>
+    Private Shared Function Manual(n As Integer, l As Single) As clsConcreteDesigner
+        synolorApp = New clscaeApp()
         clsfrm.CurrentLanguage = enumLanguage.En
-        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        Dim c As clsConcreteDesigner = synolorApp.Construction
         c.NoOfSections.num = n
         c.Length.num = l
         c.CheckModifierad(True)
@@ -23,26 +20,21 @@ Public Class ModelTests
         Assert.Equal(5, c.CurrentReinforcment.NoOfSections)
         Assert.Equal(20.0F, c.CurrentReinforcment.Lengd)
         Assert.Equal({0}, c.CurrentReinforcment.Lines.ULSBending.ToArray())
-        ' Every manual holder got one entry per section and is kept in the input file.
         Assert.Equal(5, c.ULSBending.Force.Count(0))
         Assert.Equal(5, c.ULSShear.Force.count(0))
         Assert.True(c.Fatigue.CyclicShear.SetAndGetIndataParam)
         Assert.True(c.AsBendingMaxmm2 > 0)
-        ' Fatigue off: no fatigue lines; on: line 0.
         Assert.Empty(c.CurrentReinforcment.Lines.Fatigue)
         c.omFatigue.Value = True
         c.CheckModifierad(False)
         Assert.Equal({0}, c.CurrentReinforcment.Lines.Fatigue.ToArray())
 
-        ' One section is no beam: not valid, and the message says why.
         c.NoOfSections.num = 1
         c.CheckModifierad(False)
         Assert.False(c.Valid)
         Assert.Contains("Incomplete", c.ToolTipMsg)
-        ' Nothing changed: no recalculation, the state stays.
         c.CheckModifierad(False)
         Assert.False(c.Valid)
-        ' Growing again keeps the entered forces and adds sections.
         c.NoOfSections.num = 7
         c.CheckModifierad(False)
         Assert.True(c.Valid)
@@ -71,7 +63,6 @@ Public Class ModelTests
         Assert.True(p.omBalk)
         Assert.False(p.Valid())
 
-        ' With omGeometri the table is the user's: a saved row survives the next rebuild.
         c.omGeometri.Value = True
         c.CheckModifierad(False)
         Assert.True(p.Valid())
@@ -84,7 +75,6 @@ Public Class ModelTests
         p.GetMatt(0, 2, enumEnvelope.max, typ, r1, nexc)
         Assert.Equal({1.5F, 0.9F}, {r1(0), r1(1)})
         Assert.Equal(0.1F, nexc)
-        ' Loading a section for painting does not count as a change.
         p.Load(3)
         Assert.False(p.Modifierad_SetIndataParam())
     End Sub
@@ -98,14 +88,12 @@ Public Class ModelTests
         bl.Antal.num = 2 : bl.Diam.num = 0.016F : bl.xBeg.num = 12 : bl.xEnd.num = 8 : bl.Kant = enumKant.eok
         bl.Save(bl.Count)
         Assert.Equal(2, bl.Count)
-        ' Start and end are put in order.
         Assert.Equal(8.0F, bl.Bar(1).xBeg)
         bl.Load(0)
         Assert.Equal(4, bl.Antal.num)
         Dim w As Double = 4 * Math.PI * 0.02 ^ 2 / 4 * 10 * 7850 + 2 * Math.PI * 0.016 ^ 2 / 4 * 4 * 7850
         Assert.Equal(w, bl.Weight, 1)
         Assert.Contains("4 " & ChrW(934) & "20", bl.Desc(0))
-        ' Saving unchanged fields is no change; a changed end is.
         bl.Modifierad()
         bl.Save(0)
         Assert.False(bl.Modifierad())
@@ -115,12 +103,11 @@ Public Class ModelTests
         bl.Delete(1)
         Assert.Equal(1, bl.Count)
 
-        ' GetBendingList signs: bottom bars negative.
         Dim an As New List(Of Integer), a As New List(Of Single), xb As New List(Of Single), xe As New List(Of Single), d As New List(Of Single)
         c.CurrentReinforcment.AsBending.GetBendingList(an, a, xb, xe, d)
         Assert.True(a(0) < 0)
 
-        ' A stirrup zone: 2 legs φ12 s150 from 0 to 6 m gives 1508 mm²/m there, 0 beyond.
+        ' 2 legs φ12 s150 on 0..6 m: 2·π·12²/4/0.15 = 1508 mm²/m, 0 beyond.
         With c.CurrentReinforcment.AsShear.Data
             .xBeg.num = 0 : .xEnd.num = 6 : .Diameter.num = 0.012F : .AntalSkar.num = 2
             .Delning = 150
@@ -149,15 +136,13 @@ Public Class ModelTests
         Assert.Equal(0.0F, ab.AsAtmm2(0, enumEnvelope.max, 5), 1)
         Assert.Equal(-full, ab.AsAtmm2(0, enumEnvelope.max, 5 + lb), 1)
         Assert.Equal(-full / 2, ab.AsAtmm2(0, enumEnvelope.max, 5 + lb / 2), 1)
-        ' A bar that runs to the beam end is anchored beyond it.
         Assert.Equal(-full, ab.AsAtmm2(0, enumEnvelope.max, 0), 1)
-        ' The short top bar never builds up its full force.
         Assert.True(ab.AsAtmm2(0, enumEnvelope.min, 9.5F) < full)
         Dim X As New List(Of Single), Y As New List(Of Single)
         ab.CurveAsmm2(0, enumEnvelope.max, X, Y)
         Assert.Contains(5 + lb, X)
         Assert.True(X.SequenceEqual(X.OrderBy(Function(v) v)))
-        ' Aso: the 10 m bar reaches past lbd + d on one side everywhere; the 1 m top bar nowhere.
+        ' Aso: 10 m bar reaches lbd + d past x; 1 m top bar nowhere.
         Assert.Equal(-full, ab.AsoAtmm2(0, enumEnvelope.max, 14.9F), 1)
         Assert.Equal(0.0F, ab.AsoAtmm2(0, enumEnvelope.min, 9.5F))
     End Sub
@@ -169,7 +154,7 @@ Public Class ModelTests
         Dim DX As New List(Of Single) From {0, 5, 10, 15, 20}
         Dim DY As New List(Of Single) From {0, -1000, -2500, -1000, 0}
         Dim bars = ab.Cover(0, enumKant.euk, 0.02F, 4, DX, DY, New List(Of Single), New List(Of Single))
-        ' The peak of 2500 mm² needs 8 φ20 (2513 mm²) in at most 4 per group.
+        ' 2500 mm² needs 8 φ20 = 2513 mm², ≤ 4 per group.
         Assert.Equal(8, bars.Sum(Function(b) b.Antal))
         Assert.True(bars.All(Function(b) b.Antal <= 4 And b.Kant = enumKant.euk))
         For Each b In bars
@@ -180,7 +165,6 @@ Public Class ModelTests
             Assert.True(Math.Abs(ab.AsAtmm2(0, enumEnvelope.max, x)) >= need - 0.5F, "x=" & x)
         Next
 
-        ' Through the program: generated bars cover the computed demand of the current line.
         ab.Generate()
         Assert.True(ab.BendingList.Count > 0)
         For Each e In {enumEnvelope.min, enumEnvelope.max}
@@ -214,13 +198,13 @@ Public Class ModelTests
 
         Dim f As String = Path.Combine(Path.GetTempPath(), "b1_roundtrip.syn")
         c.CheckModifierad(False)
-        basSynolorApp.synolorApp.InputParam.Clear()
+        synolorApp.InputParam.Clear()
         c.SetIndataParam()
-        Assert.True(basSynolorApp.synolorApp.InputParam.Save(f))
+        Assert.True(synolorApp.InputParam.Save(f))
 
-        basSynolorApp.synolorApp = New clscaeApp()
-        Assert.True(basSynolorApp.synolorApp.InputParam.Load(f))
-        Dim r As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        synolorApp = New clscaeApp()
+        Assert.True(synolorApp.InputParam.Load(f))
+        Dim r As clsConcreteDesigner = synolorApp.Construction
         r.GetIndataParam()
         r.CheckModifierad(False)
         Assert.True(r.Valid, r.ToolTipMsg)
@@ -250,13 +234,12 @@ Public Class ModelTests
     End Sub
     <Fact>
     Public Sub PlanView_ColoursEachSegmentByItsClass()
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = synolorApp.Construction
         Dim f As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "twolines.xml")
         Assert.True(c.ReadSectionForceFile(Path.GetFullPath(f)))
         Assert.True(c.Valid, c.ToolTipMsg)
         Assert.True(c.Geometry.Valid)
-        ' The path follows the file: 5 sections per line, supports as given.
         Assert.Equal(20.0F, c.CurrentReinforcment.Lengd)
         Assert.True(c.Geometry.path.isSupport(2))
         Dim g = c.Geometry
@@ -266,9 +249,7 @@ Public Class ModelTests
         Dim objs As New List(Of clsDrawObject)
         g.Shapes.Scale(800, 600)
         g.amount_as(c.ULSBending.AsCalc, c.SLSCrackWidth.AsCalc, 800, 600, 0, 0, 10, objs)
-        ' One segment per section gap of every ULS line.
         Assert.Equal(c.CurrentReinforcment.Lines.ULSBending.Count * 4, objs.Count)
-        ' Segment 2 of line 0 takes the class of the larger ULS |As| (both envelopes shown).
         Dim v As Single = Math.Max(c.ULSBending.AsCalc.GetAsmm2(0, 2, enumEnvelope.min), c.ULSBending.AsCalc.GetAsmm2(0, 2, enumEnvelope.max))
         Dim k As Integer = Enumerable.Range(0, 8).First(Function(i) v <= g.Legend(i) Or i = 7)
         Assert.Equal(g.Colourmap(k), objs(2).LineColour)
