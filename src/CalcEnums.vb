@@ -1,4 +1,4 @@
-''' <summary>Curve shown by Fatigue.GetPunkterSst (clsGraphics MainWindowFatigue).</summary>
+''' <summary>Curve of Fatigue.GetPunkterSst.</summary>
 Public Enum enumKurvaSst
     eSst1
     eSst2
@@ -6,7 +6,7 @@ Public Enum enumKurvaSst
     eMaxDeltaFst
 End Enum
 
-''' <summary>Status of an SLS result. Ok must stay first: a buffer miss resets to it.</summary>
+''' <summary>Status of an SLS result; Ok first (a buffer miss resets to it).</summary>
 Public Enum enumSLSStatusCode
     Ok
     Uncracked
@@ -15,7 +15,7 @@ Public Enum enumSLSStatusCode
     SectionError
 End Enum
 
-''' <summary>Status of a ULS bending result. Ok = 0, so an unassigned field reads Ok.</summary>
+''' <summary>Status of a ULS bending result; Ok = 0.</summary>
 Public Enum enumRebarStatusCode
     Ok
     SectionError

@@ -1,25 +1,21 @@
 Imports System.Math
 
-''' <summary>
-''' Concrete of the project (EN 1992-1-1 Table 3.1, 3.1.6, 3.1.7, 6.8.7): class and the inputs of
-''' calc.md §15, with the derived strengths in MPa. Also writes the material part of the report.
-''' </summary>
+''' <summary>Concrete class and inputs (calc.md §15) with derived strengths [MPa]; material report.</summary>
 Public Class clsConcreteMaterial
-    Public Shared ReadOnly Klasser As String() = {"C12/15", "C16/20", "C20/25", "C25/30", "C30/37", "C35/45", "C40/50",
-                                                   "C45/55", "C50/60", "C55/67", "C60/75", "C70/85", "C80/95", "C90/105"}
-    ''' <summary>Concrete class; fck is read from the text ("C35/45" → 35).</summary>
-    Public Betongklass As New clsAlternativLista(Klasser, 5)
+    ''' <summary>Concrete class; fck is read from the text.</summary>
+    Public Betongklass As New clsAlternativLista({"C12/15", "C16/20", "C20/25", "C25/30", "C30/37", "C35/45", "C40/50",
+                                                  "C45/55", "C50/60", "C55/67", "C60/75", "C70/85", "C80/95", "C90/105"}, 5)
     Public Exponeringsklass_ok As eExponeringsklass = eExponeringsklass.eXC4
     Public Exponeringsklass_uk As eExponeringsklass = eExponeringsklass.eXC4
     Public Livslangsklass As eLivslangsklass = eLivslangsklass.eL100
     Public EcNad As enumEcNad = enumEcNad.eStd
-    ''' <summary>αcc (EN 1992-2 3.1.6(101)P: 0.85).</summary>
+    ''' <summary>αcc (EN 1992-2 3.1.6(101)P).</summary>
     Public alfacc As New clsFlyttal(0.5, 1, "0.00", 0.85)
-    ''' <summary>k1 of (6.76), 0.85.</summary>
+    ''' <summary>k1 of (6.76).</summary>
     Public k1fat As New clsFlyttal(0.5, 1, "0.00", 0.85)
-    ''' <summary>The project's design situation (shared by every clsDesignsituation).</summary>
+    ''' <summary>The project's design situation.</summary>
     Public Designsituation As New clsDesignsituation
-    Private m_szSaved As String = Nothing
+    Private m_szSaved As String
 
     ''' <summary>fck [MPa] from the class text.</summary>
     Public ReadOnly Property fck As Single
@@ -51,7 +47,7 @@ Public Class clsConcreteMaterial
             Return CSng(22000 * (fcm / 10) ^ 0.3)
         End Get
     End Property
-    ''' <summary>γc by design situation (Table 2.1N): 1.5, accidental 1.2, SLS 1.0.</summary>
+    ''' <summary>γc by design situation (Table 2.1N).</summary>
     Public ReadOnly Property gammaC As Single
         Get
             Select Case Designsituation.Value
@@ -71,7 +67,7 @@ Public Class clsConcreteMaterial
             Return fctk005 / gammaC
         End Get
     End Property
-    ''' <summary>εcu3 [–] (Table 3.1).</summary>
+    ''' <summary>εcu3 (Table 3.1).</summary>
     Public ReadOnly Property ecu3 As Single
         Get
             If fck <= 50 Then Return 0.0035F
@@ -90,7 +86,7 @@ Public Class clsConcreteMaterial
             Return 1.0F - (fck - 50) / 200
         End Get
     End Property
-    ''' <summary>fcd,fat = k1 βcc (αcc fck/1.5)(1 − fck/250) (6.76), βcc = 1 [MPa].</summary>
+    ''' <summary>fcd,fat (6.76) [MPa], βcc = 1.</summary>
     Public ReadOnly Property fcdfat As Single
         Get
             Return k1fat.num * (alfacc.num * fck / 1.5F) * (1 - fck / 250)
@@ -101,7 +97,7 @@ Public Class clsConcreteMaterial
         Return clsfrm.CurrentLanguage = enumLanguage.Sv
     End Function
 
-    Private Shared Function DesignsituationText(ByVal e As enumDesignsituation) As String
+    Private Shared Function DesignsituationText(e As enumDesignsituation) As String
         Select Case e
             Case enumDesignsituation.Accidental : Return If(Sv(), "Olyckslast", "Accidental")
             Case enumDesignsituation.SLS : Return "SLS"
@@ -109,59 +105,63 @@ Public Class clsConcreteMaterial
         End Select
     End Function
 
-    Private Sub Row(ByVal szText As String, ByVal v As Single, ByVal szFmt As String, ByVal szUnit As String)
+    Private Sub Row(szText As String, v As Single, szFmt As String, szUnit As String)
         synolorApp.Doc.AddWrite(New String() {"A", "T50", szFmt, "1X", "A"}, New Object() {szText, v, szUnit})
     End Sub
 
-    Private Sub RowText(ByVal szText As String, ByVal szValue As String)
+    Private Sub RowText(szText As String, szValue As String)
         synolorApp.Doc.AddWrite(New String() {"A", "T50", "A"}, New Object() {szText, szValue})
     End Sub
 
-    ''' <summary>Material report (calc.md §14.2): concrete, design situation, annex, then the three rebar edges.</summary>
-    Public Sub UtMaterial(ByVal AsTop As clsRebar_bas, ByVal AsBottom As clsRebar_bas, ByVal Stirrup As clsRebar_bas)
+    ''' <summary>Material report (calc.md §14.2).</summary>
+    Public Sub UtMaterial(AsTop As clsRebar_bas, AsBottom As clsRebar_bas, Stirrup As clsRebar_bas)
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
-        synolorApp.Doc.AddRows(2)
-        synolorApp.Doc.AddText(If(sv, "Material....@", "Materials....@"))
-        synolorApp.Doc.BeginTable(5)
-        RowText(If(sv, "Betongklass", "Concrete class"), Betongklass.text)
-        Row("fck", fck, "F8.1", "MPa")
-        Row("alfa,cc", alfacc.num, "F8.2", "")
-        Row("gamma,c", gammaC, "F8.2", "")
-        Row("fcd", fcd, "F8.1", "MPa")
-        Row("fctm", fctm, "F8.2", "MPa")
-        Row("fctk,0.05", fctk005, "F8.2", "MPa")
-        Row("Ecm", Ecm, "F8.0", "MPa")
-        Row("eps,cu3", ecu3 * 1000, "F8.2", If(sv, "promille", "per mille"))
-        RowText(If(sv, "Dimensioneringssituation", "Design situation"), DesignsituationText(Designsituation.Value))
-        RowText(If(sv, "Nationell bilaga", "National annex"), EcNad.ToString().Substring(1))
-        Dim names As String() = If(sv, New String() {"Ök", "Uk", "Byglar"}, New String() {"Top", "Bottom", "Stirrups"})
-        Dim bars As clsRebar_bas() = {AsTop, AsBottom, Stirrup}
-        For k As Integer = 0 To 2
-            If bars(k) Is Nothing Then Continue For
-            bars(k).Table()
-            Dim gs As Single = If(bars(k).fyd > 0, bars(k).fyk / bars(k).fyd, 0)
-            synolorApp.Doc.AddRows(1)
-            RowText(names(k) & If(sv, ", kvalitet", ", grade"), bars(k).Desc)
-            Row("fyk", bars(k).fyk, "F8.1", "MPa")
-            Row("gamma,s", gs, "F8.2", "")
-            Row("fyd", bars(k).fyd, "F8.1", "MPa")
-            Row("Es", bars(k).Es, "F8.0", "MPa")
-            Row(If(sv, "Diameter", "Diameter"), bars(k).fi * 1000, "F8.1", "mm")
-        Next
-        If synolorApp.Construction.omFatigue.Value Then
-            synolorApp.Doc.AddRows(1)
-            Row("k1,fat", k1fat.num, "F8.2", "")
-            Row("fcd,fat", fcdfat, "F8.1", "MPa")
-        End If
-        synolorApp.Doc.EndTable()
+        With synolorApp.Doc
+            .AddRows(2)
+            .AddText(If(sv, "Material....@", "Materials....@"))
+            .BeginTable(5)
+            RowText(If(sv, "Betongklass", "Concrete class"), Betongklass.text)
+            Row("fck", fck, "F8.1", "MPa")
+            Row("alfa,cc", alfacc.num, "F8.2", "")
+            Row("gamma,c", gammaC, "F8.2", "")
+            Row("fcd", fcd, "F8.1", "MPa")
+            Row("fctm", fctm, "F8.2", "MPa")
+            Row("fctk,0.05", fctk005, "F8.2", "MPa")
+            Row("Ecm", Ecm, "F8.0", "MPa")
+            Row("eps,cu3", ecu3 * 1000, "F8.2", If(sv, "promille", "per mille"))
+            RowText(If(sv, "Dimensioneringssituation", "Design situation"), DesignsituationText(Designsituation.Value))
+            RowText(If(sv, "Nationell bilaga", "National annex"), EcNad.ToString().Substring(1))
+            Dim names As String() = If(sv, New String() {"Ök", "Uk", "Byglar"}, New String() {"Top", "Bottom", "Stirrups"})
+            Dim bars As clsRebar_bas() = {AsTop, AsBottom, Stirrup}
+            For k = 0 To 2
+                If bars(k) Is Nothing Then Continue For
+                bars(k).Table()
+                Dim gs As Single = If(bars(k).fyd > 0, bars(k).fyk / bars(k).fyd, 0)
+                .AddRows(1)
+                RowText(names(k) & If(sv, ", kvalitet", ", grade"), bars(k).Desc)
+                Row("fyk", bars(k).fyk, "F8.1", "MPa")
+                Row("gamma,s", gs, "F8.2", "")
+                Row("fyd", bars(k).fyd, "F8.1", "MPa")
+                Row("Es", bars(k).Es, "F8.0", "MPa")
+                Row("Diameter", bars(k).fi * 1000, "F8.1", "mm")
+            Next
+            If synolorApp.Construction.omFatigue.Value Then
+                .AddRows(1)
+                Row("k1,fat", k1fat.num, "F8.2", "")
+                Row("fcd,fat", fcdfat, "F8.1", "MPa")
+            End If
+            .EndTable()
+        End With
     End Sub
 
     ''' <summary>SLS material block (calc.md §14.2).</summary>
     Public Sub ReportConcreteSLS()
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
-        synolorApp.Doc.AddRows(2)
-        synolorApp.Doc.AddText(If(sv, "SLS, betong....@", "SLS, concrete....@"))
-        synolorApp.Doc.BeginTable(5)
+        With synolorApp.Doc
+            .AddRows(2)
+            .AddText(If(sv, "SLS, betong....@", "SLS, concrete....@"))
+            .BeginTable(5)
+        End With
         RowText(If(sv, "Exponeringsklass ök", "Exposure class top"), Exponeringsklass_ok.ToString().Substring(1))
         RowText(If(sv, "Exponeringsklass uk", "Exposure class bottom"), Exponeringsklass_uk.ToString().Substring(1))
         RowText(If(sv, "Livslängdsklass", "Life class"), Livslangsklass.ToString().Substring(1))
@@ -178,7 +178,6 @@ Public Class clsConcreteMaterial
     End Sub
 
 #Region "Indata"
-    ''' <summary>Every input in one text, to notice changes of the plain fields.</summary>
     Private Function Snapshot() As String
         Return String.Join("|", Betongklass.text, CInt(Exponeringsklass_ok), CInt(Exponeringsklass_uk), CInt(Livslangsklass),
                            CInt(EcNad), alfacc.num, k1fat.num, CInt(Designsituation.Value))
@@ -198,7 +197,7 @@ Public Class clsConcreteMaterial
         m_szSaved = Snapshot()
     End Sub
 
-    ''' <summary>Reads what the input file holds; missing keys keep the current value.</summary>
+    ''' <summary>Reads the input file; missing keys keep the current value.</summary>
     Public Sub GetIndataParam()
         With synolorApp.InputParam
             If .GetOmIndataDefinierat(enumInPar.eMaterial_Betongklass, 0, 0) Then Betongklass.text = .GetIndataParamText(enumInPar.eMaterial_Betongklass, 0, 0)
@@ -213,7 +212,7 @@ Public Class clsConcreteMaterial
         m_szSaved = Snapshot()
     End Sub
 
-    ''' <summary>True (and the inputs written) when any input changed since the last read or write.</summary>
+    ''' <summary>True (and the inputs written) when an input changed.</summary>
     Public Function Modifierad_SetIndataParam() As Boolean
         If Snapshot() = m_szSaved Then Return False
         SetIndataParam()

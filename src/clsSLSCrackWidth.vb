@@ -1,30 +1,19 @@
 Imports System.Math
 
-''' <summary>
-''' SLS crack width, EN 1992-1-1 7.3.4, quasi-permanent forces (calc.md §11): per line, section and
-''' face the smallest As that keeps wk at wkmax, results in AsCalc and Buffer (Kurva 0 top, 1 bottom).
-''' </summary>
+''' <summary>SLS crack width (7.3.4, calc.md §11): per face the least As with wk ≤ wkmax.</summary>
 Public Class clsSLSCrackWidth
     Public Force As New clsSectionForce_bas(enumSectionForceType.SLSCrackWidth)
     Public AsCalc As New clsAsCalc(True)
-    ''' <summary>Effective creep coefficient φeff: Ec = Ecm/(1 + φeff).</summary>
+    ''' <summary>Effective creep coefficient φeff.</summary>
     Public Fieff As New clsFlyttal(0, 5, "0.00", 0)
     Public Buffer As New clsRsprikBuffer
     Public Const kt As Single = 0.4F
     Private m_fSaved As Single = Single.NaN
 
-    ''' <summary>Crack-width result of one face (buffer values).</summary>
+    ''' <summary>Crack-width result of one face.</summary>
     Public Class WkResult
-        Public k1 As Single
-        Public SRM As Single
-        Public MSPRIK As Single
-        Public SST As Single
-        Public esmecm As Single
-        Public WK As Single
-        Public xn As Single
-        Public d As Single
-        Public nBars As Integer
-        Public Layers As Integer
+        Public k1, SRM, MSPRIK, SST, esmecm, WK, xn, d As Single
+        Public nBars, Layers As Integer
         Public Status As enumSLSStatusCode
     End Class
 
@@ -32,7 +21,7 @@ Public Class clsSLSCrackWidth
         Return synolorApp.Construction.omSLSCrackWidth.Value And Force.Valid() And AsCalc.Count > 0
     End Function
 
-    ''' <summary>Runs the crack-width design for every line in Lines.SLSBending (clears AsCalc and Buffer first).</summary>
+    ''' <summary>Crack-width design of every line in Lines.SLSBending.</summary>
     Public Sub Calc()
         AsCalc.Clear()
         Buffer.clear()
@@ -41,11 +30,11 @@ Public Class clsSLSCrackWidth
         C.DimConcreteULS.Refresh()
         Dim bSlab As Boolean = Not C.Geometry.path.omBalk
         Dim NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax As Single
-        For Each line As Integer In C.CurrentReinforcment.Lines.SLSBending
-            For i As Integer = 0 To clsULSBending.SectionCount(Force, line) - 1
+        For Each line In C.CurrentReinforcment.Lines.SLSBending
+            For i = 0 To clsULSBending.SectionCount(Force, line) - 1
                 Dim sc As clsSectionCalc = clsSectionCalc.Load(line, i)
                 Force.GetDimMd(line, i, NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax)
-                For Each env As enumEnvelope In New enumEnvelope() {enumEnvelope.min, enumEnvelope.max}
+                For Each env In clsAsCalc.Envs
                     Dim M As Single = If(env = enumEnvelope.min, MEdmin, MEdmax)
                     Dim N As Single = If(env = enumEnvelope.min, NEdmin, NEdmax)
                     Dim opp As enumEnvelope = If(env = enumEnvelope.min, enumEnvelope.max, enumEnvelope.min)
@@ -59,14 +48,10 @@ Public Class clsSLSCrackWidth
         Next
     End Sub
 
-    ''' <summary>
-    ''' Crack-width As of the face of env (min = top, max = bottom) for M [MNm], N [MN] (§11):
-    ''' uncracked test with fctm/ζ, else bisection on As ∈ [1e−7, 0.04 Ac] for wk(As) ≤ wkmax.
-    ''' AsOpp [m²] is the opposite face's steel (the ULS As; it only matters when the section is all in tension).
-    ''' </summary>
-    Public Shared Function CalcFace(ByVal sc As clsSectionCalc, ByVal env As enumEnvelope, ByVal M As Single, ByVal N As Single, ByVal AsOpp As Single,
-                                    ByVal uls As clsSectionConcreteULS, ByVal sls As clsSectionConcreteSLS, ByVal mat As clsConcreteMaterial,
-                                    ByVal fieff As Single, ByVal bSlab As Boolean, ByRef w As WkResult) As clsAsCalc.Result
+    ''' <summary>Crack-width As of face env for M [MNm], N [MN]: bisection on As ∈ [1e−7, 0.04 Ac].</summary>
+    Public Shared Function CalcFace(sc As clsSectionCalc, env As enumEnvelope, M As Single, N As Single, AsOpp As Single,
+            uls As clsSectionConcreteULS, sls As clsSectionConcreteSLS, mat As clsConcreteMaterial,
+            fieff As Single, bSlab As Boolean, ByRef w As WkResult) As clsAsCalc.Result
         Dim bBottomT As Boolean = (env = enumEnvelope.max)
         Dim bar As clsRebar_bas = uls.Bar(env)
         Dim r As New clsAsCalc.Result With {.MEd = M, .NEd = N, .fi = bar.fi}
@@ -89,30 +74,29 @@ Public Class clsSLSCrackWidth
         End If
         Dim Ec As Single = mat.Ecm / (1 + fieff)
         Dim Amax As Single = 0.04F * sc.A
+        Dim wr As WkResult = w
+        Dim f As Func(Of Single, Single) = Function(x) Wk(sc, bBottomT, x, N, Mc, AsOpp, uls, mat, Ec, bSlab, wr)
         Dim lo As Single = 0.0000001F, hi As Single = Amax
-        If Wk(sc, bBottomT, hi, N, Mc, AsOpp, uls, mat, Ec, bSlab, w) > wkmax Then
+        If f(hi) > wkmax Then
             w.Status = enumSLSStatusCode.NoSolution
-        ElseIf Wk(sc, bBottomT, lo, N, Mc, AsOpp, uls, mat, Ec, bSlab, w) <= wkmax Then
+        ElseIf f(lo) <= wkmax Then
             hi = lo
         Else
-            For it As Integer = 1 To 50
+            For it = 1 To 50
                 Dim am As Single = (lo + hi) / 2
-                If Wk(sc, bBottomT, am, N, Mc, AsOpp, uls, mat, Ec, bSlab, w) > wkmax Then lo = am Else hi = am
+                If f(am) > wkmax Then lo = am Else hi = am
             Next
         End If
-        Wk(sc, bBottomT, hi, N, Mc, AsOpp, uls, mat, Ec, bSlab, w)
+        f(hi)
         r.As_ = hi : r.d = w.d : r.nBars = w.nBars : r.Layers = w.Layers
         r.xd = If(w.d > 0, w.xn / w.d, 0)
         r.Status = w.Status
         Return r
     End Function
 
-    ''' <summary>
-    ''' wk [m] for As [m²] at face T (7.8-7.11): state II → σs, x; hc,ef, ρp,eff; sr,max = 3.4c + 0.425 k1 k2 φ/ρ;
-    ''' εsm − εcm = max((σs − kt fctm/ρ (1 + αe ρ))/Es, 0.6 σs/Es). Fills w (SRM, SST, esmecm, WK, xn, d, bars).
-    ''' </summary>
-    Public Shared Function Wk(ByVal sc As clsSectionCalc, ByVal bBottomT As Boolean, ByVal As_ As Single, ByVal N As Single, ByVal Mc As Single, ByVal AsOpp As Single,
-                              ByVal uls As clsSectionConcreteULS, ByVal mat As clsConcreteMaterial, ByVal Ec As Single, ByVal bSlab As Boolean, ByVal w As WkResult) As Single
+    ''' <summary>wk [m] for As [m²] at face T (7.8-7.11); fills w.</summary>
+    Public Shared Function Wk(sc As clsSectionCalc, bBottomT As Boolean, As_ As Single, N As Single, Mc As Single, AsOpp As Single,
+            uls As clsSectionConcreteULS, mat As clsConcreteMaterial, Ec As Single, bSlab As Boolean, w As WkResult) As Single
         Dim bar As clsRebar_bas = uls.Bar(If(bBottomT, enumEnvelope.max, enumEnvelope.min))
         Dim opp As clsRebar_bas = uls.Bar(If(bBottomT, enumEnvelope.min, enumEnvelope.max))
         Dim sec As clsDesignSection = uls.Section
@@ -133,7 +117,6 @@ Public Class clsSLSCrackWidth
         Dim ss As Single = If(bBottomT, ssB, ssT), sOpp As Single = If(bBottomT, ssT, ssB)
         w.SST = ss
         If Not ok Then
-            ' No cracked equilibrium with this steel: treat as far too wide.
             w.SRM = 0 : w.esmecm = 0 : w.WK = 1 : Return 1
         End If
         If ss <= 0 Then
@@ -158,41 +141,42 @@ Public Class clsSLSCrackWidth
     End Function
 
     ''' <summary>Crack-width table (calc.md §14.7).</summary>
-    Public Sub Report(ByVal lines As List(Of Integer), ByVal NoOfSections As Integer)
+    Public Sub Report(lines As List(Of Integer), NoOfSections As Integer)
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         Dim sls As clsSectionConcreteSLS = synolorApp.Construction.DimConcreteSLS
         Dim uls As clsSectionConcreteULS = synolorApp.Construction.DimConcreteULS
-        synolorApp.Doc.AddRows(2)
-        synolorApp.Doc.AddText(If(sv, "SLS, Sprickbredd, 7.3.4....@", "SLS, Crack width, 7.3.4....@"))
-        synolorApp.Doc.AddWrite(New String() {"A", "T50", "F4.2", "A", "F4.2"}, New Object() {If(sv, "k1 ök / uk", "k1 top / bottom"), uls.AsTop.Kappa1(), " / ", uls.AsBottom.Kappa1()})
-        synolorApp.Doc.AddWrite(New String() {"A", "T50", "F5.2"}, New Object() {"kt", kt})
+        Dim doc As clsDoc = synolorApp.Doc
+        doc.AddRows(2)
+        doc.AddText(If(sv, "SLS, Sprickbredd, 7.3.4....@", "SLS, Crack width, 7.3.4....@"))
+        doc.AddWrite(New String() {"A", "T50", "F4.2", "A", "F4.2"}, New Object() {If(sv, "k1 ök / uk", "k1 top / bottom"), uls.AsTop.Kappa1(), " / ", uls.AsBottom.Kappa1()})
+        doc.AddWrite(New String() {"A", "T50", "F5.2"}, New Object() {"kt", kt})
         Dim head1 As String = If(sv, "Linj Sn Kant", "Line Sec Edg") & "     MEd     NEd     As    Mcr sig,s srmx   esm   wk wkmx  St"
         Dim head2 As String = If(sv, "  nr nr     ", "  no  no    ") & "     kNm      kN    mm2    kNm   MPa   mm  o/oo   mm   mm    "
         Dim edges As String() = If(sv, New String() {"Ök ", "Uk "}, New String() {"Top", "Bot"})
         Dim r As clsAsCalc.Result = Nothing
         Dim k1, ktv, SRM, MSPRIK, SST, esmecm, WK As Single
         Dim st As enumSLSStatusCode
-        synolorApp.Doc.BeginTable(5)
-        For Each line As Integer In lines
-            For i As Integer = 0 To NoOfSections - 1
+        doc.BeginTable(5)
+        For Each line In lines
+            For i = 0 To NoOfSections - 1
                 If Not synolorApp.Construction.Reportstd.omUtSnitt(i) Then Continue For
-                For Each env As enumEnvelope In New enumEnvelope() {enumEnvelope.min, enumEnvelope.max}
+                For Each env In clsAsCalc.Envs
                     If Not AsCalc.TryGet(line, i, env, r) Then Continue For
                     Buffer.DataAccess(line, i, CInt(env), k1, ktv, SRM, MSPRIK, SST, esmecm, WK, st, "LOAD")
-                    If synolorApp.Doc.PrintHeading(1) Then
-                        synolorApp.Doc.AddRows(1) : synolorApp.Doc.AddText(head1) : synolorApp.Doc.AddText(head2)
+                    If doc.PrintHeading(1) Then
+                        doc.AddRows(1) : doc.AddText(head1) : doc.AddText(head2)
                     End If
                     Dim wkmax As Single = If(env = enumEnvelope.min, sls.wkmaxtop, sls.wkmaxbottom)
                     Dim szSt As String = If(st = enumSLSStatusCode.Uncracked, "UNC", If(st = enumSLSStatusCode.NoSolution, "NOS", If(st = enumSLSStatusCode.SectionError, "SEC", "OK")))
-                    synolorApp.Doc.AddWrite(New String() {"A", "I4", "1X", "A", "F8.1", "F8.1", "I7", "F7.1", "F6.1", "I5", "F6.3", "F5.2", "F5.2", "1X", "A"},
-                                            New Object() {clsLines.desc4(line), i + 1, edges(CInt(env)), r.MEd * 1000, r.NEd * 1000, r.As_ * 1000000.0F,
-                                                          MSPRIK * 1000, SST, SRM * 1000, esmecm * 1000, WK * 1000, wkmax * 1000, szSt})
+                    doc.AddWrite(New String() {"A", "I4", "1X", "A", "F8.1", "F8.1", "I7", "F7.1", "F6.1", "I5", "F6.3", "F5.2", "F5.2", "1X", "A"},
+                        New Object() {clsLines.desc4(line), i + 1, edges(CInt(env)), r.MEd * 1000, r.NEd * 1000, r.As_ * 1000000.0F,
+                                      MSPRIK * 1000, SST, SRM * 1000, esmecm * 1000, WK * 1000, wkmax * 1000, szSt})
                 Next
             Next
         Next
-        synolorApp.Doc.EndTable()
-        synolorApp.Doc.AddText(If(sv, "OK = wk <= wkmax, UNC = osprucket, NOS = ingen lösning inom 0.04 Ac, SEC = tvärsnittsfel",
-                                      "OK = wk <= wkmax, UNC = uncracked, NOS = no solution within 0.04 Ac, SEC = section error"))
+        doc.EndTable()
+        doc.AddText(If(sv, "OK = wk <= wkmax, UNC = osprucket, NOS = ingen lösning inom 0.04 Ac, SEC = tvärsnittsfel",
+                       "OK = wk <= wkmax, UNC = uncracked, NOS = no solution within 0.04 Ac, SEC = section error"))
     End Sub
 
 #Region "Indata"
@@ -206,7 +190,7 @@ Public Class clsSLSCrackWidth
         m_fSaved = Fieff.num
     End Sub
 
-    ''' <summary>True (and written) when φeff changed since the last read or write.</summary>
+    ''' <summary>True (and written) when φeff changed.</summary>
     Public Function Modifierad_SetIndataParam() As Boolean
         Fieff.Modifierad()
         If Fieff.num = m_fSaved Then Return False

@@ -1,12 +1,10 @@
-''' <summary>
-''' SLS crack-width inputs per face (calc.md §3, decision D7): wkmax [m] and the crack safety factor ζ.
-''' </summary>
+''' <summary>SLS crack-width inputs per face: wkmax [m] and ζ.</summary>
 Public Class clsSectionConcreteSLS
     Public wkmaxtop As Single = 0.0003
     Public wkmaxbottom As Single = 0.0003
     Public Zetatop As Single = 1.0
     Public Zetabottom As Single = 1.0
-    Private m_szSaved As String = Nothing
+    Private m_szSaved As String
 
     Private Function Snapshot() As String
         Return String.Join("|", wkmaxtop, wkmaxbottom, Zetatop, Zetabottom)
@@ -32,7 +30,7 @@ Public Class clsSectionConcreteSLS
         m_szSaved = Snapshot()
     End Sub
 
-    ''' <summary>True (and written) when a value changed since the last read or write.</summary>
+    ''' <summary>True (and written) when a value changed.</summary>
     Public Function Modifierad_SetIndataParam() As Boolean
         If Snapshot() = m_szSaved Then Return False
         SetIndataParam()

@@ -1,37 +1,34 @@
-''' <summary>
-''' The section data of the ULS calculation (calc.md §3): rebars of the top and bottom faces and the
-''' stirrups, the concrete and the layer data (clsDesignSection).
-''' </summary>
+''' <summary>Section data of the ULS calculation (calc.md §3): rebars, concrete, layer data.</summary>
 Public Class clsSectionConcreteULS
     Public AsTop As New clsRebar_bas With {.Desc = "B500B", .fi = 0.02}
     Public AsBottom As New clsRebar_bas With {.Desc = "B500B", .fi = 0.02}
     Public Stirrup As New clsRebar_bas With {.Desc = "B500B", .fi = 0.012}
     Public Section As New clsDesignSection
     Private m_Concrete As clsConcreteMaterial
-    Private m_szSaved As String = Nothing
+    Private m_szSaved As String
 
-    ''' <summary>The project's concrete (Construction.ConcreteMaterial unless set).</summary>
+    ''' <summary>The project's concrete unless set.</summary>
     Public Property Concrete As clsConcreteMaterial
         Get
             If m_Concrete Is Nothing Then Return synolorApp.Construction.ConcreteMaterial
             Return m_Concrete
         End Get
-        Set(ByVal value As clsConcreteMaterial)
+        Set(value As clsConcreteMaterial)
             m_Concrete = value
         End Set
     End Property
 
     ''' <summary>Rebar of the top (env min) or bottom (env max) face.</summary>
-    Public Function Bar(ByVal env As enumEnvelope) As clsRebar_bas
+    Public Function Bar(env As enumEnvelope) As clsRebar_bas
         Return If(env = enumEnvelope.min, AsTop, AsBottom)
     End Function
 
-    ''' <summary>Stirrup diameter [m] between cover and bars; 0 when the stirrups are not in use (omBygel).</summary>
+    ''' <summary>Stirrup diameter [m]; 0 when stirrups are not in use.</summary>
     Public Function FiW() As Single
         Return If(synolorApp.Construction.omBygel.Value, Stirrup.fi, 0)
     End Function
 
-    ''' <summary>Recomputes fyk/fyd of the three rebars for the current design situation.</summary>
+    ''' <summary>Recomputes fyk/fyd of the three rebars.</summary>
     Public Sub Refresh()
         AsTop.Table() : AsBottom.Table() : Stirrup.Table()
     End Sub
@@ -44,12 +41,12 @@ Public Class clsSectionConcreteULS
         End With
     End Function
 
-    ''' <summary>Per edge (id = enumKant): grade, diameter, cover; bars per layer top/bottom.</summary>
+    ''' <summary>Per edge: grade, diameter, cover; bars per layer.</summary>
     Public Sub SetIndataParam()
         Dim bars As clsRebar_bas() = {AsTop, AsBottom, Stirrup}
         Dim covers As clsFlyttal() = {Section.cTop, Section.cBottom, Section.cStirrup}
         With synolorApp.InputParam
-            For k As Integer = 0 To 2
+            For k = 0 To 2
                 .SetIndataParamText(enumInPar.eArmering_Kant_Kvalitet, bars(k).Desc, k, 0)
                 .SetIndataParamSingle(enumInPar.eArmering_Kant_Diameter, bars(k).fi, k, 0)
                 .SetIndataParamSingle(enumInPar.eArmering_Kant_Tackskikt, covers(k).num, k, 0)
@@ -64,7 +61,7 @@ Public Class clsSectionConcreteULS
         Dim bars As clsRebar_bas() = {AsTop, AsBottom, Stirrup}
         Dim covers As clsFlyttal() = {Section.cTop, Section.cBottom, Section.cStirrup}
         With synolorApp.InputParam
-            For k As Integer = 0 To 2
+            For k = 0 To 2
                 If .GetOmIndataDefinierat(enumInPar.eArmering_Kant_Kvalitet, k, 0) Then bars(k).Desc = .GetIndataParamText(enumInPar.eArmering_Kant_Kvalitet, k, 0)
                 If .GetOmIndataDefinierat(enumInPar.eArmering_Kant_Diameter, k, 0) Then bars(k).fi = .GetIndataParamSingle(enumInPar.eArmering_Kant_Diameter, k, 0)
                 If .GetOmIndataDefinierat(enumInPar.eArmering_Kant_Tackskikt, k, 0) Then covers(k).num = .GetIndataParamSingle(enumInPar.eArmering_Kant_Tackskikt, k, 0)
@@ -75,7 +72,7 @@ Public Class clsSectionConcreteULS
         m_szSaved = Snapshot()
     End Sub
 
-    ''' <summary>True (and written) when a value changed since the last read or write.</summary>
+    ''' <summary>True (and written) when a value changed.</summary>
     Public Function Modifierad_SetIndataParam() As Boolean
         If Snapshot() = m_szSaved Then Return False
         SetIndataParam()

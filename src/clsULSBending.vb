@@ -1,15 +1,12 @@
 Imports System.Math
 
-''' <summary>
-''' ULS bending design, EN 1992-1-1 6.1 (calc.md §5): required As per line, section and face with
-''' layers, and the shifted tensile-force curve of the shift rule 9.2.1.3(2).
-''' </summary>
+''' <summary>ULS bending design (6.1, calc.md §5) and the shift rule curve (9.2.1.3(2)).</summary>
 Public Class clsULSBending
     Public Force As New clsSectionForce_bas(enumSectionForceType.ULSBending)
-    Public AsCalc As New clsAsCalc(False)
+    Public AsCalc As New clsAsCalc
 
 #Region "Indata"
-    ''' <summary>ULS bending has no own inputs (its Force is persisted by Construction).</summary>
+    ''' <summary>No own inputs.</summary>
     Public Function Modifierad_SetIndataParam() As Boolean
         Return False
     End Function
@@ -26,8 +23,8 @@ Public Class clsULSBending
         Return Force.Valid() And AsCalc.Count > 0
     End Function
 
-    ''' <summary>Sections of line to calculate: min(NoOfSections, Force.Count(line)); 0 for a line without forces.</summary>
-    Public Shared Function SectionCount(ByVal f As clsSectionForce_bas, ByVal line As Integer) As Integer
+    ''' <summary>Sections of line to calculate; 0 for a line without forces.</summary>
+    Public Shared Function SectionCount(f As clsSectionForce_bas, line As Integer) As Integer
         Try
             Return Min(synolorApp.Construction.CurrentReinforcment.NoOfSections, f.Count(line))
         Catch ex As KeyNotFoundException
@@ -35,30 +32,28 @@ Public Class clsULSBending
         End Try
     End Function
 
-    ''' <summary>Runs the ULS bending design for every line in Lines.ULSBending (clears the old results first).</summary>
+    ''' <summary>ULS bending design of every line in Lines.ULSBending.</summary>
     Public Sub Calc()
         AsCalc.Clear()
         If Not Force.Valid() Then Return
-        Dim uls As clsSectionConcreteULS = synolorApp.Construction.DimConcreteULS
+        Dim C As clsConcreteDesigner = synolorApp.Construction
+        Dim uls As clsSectionConcreteULS = C.DimConcreteULS
         uls.Refresh()
-        Dim bSlab As Boolean = Not synolorApp.Construction.Geometry.path.omBalk
+        Dim bSlab As Boolean = Not C.Geometry.path.omBalk
         Dim NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax As Single
-        For Each line As Integer In synolorApp.Construction.CurrentReinforcment.Lines.ULSBending
-            For i As Integer = 0 To SectionCount(Force, line) - 1
+        For Each line In C.CurrentReinforcment.Lines.ULSBending
+            For i = 0 To SectionCount(Force, line) - 1
                 Dim sc As clsSectionCalc = clsSectionCalc.Load(line, i)
                 Force.GetDimMd(line, i, NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax)
-                AsCalc.Save(line, i, enumEnvelope.min, CalcFace(sc, enumEnvelope.min, MEdmin, NEdmin, uls, synolorApp.Construction.ConcreteMaterial, bSlab))
-                AsCalc.Save(line, i, enumEnvelope.max, CalcFace(sc, enumEnvelope.max, MEdmax, NEdmax, uls, synolorApp.Construction.ConcreteMaterial, bSlab))
+                AsCalc.Save(line, i, enumEnvelope.min, CalcFace(sc, enumEnvelope.min, MEdmin, NEdmin, uls, C.ConcreteMaterial, bSlab))
+                AsCalc.Save(line, i, enumEnvelope.max, CalcFace(sc, enumEnvelope.max, MEdmax, NEdmax, uls, C.ConcreteMaterial, bSlab))
             Next
         Next
     End Sub
 
-    ''' <summary>
-    ''' As of the face of env (min = top, max = bottom) for M [MNm] and N [MN] with the layer loop of
-    ''' §4.3: bars → layers → new bar centre and d → recompute, until the layer count repeats.
-    ''' </summary>
-    Public Shared Function CalcFace(ByVal sc As clsSectionCalc, ByVal env As enumEnvelope, ByVal M As Single, ByVal N As Single,
-                                    ByVal uls As clsSectionConcreteULS, ByVal mat As clsConcreteMaterial, ByVal bSlab As Boolean) As clsAsCalc.Result
+    ''' <summary>As of face env for M [MNm], N [MN], repeated until the layer count repeats (§4.3).</summary>
+    Public Shared Function CalcFace(sc As clsSectionCalc, env As enumEnvelope, M As Single, N As Single,
+            uls As clsSectionConcreteULS, mat As clsConcreteMaterial, bSlab As Boolean) As clsAsCalc.Result
         Dim bBottomT As Boolean = (env = enumEnvelope.max)
         Dim bar As clsRebar_bas = uls.Bar(env)
         Dim opp As clsRebar_bas = uls.Bar(If(bBottomT, enumEnvelope.min, enumEnvelope.max))
@@ -75,7 +70,7 @@ Public Class clsULSBending
         Dim seen As New List(Of Integer)
         Dim st As enumRebarStatusCode = enumRebarStatusCode.InternalError
         Dim AsT, As2, xu As Single
-        For pass As Integer = 1 To 10
+        For pass = 1 To 10
             r.d = sc.h - a
             st = sc.ULSAs(Mface, N, bBottomT, r.d, d2, mat.fcd, bar.fyd, bar.Es, mat.lambda, mat.eta, mat.ecu3, AsT, As2, xu)
             seen.Add(layers)
@@ -94,8 +89,8 @@ Public Class clsULSBending
         Return r
     End Function
 
-    ''' <summary>Shift al [m] at (line, i) for face depth d: 0.45 d (cotθ − cotα) where stirrups are needed, else d (6.2.2(5)).</summary>
-    Private Shared Function Shift(ByVal line As Integer, ByVal i As Integer, ByVal d As Single) As Single
+    ''' <summary>Shift al [m] at (line, i) for depth d (6.2.2(5)).</summary>
+    Private Shared Function Shift(line As Integer, i As Integer, d As Single) As Single
         Dim Asw, cotT, cotA As Single
         Try
             If synolorApp.Construction.ShearBuffer.TryGetCot(line, i, Asw, cotT, cotA) AndAlso Asw > 0 Then
@@ -107,27 +102,27 @@ Public Class clsULSBending
     End Function
 
     ''' <summary>Shifted As curve of one line (mm², +top / −bottom).</summary>
-    Public Sub AlCurve(ByVal env As enumEnvelope, ByVal line As Integer, ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    Public Sub AlCurve(env As enumEnvelope, line As Integer, X As List(Of Single), Y As List(Of Single))
         Dim xs As New List(Of Single), ys As New List(Of Single), als As New List(Of Single)
         Dim r As clsAsCalc.Result = Nothing
-        For i As Integer = 0 To synolorApp.Construction.CurrentReinforcment.NoOfSections - 1
+        For i = 0 To synolorApp.Construction.CurrentReinforcment.NoOfSections - 1
             If AsCalc.TryGet(line, i, env, r) Then
                 xs.Add(synolorApp.Construction.Geometry.path.GetScrd(line, i))
                 ys.Add(r.As_ * 1000000.0F)
                 als.Add(Shift(line, i, r.d))
             End If
         Next
-        ShiftCurve(xs, ys, als, If(env = enumEnvelope.min, 1.0F, -1.0F), X, Y)
+        ShiftCurve(xs, ys, als, clsAsCalc.Sign(env), X, Y)
     End Sub
 
-    ''' <summary>Shifted curve of the combined As over lines (Max, or Medel when bAverage); al = max over the lines.</summary>
-    Public Sub AlCurve(ByVal env As enumEnvelope, ByVal lines As List(Of Integer), ByVal X As List(Of Single), ByVal Y As List(Of Single), ByVal bAverage As Boolean)
+    ''' <summary>Shifted curve of the max (or mean) As over lines.</summary>
+    Public Sub AlCurve(env As enumEnvelope, lines As List(Of Integer), X As List(Of Single), Y As List(Of Single), bAverage As Boolean)
         If lines Is Nothing OrElse lines.Count = 0 Then Return
         Dim xs As New List(Of Single), ys As New List(Of Single), als As New List(Of Single)
         Dim r As clsAsCalc.Result = Nothing
-        For i As Integer = 0 To synolorApp.Construction.CurrentReinforcment.NoOfSections - 1
+        For i = 0 To synolorApp.Construction.CurrentReinforcment.NoOfSections - 1
             Dim n As Integer = 0, sum As Single = 0, mx As Single = 0, al As Single = 0
-            For Each line As Integer In lines
+            For Each line In lines
                 If AsCalc.TryGet(line, i, env, r) Then
                     n += 1 : sum += r.As_ : mx = Max(mx, r.As_)
                     al = Max(al, Shift(line, i, r.d))
@@ -138,41 +133,38 @@ Public Class clsULSBending
             ys.Add(If(bAverage, sum / n, mx) * 1000000.0F)
             als.Add(al)
         Next
-        ShiftCurve(xs, ys, als, If(env = enumEnvelope.min, 1.0F, -1.0F), X, Y)
+        ShiftCurve(xs, ys, als, clsAsCalc.Sign(env), X, Y)
     End Sub
 
-    ''' <summary>
-    ''' Shift rule: S(x) = max{As(ξ) : |ξ − x| ≤ al(x)} at the points {x_i} ∪ {x_i ± al_i} (clipped to
-    ''' the curve's range), As and al piecewise linear over the sections; appends (x, sign·S).
-    ''' </summary>
-    Public Shared Sub ShiftCurve(ByVal xs As List(Of Single), ByVal ys As List(Of Single), ByVal als As List(Of Single), ByVal sign As Single,
-                                 ByVal X As List(Of Single), ByVal Y As List(Of Single))
+    ''' <summary>Shift rule: appends (x, sign·max{As(ξ) : |ξ − x| ≤ al(x)}) at x_i and x_i ± al_i.</summary>
+    Public Shared Sub ShiftCurve(xs As List(Of Single), ys As List(Of Single), als As List(Of Single), sign As Single,
+            X As List(Of Single), Y As List(Of Single))
         Dim n As Integer = xs.Count
         If n = 0 Then Return
         Dim x0 As Single = xs(0), x1 As Single = xs(n - 1)
         Dim pts As New SortedSet(Of Single)
-        For i As Integer = 0 To n - 1
-            For Each p As Single In New Single() {xs(i), xs(i) - als(i), xs(i) + als(i)}
+        For i = 0 To n - 1
+            For Each p In New Single() {xs(i), xs(i) - als(i), xs(i) + als(i)}
                 pts.Add(Min(Max(p, x0), x1))
             Next
         Next
-        For Each p As Single In pts
+        For Each p In pts
             Dim al As Single = At(xs, als, p)
             Dim lo As Single = Max(p - al, x0), hi As Single = Min(p + al, x1)
             Dim S As Single = Max(At(xs, ys, lo), At(xs, ys, hi))
-            For i As Integer = 0 To n - 1
+            For i = 0 To n - 1
                 If xs(i) >= lo And xs(i) <= hi Then S = Max(S, ys(i))
             Next
             X.Add(p) : Y.Add(sign * S)
         Next
     End Sub
 
-    ''' <summary>Linear interpolation of v over xs at p (end values outside; the larger value at a jump).</summary>
-    Private Shared Function At(ByVal xs As List(Of Single), ByVal v As List(Of Single), ByVal p As Single) As Single
+    ''' <summary>Linear interpolation of v over xs at p.</summary>
+    Private Shared Function At(xs As List(Of Single), v As List(Of Single), p As Single) As Single
         Dim n As Integer = xs.Count
         If p <= xs(0) Then Return v(0)
         If p >= xs(n - 1) Then Return v(n - 1)
-        For i As Integer = 0 To n - 2
+        For i = 0 To n - 2
             If p >= xs(i) And p <= xs(i + 1) Then
                 If xs(i + 1) = xs(i) Then Return Max(v(i), v(i + 1))
                 Return v(i) + (v(i + 1) - v(i)) * (p - xs(i)) / (xs(i + 1) - xs(i))

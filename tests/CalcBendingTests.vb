@@ -1,8 +1,5 @@
-''' <summary>
-''' ULS bending (6.1), shift rule (9.2.1.3), SLS crack width (7.3.4) against hand calculations.
-''' Common data: C30/37, αcc 0.85, γc 1.5 → fcd = 17.0 MPa; B500B → fyd = 500/1.15 = 434.78 MPa;
-''' cover 40 mm to the stirrup Ø10, bars Ø20 → a = 40 + 10 + 10 = 60 mm.
-''' </summary>
+' C30/37: fcd = 0.85·30/1.5 = 17.0; fyd = 500/1.15 = 434.78; a = 40 + 10 + 10 = 60 mm.
+''' <summary>ULS bending, shift rule, SLS crack width against hand calculations.</summary>
 Public Class CalcBendingTests
 
     Private Shared Function Mat() As clsConcreteMaterial
@@ -12,7 +9,7 @@ Public Class CalcBendingTests
     End Function
 
     Private Shared Function Uls() As clsSectionConcreteULS
-        basSynolorApp.synolorApp = New clscaeApp()
+        synolorApp = New clscaeApp()
         Dim u As New clsSectionConcreteULS
         u.Stirrup.fi = 0.01F : u.AsTop.fi = 0.02F : u.AsBottom.fi = 0.02F
         u.Section.cTop.num = 0.04F : u.Section.cBottom.num = 0.04F
@@ -20,29 +17,27 @@ Public Class CalcBendingTests
         Return u
     End Function
 
-    Private Shared Function Bend(ByVal sc As clsSectionCalc, ByVal env As enumEnvelope, ByVal M As Single, ByVal N As Single) As clsAsCalc.Result
+    Private Shared Function Bend(sc As clsSectionCalc, env As enumEnvelope, M As Single, N As Single) As clsAsCalc.Result
         Return clsULSBending.CalcFace(sc, env, M, N, Uls(), Mat(), False)
     End Function
 
     <Fact>
     Public Sub Rectangle_PureBending_CompressionAndTension()
-        Dim sc As New clsSectionCalc(0.5F, 0.3F)     ' h 0.5, b 0.3, d = 0.44, d2 = 0.06
-        ' M = 0.2 MNm: 0.8x·0.3·17·(0.44 − 0.4x) = 0.2 → x = 0.12579 m, As = 4.08x/434.78 = 1180.4 mm²
+        Dim sc As New clsSectionCalc(0.5F, 0.3F)     ' d = 0.44, d2 = 0.06
+        ' 0.8x·0.3·17·(0.44 − 0.4x) = 0.2 → x = 0.12579, As = 4.08x/434.78 = 1180.4 mm²
         Dim r = Bend(sc, enumEnvelope.max, 0.2F, 0)
         Assert.Equal(1180.4, r.As_ * 1000000.0, 0)
         Assert.Equal(0.2859, r.xd, 3)
         Assert.Equal(0.44, r.d, 4)
         Assert.Equal(CInt(enumRebarStatusCode.Ok), r.Status)
         Assert.Equal(4, r.nBars)                      ' ceil(1180.4/314.16)
-        ' Same moment hogging: the top face takes it.
+        ' hogging → top
         Assert.Equal(1180.4, Bend(sc, enumEnvelope.min, -0.2F, 0).As_ * 1000000.0, 0)
-        ' N = −0.5 MN (compression): Ms = 0.2 + 0.5·(0.44 − 0.25) = 0.295 → x = 0.20109,
-        ' As = (4.08x − 0.5)/434.78 = 737.0 mm²
+        ' Ms = 0.2 + 0.5·0.19 = 0.295 → x = 0.20109, As = (4.08x − 0.5)/434.78 = 737.0
         r = Bend(sc, enumEnvelope.max, 0.2F, -0.5F)
         Assert.Equal(737.0, r.As_ * 1000000.0, 0)
         Assert.Equal(0.4570, r.xd, 3)
-        ' N = +0.3 MN (tension), M = 0.02: Ms = 0.02 − 0.3·0.19 < 0 → both layers in tension,
-        ' T1 = [0.3·(0.44 − 0.19 − 0.06) + 0.02]/0.38 = 0.20263 MN → As = 466.1 mm², x = 0
+        ' Ms = 0.02 − 0.3·0.19 < 0: T1 = [0.3·(0.44 − 0.19 − 0.06) + 0.02]/0.38 = 0.20263 → As = 466.1
         r = Bend(sc, enumEnvelope.max, 0.02F, 0.3F)
         Assert.Equal(466.1, r.As_ * 1000000.0, 0)
         Assert.Equal(0.0F, r.xd)
@@ -52,13 +47,11 @@ Public Class CalcBendingTests
     Public Sub Rectangle_NeedsCompressionSteel()
         Dim sc As New clsSectionCalc(0.5F, 0.3F)
         ' xlim = 0.0035/(0.0035 + 434.78/200000)·0.44 = 0.27142; Mlim = 0.8·xlim·0.3·17·(0.44 − 0.4 xlim) = 0.36702;
-        ' σs2 = min(fyd, 200000·0.0035·(xlim − 0.06)/xlim) = 434.78; As2 = (0.6 − Mlim)/(434.78·0.38) = 1410.1 mm²;
-        ' As = (1.10739 + As2·434.78)/434.78 = 3957.1 mm²
+        ' As2 = (0.6 − Mlim)/(434.78·0.38) = 1410.1; As = (1.10739 + As2·434.78)/434.78 = 3957.1
         Dim r = Bend(sc, enumEnvelope.max, 0.6F, 0)
         Assert.Equal(1410.1, r.As2 * 1000000.0, 0)
         Assert.Equal(3957.1, r.As_ * 1000000.0, 0)
         Assert.Equal(0.6169, r.xd, 3)
-        ' A section too shallow for its cover is refused.
         Assert.Equal(CInt(enumRebarStatusCode.SectionError), Bend(New clsSectionCalc(0.1F, 0.3F), enumEnvelope.max, 0.1F, 0).Status)
     End Sub
 
@@ -66,15 +59,14 @@ Public Class CalcBendingTests
     Public Sub TSection_FlangeInCompressionOrWebInCompression()
         Dim sc As New clsSectionCalc With {.h = 0.8F, .bw = 0.3F, .bfTop = 1.2F, .tTop = 0.15F, .tsTop = 0.15F, .Typ = 2}
         sc.Gross()
-        ' A = 1.2·0.15 + 0.3·0.65 = 0.375 m², zc = (0.18·0.075 + 0.195·0.475)/0.375 = 0.283 m
+        ' A = 1.2·0.15 + 0.3·0.65 = 0.375, zc = (0.18·0.075 + 0.195·0.475)/0.375 = 0.283
         Assert.Equal(0.375, sc.A, 4)
         Assert.Equal(0.283, sc.zc, 3)
-        ' Sagging 0.8 MNm, d = 0.74: 0.8x·1.2·17·(0.74 − 0.4x) = 0.8 → x = 0.0688 (λx = 0.055 < t),
-        ' As = 0.8x·1.2·17/434.78 = 2582.5 mm²
+        ' 0.8x·1.2·17·(0.74 − 0.4x) = 0.8 → x = 0.0688, As = 0.8x·1.2·17/434.78 = 2582.5
         Dim r = Bend(sc, enumEnvelope.max, 0.8F, 0)
         Assert.Equal(2582.5, r.As_ * 1000000.0, 1)
         Assert.Equal(0.0930, r.xd, 3)
-        ' Hogging 0.3 MNm: the web (0.3) at the bottom is compressed → x = 0.10537, As = 988.7 mm²
+        ' hogging, web compressed: x = 0.10537, As = 988.7
         r = Bend(sc, enumEnvelope.min, -0.3F, 0)
         Assert.Equal(988.7, r.As_ * 1000000.0, 0)
         Assert.Equal(0.1424, r.xd, 3)
@@ -82,8 +74,7 @@ Public Class CalcBendingTests
 
     <Fact>
     Public Sub ShiftRule_ShortCurve()
-        ' As 0, 100, 0 mm² at x 0, 1, 2 m, al = 0.5 m: the peak widens to [0.5, 1.5], the ends
-        ' take As(0.5) = As(1.5) = 50; bottom face → negative.
+        ' As 0, 100, 0 at x 0, 1, 2, al 0.5: peak over [0.5, 1.5], ends As(0.5) = 50
         Dim X As New List(Of Single), Y As New List(Of Single)
         clsULSBending.ShiftCurve(New List(Of Single) From {0, 1, 2}, New List(Of Single) From {0, 100, 0},
                                  New List(Of Single) From {0.5F, 0.5F, 0.5F}, -1, X, Y)
@@ -97,10 +88,9 @@ Public Class CalcBendingTests
         Dim m = Mat()
         Dim sls As New clsSectionConcreteSLS
         Dim sc As New clsSectionCalc(0.5F, 0.3F)
-        ' As = 1500 mm², M = 0.12 MNm: fctm = 0.3·30^(2/3) = 2.8965, Ecm = 22000·3.8^0.3 = 32837, αe = 6.0908;
-        ' ρ = 0.011364, x = 0.13606 m, σs = 0.12/(0.0015·(0.44 − x/3)) = 202.71 MPa;
-        ' hc,ef = min(0.15, (0.5 − x)/3, 0.25) = 0.12131, ρp = 0.041216;
-        ' sr,max = 3.4·0.05 + 0.425·0.8·0.5·0.02/ρp = 0.25249 m;
+        ' fctm = 0.3·30^(2/3) = 2.8965, Ecm = 22000·3.8^0.3 = 32837, αe = 6.0908; x = 0.13606,
+        ' σs = 0.12/(0.0015·(0.44 − x/3)) = 202.71; hc,ef = (0.5 − x)/3 = 0.12131, ρp = 0.041216;
+        ' sr,max = 3.4·0.05 + 0.425·0.8·0.5·0.02/ρp = 0.25249;
         ' εsm − εcm = (202.71 − 0.4·2.8965/ρp·(1 + αe ρp))/200000 = 0.83773‰; wk = 0.21152 mm
         Dim w As New clsSLSCrackWidth.WkResult
         Dim wk = clsSLSCrackWidth.Wk(sc, True, 0.0015F, 0, 0.12F, 0, u, m, m.Ecm, False, w)
@@ -109,23 +99,23 @@ Public Class CalcBendingTests
         Assert.Equal(0.25249, w.SRM, 4)
         Assert.Equal(0.00083773, w.esmecm, 7)
         Assert.Equal(0.00021152, wk, 7)
-        ' The design finds the As with wk = wkmax = 0.3 mm (less steel than 1500 mm²).
+        ' wk = wkmax = 0.3 mm
         Dim r = clsSLSCrackWidth.CalcFace(sc, enumEnvelope.max, 0.12F, 0, 0, u, sls, m, 0, False, w)
         Assert.Equal(CInt(enumSLSStatusCode.Ok), r.Status)
         Assert.Equal(0.0003, w.WK, 6)
         Assert.InRange(r.As_, 0.0008F, 0.0015F)
         Assert.Equal(w.SRM * w.esmecm, w.WK, 6)
-        ' M = 0.03: σct = 0.03·0.25/0.003125 = 2.4 < fctm → uncracked, Mcr = fctm·I/y = 0.036206 MNm
+        ' σct = 0.03·0.25/0.003125 = 2.4 < fctm; Mcr = fctm·I/y = 0.036206
         r = clsSLSCrackWidth.CalcFace(sc, enumEnvelope.max, 0.03F, 0, 0, u, sls, m, 0, False, w)
         Assert.Equal(CInt(enumSLSStatusCode.Uncracked), r.Status)
         Assert.Equal(0.0F, r.As_)
         Assert.Equal(0.036206, w.MSPRIK, 5)
     End Sub
 
-    ''' <summary>Manual model: 5 sections over 20 m, 0.5 × 0.3, forces typed per section (kN, kNm).</summary>
-    Private Shared Function Model(ByVal Mmax As Single()) As clsConcreteDesigner
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+    ''' <summary>Manual model: 5 sections over 20 m, 0.5 × 0.3.</summary>
+    Private Shared Function Model(Mmax As Single()) As clsConcreteDesigner
+        synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = synolorApp.Construction
         c.NoOfSections.num = 5 : c.Length.num = 20
         c.Tvarsnitt.Typ = 1 : c.Tvarsnitt.h.num = 0.5F : c.Tvarsnitt.bw.num = 0.3F
         c.ConcreteMaterial.Betongklass.text = "C30/37"
@@ -148,13 +138,12 @@ Public Class CalcBendingTests
         Dim c = Model({0, 100, 200, 100, 0})
         Assert.True(c.Valid, c.ToolTipMsg)
         Assert.True(c.ULSBending.Valid(), "ULS")
-        ' Section 2: 200 kNm is the rectangle case above → 1180.4 mm² at the bottom (Y < 0).
+        ' 200 kNm → 1180.4 mm² as above
         Dim X As New List(Of Single), Y As New List(Of Single)
         c.ULSBending.AsCalc.Asmm2(enumEnvelope.max, 0, 5, X, Y)
         Assert.Equal({0.0F, 5, 10, 15, 20}, X.ToArray())
         Assert.Equal(-1180.4, Y(2), 0)
-        ' The shifted curve holds the peak over ±al around x = 10: al = d = 0.44 where no stirrups are
-        ' needed, else 0.45·d·(cotθ − cotα) ≤ 0.45·0.44·2.5 = 0.495.
+        ' al = d = 0.44 or 0.45·d·(cotθ − cotα) ≤ 0.495
         X.Clear() : Y.Clear()
         c.ULSBending.AlCurve(enumEnvelope.max, 0, X, Y)
         Dim k = X.FindIndex(Function(v) v > 9.5 AndAlso v < 9.6)
@@ -162,7 +151,6 @@ Public Class CalcBendingTests
         Assert.Equal(-1180.4, Y(k), 0)
         Assert.True(c.SLSCrackWidth.Valid(), "SLS")
         Assert.True(c.SLSCrackWidth.AsCalc.GetAsmm2(0, 2, enumEnvelope.max) > 0, "SLS As")
-        ' The report tables of this area are written.
         synolorApp.Doc.Clear()
         c.ULSBending.AsCalc.ReportLayer(c.CurrentReinforcment.Lines.ULSBending, 5, c.DimConcreteULS.Section)
         c.SLSCrackWidth.Report(c.CurrentReinforcment.Lines.SLSBending, 5)
@@ -173,7 +161,7 @@ Public Class CalcBendingTests
 
     <Fact>
     Public Sub MaxAndMedel_OverTwoLines()
-        basSynolorApp.synolorApp = New clscaeApp()
+        synolorApp = New clscaeApp()
         Dim c As clsConcreteDesigner = synolorApp.Construction
         c.NoOfSections.num = 2 : c.Length.num = 10
         c.CheckModifierad(True)
@@ -185,14 +173,14 @@ Public Class CalcBendingTests
         a.MaxAsmm2(enumEnvelope.max, New List(Of Integer) From {0, 1}, 2, X, Y)
         Assert.Equal({-3000, -2000}, Y.Select(Function(v) CInt(v)).ToArray())
         Y.Clear()
-        ' Mean over the lines with a result: (1000 + 3000)/2, then 2000 (line 1 has none there).
+        ' (1000 + 3000)/2, 2000
         a.MedelAsmm2(enumEnvelope.max, New List(Of Integer) From {0, 1}, 2, X, Y)
         Assert.Equal({-2000, -2000}, Y.Select(Function(v) CInt(v)).ToArray())
     End Sub
 
     <Fact>
     Public Sub Getters_BeforeAnyCalc_AppendNothing()
-        basSynolorApp.synolorApp = New clscaeApp()
+        synolorApp = New clscaeApp()
         Dim c As clsConcreteDesigner = synolorApp.Construction
         Dim X As New List(Of Single), Y As New List(Of Single)
         Dim lines As New List(Of Integer) From {0}
@@ -213,7 +201,7 @@ Public Class CalcBendingTests
     End Sub
     <Fact>
     Public Sub Inputs_RoundTripThroughTheInputFile_AndChangesAreNoticed()
-        basSynolorApp.synolorApp = New clscaeApp()
+        synolorApp = New clscaeApp()
         Dim c As clsConcreteDesigner = synolorApp.Construction
         With c.ConcreteMaterial
             .Betongklass.text = "C45/55" : .Exponeringsklass_ok = eExponeringsklass.eXD3 : .EcNad = enumEcNad.eNorway
@@ -226,12 +214,12 @@ Public Class CalcBendingTests
         Dim f As String = Path.GetTempFileName()
         c.SetIndataParam()
         synolorApp.InputParam.Save(f)
-        ' Accidental: γc = 1.2, fcd = 1.0·45/1.2 = 37.5 MPa; γs = 1.0 → fyd = fyk = 500.
+        ' fcd = 1.0·45/1.2 = 37.5; γs = 1.0
         Assert.Equal(37.5F, c.ConcreteMaterial.fcd)
         c.DimConcreteULS.Refresh()
         Assert.Equal(500.0F, c.DimConcreteULS.AsBottom.fyd)
 
-        basSynolorApp.synolorApp = New clscaeApp()
+        synolorApp = New clscaeApp()
         Dim c2 As clsConcreteDesigner = synolorApp.Construction
         c2.ConcreteMaterial.Designsituation.Value = enumDesignsituation.Persistanttransientsituations
         synolorApp.InputParam.Load(f)
@@ -248,7 +236,6 @@ Public Class CalcBendingTests
         Assert.Equal(0.0002F, c2.DimConcreteSLS.wkmaxbottom)
         Assert.Equal(1.2F, c2.DimConcreteSLS.Zetatop)
         Assert.Equal(1.5F, c2.SLSCrackWidth.Fieff.num)
-        ' Nothing changed since reading; a plain field edited by a dialog counts as a change.
         Assert.False(c2.DimConcreteSLS.Modifierad_SetIndataParam())
         c2.DimConcreteSLS.wkmaxtop = 0.0004F
         Assert.True(c2.DimConcreteSLS.Modifierad_SetIndataParam())
