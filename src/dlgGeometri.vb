@@ -55,10 +55,6 @@ Public Class dlgGeometri
             .SetRowHeight(18)
             .Adjust(20)
             .SetFrmSize(Me, btnBacka, OKButton, 12)
-            .Top += 30
-            Me.Height += 30
-            btnBacka.Top += 30
-            OKButton.Top += 30
         End With
     End Sub
 
@@ -66,15 +62,6 @@ Public Class dlgGeometri
         Grid_Init()
         GridEdit.Clear()
         SetDataToGridEdit()
-
-        cmbLinjeVal.Visible = bOptionLinjer
-        If bOptionLinjer Then
-            cmbLinjeVal.Items.Clear()
-            For i As Integer = 0 To clsLines.Count - 1
-                cmbLinjeVal.Items.Add(clsLines.desc(i))
-            Next
-            cmbLinjeVal.SelectedIndex = synolorApp.Construction.Geometry.path.Line
-        End If
 
         synolorApp.frm.SetOkAndBackaButton(OKButton, btnBacka, Nothing)
         Status = enumDialogStatus.eBreak
@@ -116,13 +103,6 @@ Public Class dlgGeometri
                 r += 1
             Loop
         End With
-    End Sub
-
-    Private Sub cmbLinjeVal_SelectedIndexChanged() Handles cmbLinjeVal.SelectedIndexChanged
-        GetDataFromGrid()
-        synolorApp.Construction.Geometry.path.Line = cmbLinjeVal.SelectedIndex
-        GridEdit.Clear()
-        SetDataToGridEdit()
     End Sub
 
     Private Sub OKButton_Click() Handles OKButton.Click

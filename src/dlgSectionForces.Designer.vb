@@ -3,17 +3,11 @@ Partial Class dlgSectionForces
     Inherits Form
 
     Private Sub InitializeComponent()
-        Me.cmbLinjeVal = New ComboBox()
         Me.GridEdit = New synolor.clsGridViewEdit()
         Me.btnBacka = New Button()
         Me.OKButton = New Button()
         CType(Me.GridEdit, ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
-        Me.cmbLinjeVal.DropDownStyle = ComboBoxStyle.DropDownList
-        Me.cmbLinjeVal.Location = New Point(12, 12)
-        Me.cmbLinjeVal.Name = "cmbLinjeVal"
-        Me.cmbLinjeVal.Size = New Size(200, 21)
-        Me.cmbLinjeVal.TabIndex = 0
         Me.GridEdit.Location = New Point(12, 42)
         Me.GridEdit.Name = "GridEdit"
         Me.GridEdit.Size = New Size(400, 200)
@@ -35,7 +29,6 @@ Partial Class dlgSectionForces
         Me.OKButton.DialogResult = DialogResult.Cancel
         Me.CancelButton = Me.OKButton
         Me.ClientSize = New Size(424, 292)
-        Me.Controls.Add(Me.cmbLinjeVal)
         Me.Controls.Add(Me.GridEdit)
         Me.Controls.Add(Me.btnBacka)
         Me.Controls.Add(Me.OKButton)
@@ -51,7 +44,6 @@ Partial Class dlgSectionForces
         Me.PerformLayout()
     End Sub
 
-    Friend WithEvents cmbLinjeVal As ComboBox
     Friend WithEvents GridEdit As synolor.clsGridViewEdit
     Friend WithEvents btnBacka As Button
     Friend WithEvents OKButton As Button

@@ -36,10 +36,6 @@ Public Class dlgSectionForces
             .SetRowHeight(18)
             .Adjust(20)
             .SetFrmSize(Me, btnBacka, OKButton, 12)
-            .Top += 30
-            Me.Height += 30
-            btnBacka.Top += 30
-            OKButton.Top += 30
         End With
     End Sub
 
@@ -48,15 +44,6 @@ Public Class dlgSectionForces
         Grid_Init()
         GridEdit.Clear()
         SetDataToGridEdit()
-
-        cmbLinjeVal.Visible = bOptionLinjer
-        If bOptionLinjer Then
-            cmbLinjeVal.Items.Clear()
-            For i As Integer = 0 To clsLines.Count - 1
-                cmbLinjeVal.Items.Add(clsLines.desc(i))
-            Next
-            cmbLinjeVal.SelectedIndex = Force.Line
-        End If
 
         synolorApp.frm.SetOkAndBackaButton(OKButton, btnBacka, Nothing)
     End Sub
@@ -96,13 +83,6 @@ Public Class dlgSectionForces
 
     Private Sub GridEdit_CellEndEdit() Handles GridEdit.CellEndEdit
         GetDataFromGrid()
-    End Sub
-
-    Private Sub cmbLinjeVal_SelectedIndexChanged() Handles cmbLinjeVal.SelectedIndexChanged
-        GetDataFromGrid()
-        Force.Line = cmbLinjeVal.SelectedIndex
-        GridEdit.Clear()
-        SetDataToGridEdit()
     End Sub
 
     Private Sub OKButton_Click() Handles OKButton.Click
