@@ -25,6 +25,8 @@ Public Class clsGeometryPath
     Private m_Default As New structGeomSection With {.hok = 1, .bw = 0.5, .Typ = 1}
     Private m_bEnabled As Boolean
     Private m_bModified As Boolean
+    ''' <summary>N and L of the last Build; 0 after reading a file.</summary>
+    Private m_N As Integer, m_L As Single
 
     Private Shared Function Key(iLine As Integer, iSection As Integer) As BufferKey
         Return New BufferKey With {.Line = iLine, .Section = iSection}
@@ -51,6 +53,8 @@ Public Class clsGeometryPath
         m_Default = gen
         ' Only the user's table is kept; switched on, it starts from tv.
         Dim bKeep As Boolean = omGeometri AndAlso m_bEnabled
+        ' A new N or L spreads the rows evenly again; typed x stays otherwise.
+        Dim bSpread As Boolean = m_N > 0 AndAlso (N <> m_N Or L <> m_L)
         m_bEnabled = omGeometri
         Dim bXml As Boolean = xml IsNot Nothing AndAlso xml.Input IsNot Nothing
         Dim nLines As Integer = If(bXml, xml.Input.Lines.Length, 1)
@@ -66,7 +70,7 @@ Public Class clsGeometryPath
                     r.scrd = sec.Scrd : r.X = sec.X : r.Y = sec.Y : r.Z = sec.Z
                     r.Support = sec.Support
                 Else
-                    If Not bOld Then
+                    If Not bOld Or bSpread Then
                         r.scrd = If(N > 1, s * L / (N - 1), 0)
                         r.Support = (s = 0 Or s = N - 1)
                     End If
@@ -77,6 +81,7 @@ Public Class clsGeometryPath
             Next
         Next
         m_Records = newRecords
+        m_N = N : m_L = L
         If Line >= nLines Or Line < 0 Then Line = 0
     End Sub
 
@@ -157,9 +162,9 @@ Public Class clsGeometryPath
         End Get
     End Property
 
-    ''' <summary>True for a built user table.</summary>
+    ''' <summary>True while Varying cross section is ticked.</summary>
     Public Function Valid() As Boolean
-        Return m_bEnabled AndAlso Count > 0
+        Return synolorApp.Construction.omGeometri.Value
     End Function
 
     Public Function Modifierad_SetIndataParam() As Boolean
@@ -210,5 +215,6 @@ Public Class clsGeometryPath
         End With
         m_bEnabled = l > 0
         m_bModified = False
+        m_N = 0
     End Sub
 End Class

@@ -59,6 +59,8 @@ Public Class dlgGeometri
     End Sub
 
     Private Sub dlgGeometri_Shown() Handles MyBase.Shown
+        ' Builds the rows from the guide's earlier steps.
+        synolorApp.Construction.CheckModifierad(False)
         Grid_Init()
         GridEdit.Clear()
         SetDataToGridEdit()

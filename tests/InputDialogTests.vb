@@ -134,6 +134,8 @@ Public Class InputDialogTests
         Assert.Equal(1.4F, c.Geometry.path.Record(0, 3).hok, 4)
         Assert.Equal(0.65F, c.Geometry.path.Record(0, 3).bw, 4)
         Assert.Equal(hok2, c.Geometry.path.Record(0, 2).hok)
+        c.Length.num = 30 : c.CheckModifierad(False)
+        Assert.Equal({9.0F, 1.4F}, {c.Geometry.path.Record(0, 3).scrd, c.Geometry.path.Record(0, 3).hok})
         dlg.Dispose()
     End Sub
 
