@@ -1,6 +1,6 @@
 Namespace My.Resources
 
-    ''' <summary>Toolbar images: cached blank 16 x 16 placeholders.</summary>
+    ''' <summary>Toolbar images: cached 16 x 16 placeholders, a light square with a thin dark border.</summary>
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
     Friend Module Resources
         Private m_Images As New Dictionary(Of String, Bitmap)
@@ -9,6 +9,10 @@ Namespace My.Resources
             Dim bmp As Bitmap = Nothing
             If Not m_Images.TryGetValue(name, bmp) Then
                 bmp = New Bitmap(16, 16)
+                Using g As Graphics = Graphics.FromImage(bmp)
+                    g.Clear(Color.WhiteSmoke)
+                    g.DrawRectangle(Pens.DimGray, 0, 0, 15, 15)
+                End Using
                 m_Images(name) = bmp
             End If
             Return bmp
