@@ -3,8 +3,6 @@ Partial Class frmAsDiagram
     Inherits frmDiagram_bas
 
     Private Sub InitializeComponent()
-        Me.mnuEdit.Text = "Edit bars..."
-        Me.mnuEdit.Visible = True
         Me.Name = "frmAsDiagram"
         Me.Text = "Bending reinforcement requirement"
     End Sub

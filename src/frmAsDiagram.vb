@@ -9,9 +9,4 @@ Public Class frmAsDiagram
     Protected Overrides Sub ShowSettings()
         synolorApp.frm.ShowDlgModal(Me, dlgInstAsDiagram)
     End Sub
-
-    Protected Overrides Sub EditData()
-        dlgAsBojning.AsBending = synolorApp.Construction.CurrentReinforcment.AsBending
-        synolorApp.frm.ShowDlgModal(Me, dlgAsBojning)
-    End Sub
 End Class

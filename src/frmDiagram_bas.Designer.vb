@@ -5,21 +5,17 @@ Partial Class frmDiagram_bas
     Private Sub InitializeComponent()
         Me.MenuStrip1 = New MenuStrip()
         Me.mnuSettings = New ToolStripMenuItem()
-        Me.mnuEdit = New ToolStripMenuItem()
         Me.mnuCopy = New ToolStripMenuItem()
         Me.mnuClose = New ToolStripMenuItem()
         Me.pict = New PictureBox()
         Me.MenuStrip1.SuspendLayout()
         CType(Me.pict, ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
-        Me.MenuStrip1.Items.AddRange(New ToolStripItem() {Me.mnuSettings, Me.mnuEdit, Me.mnuCopy, Me.mnuClose})
+        Me.MenuStrip1.Items.AddRange(New ToolStripItem() {Me.mnuSettings, Me.mnuCopy, Me.mnuClose})
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New Size(984, 24)
         Me.mnuSettings.Name = "mnuSettings"
         Me.mnuSettings.Text = "Settings..."
-        Me.mnuEdit.Name = "mnuEdit"
-        Me.mnuEdit.Text = "Edit..."
-        Me.mnuEdit.Visible = False
         Me.mnuCopy.Name = "mnuCopy"
         Me.mnuCopy.Text = "Copy"
         Me.mnuClose.Name = "mnuClose"
@@ -46,7 +42,6 @@ Partial Class frmDiagram_bas
 
     Friend WithEvents MenuStrip1 As MenuStrip
     Protected WithEvents mnuSettings As ToolStripMenuItem
-    Protected WithEvents mnuEdit As ToolStripMenuItem
     Protected WithEvents mnuCopy As ToolStripMenuItem
     Protected WithEvents mnuClose As ToolStripMenuItem
     Protected WithEvents pict As PictureBox

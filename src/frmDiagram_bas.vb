@@ -41,16 +41,6 @@ Public MustInherit Class frmDiagram_bas
         pict.Invalidate()
     End Sub
 
-    ''' <summary>Opens the dialog editing the bars or stirrup zones.</summary>
-    Protected Overridable Sub EditData()
-    End Sub
-
-    Private Sub mnuEdit_Click(sender As Object, e As EventArgs) Handles mnuEdit.Click
-        EditData()
-        synolorApp.Construction.CheckModifierad(False)
-        pict.Invalidate()
-    End Sub
-
     Private Sub mnuCopy_Click(sender As Object, e As EventArgs) Handles mnuCopy.Click
         synolorApp.frm.CopyToClipboard(pict, 0)
     End Sub

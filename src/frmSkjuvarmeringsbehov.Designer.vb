@@ -3,8 +3,6 @@ Partial Class frmSkjuvarmeringsbehov
     Inherits frmDiagram_bas
 
     Private Sub InitializeComponent()
-        Me.mnuEdit.Text = "Edit stirrups..."
-        Me.mnuEdit.Visible = True
         Me.Name = "frmSkjuvarmeringsbehov"
         Me.Text = "Stirrups requirement"
     End Sub

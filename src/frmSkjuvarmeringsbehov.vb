@@ -10,9 +10,4 @@ Public Class frmSkjuvarmeringsbehov
         dlgInstAsvDiagram.SetAsvDiagram()
         synolorApp.frm.ShowDlgModal(Me, dlgInstAsvDiagram)
     End Sub
-
-    Protected Overrides Sub EditData()
-        dlgAsSkjuvning.AsSkjuvning = synolorApp.Construction.CurrentReinforcment.AsShear
-        synolorApp.frm.ShowDlgModal(Me, dlgAsSkjuvning)
-    End Sub
 End Class
