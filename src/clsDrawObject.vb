@@ -19,7 +19,6 @@ Public Class clsDrawObject
     End Enum
 
     Private Const Tol As Single = 3
-    Private Const MaxKrd As Single = 1000000.0F
 
     Private m_kind As enumKind
     Private m_pts As PointF() = New PointF() {}
@@ -87,26 +86,23 @@ Public Class clsDrawObject
 
     ''' <summary>True if the local point hits a bar, zone, polygon or line.</summary>
     Public Function Klickad(x As Integer, y As Integer) As Boolean
-        Try
-            Select Case m_kind
-                Case enumKind.eArmJarn, enumKind.eBygel
-                    Dim th As Single = 1.2F * EffTextSize()
-                    Return x >= Math.Min(0, m_len) - Tol AndAlso x <= Math.Max(0, m_len) + Tol AndAlso y >= -(th + Tol) AndAlso y <= Tol
-                Case enumKind.eLinje
-                    Return x >= Math.Min(0, m_len) - Tol AndAlso x <= Math.Max(0, m_len) + Tol AndAlso Math.Abs(y) <= Tol
-                Case enumKind.eGeometri
-                    Dim inside As Boolean = False
-                    Dim n As Integer = m_pts.Length
-                    Dim j As Integer = n - 1
-                    For i As Integer = 0 To n - 1
-                        Dim pi As PointF = m_pts(i), pj As PointF = m_pts(j)
-                        If (pi.Y > y) <> (pj.Y > y) AndAlso x < (pj.X - pi.X) * (y - pi.Y) / (pj.Y - pi.Y) + pi.X Then inside = Not inside
-                        j = i
-                    Next
-                    Return inside
-            End Select
-        Catch
-        End Try
+        Select Case m_kind
+            Case enumKind.eArmJarn, enumKind.eBygel
+                Dim th As Single = 1.2F * EffTextSize()
+                Return x >= Math.Min(0, m_len) - Tol AndAlso x <= Math.Max(0, m_len) + Tol AndAlso y >= -(th + Tol) AndAlso y <= Tol
+            Case enumKind.eLinje
+                Return x >= Math.Min(0, m_len) - Tol AndAlso x <= Math.Max(0, m_len) + Tol AndAlso Math.Abs(y) <= Tol
+            Case enumKind.eGeometri
+                Dim inside As Boolean = False
+                Dim n As Integer = m_pts.Length
+                Dim j As Integer = n - 1
+                For i As Integer = 0 To n - 1
+                    Dim pi As PointF = m_pts(i), pj As PointF = m_pts(j)
+                    If (pi.Y > y) <> (pj.Y > y) AndAlso x < (pj.X - pi.X) * (y - pi.Y) / (pj.Y - pi.Y) + pi.X Then inside = Not inside
+                    j = i
+                Next
+                Return inside
+        End Select
         Return False
     End Function
 #End Region
@@ -223,21 +219,8 @@ Public Class clsDrawObject
         Return If(ts > 0, ts, 10)
     End Function
 
-    Private Shared Function Ok(p As PointF) As Boolean
-        Return Not (Single.IsNaN(p.X) OrElse Single.IsNaN(p.Y) OrElse Single.IsInfinity(p.X) OrElse Single.IsInfinity(p.Y))
-    End Function
-
-    Private Shared Function Klamp(p As PointF) As PointF
-        Return New PointF(Math.Max(-MaxKrd, Math.Min(MaxKrd, p.X)), Math.Max(-MaxKrd, Math.Min(MaxKrd, p.Y)))
-    End Function
-
-    Private Shared Function Rena(pts As IEnumerable(Of PointF)) As PointF()
-        Return pts.Where(AddressOf Ok).Select(AddressOf Klamp).ToArray()
-    End Function
-
     Private Shared Sub Linjer(g As Graphics, pen As Pen, ParamArray pts As PointF())
-        Dim p As PointF() = Rena(pts)
-        If p.Length >= 2 Then g.DrawLines(pen, p)
+        If pts.Length >= 2 Then g.DrawLines(pen, pts)
     End Sub
 
     ''' <summary>Draws the object; text as outlines for the printer.</summary>
@@ -261,10 +244,7 @@ Public Class clsDrawObject
                 Linjer(g, pen, m_pts)
                 Return
             End If
-            Dim o As PointF = New PointF(lxstart, lzstart)
-            If Not Ok(o) Then Return
-            o = Klamp(o)
-            g.TranslateTransform(o.X, o.Y)
+            g.TranslateTransform(lxstart, lzstart)
 
             Select Case m_kind
                 Case enumKind.eLinje, enumKind.eXaxel
@@ -272,10 +252,9 @@ Public Class clsDrawObject
                 Case enumKind.ePolyLinje, enumKind.eDiagram
                     Linjer(g, pen, m_pts)
                 Case enumKind.eGeometri
-                    Dim pts As PointF() = Rena(m_pts)
-                    If pts.Length >= 3 Then
-                        g.FillPolygon(clsColour.GetBrush(FillColour), pts)
-                        g.DrawPolygon(pen, pts)
+                    If m_pts.Length >= 3 Then
+                        g.FillPolygon(clsColour.GetBrush(FillColour), m_pts)
+                        g.DrawPolygon(pen, m_pts)
                     End If
                 Case enumKind.eMattLinje
                     Linjer(g, pen, New PointF(0, 0), New PointF(m_len, 0))
@@ -303,7 +282,7 @@ Public Class clsDrawObject
                     g.DrawRectangle(pen, -0.5F * ts, -0.25F * ts, 3.5F * ts + w, (m_n + 1) * 1.5F * ts + 0.5F * ts)
                 Case enumKind.eZaxel
                     Linjer(g, pen, New PointF(0, 0), New PointF(0, -m_len * m_skala))
-                    If m_tic <> 0 AndAlso Not Single.IsNaN(m_tic) AndAlso Not Single.IsInfinity(m_tic) Then
+                    If m_tic <> 0 Then
                         Dim nt As Integer = CInt(Math.Min(100, Math.Max(0, Math.Floor(m_len / m_tic + 0.0001))))
                         For k As Integer = 1 To nt
                             Dim z As Single = -k * m_tic * m_skala
@@ -318,7 +297,6 @@ Public Class clsDrawObject
                     SkrivText(g, font, brush, m_label, m_len / 2, -1, AlignHorizontalText, AlignVerticalText)
             End Select
             If Not String.IsNullOrEmpty(text) Then SkrivText(g, font, brush, text, 0, 0, AlignHorizontalText, AlignVerticalText)
-        Catch
         Finally
             If pen IsNot Nothing Then pen.Dispose()
             If font IsNot Nothing Then font.Dispose()
@@ -328,7 +306,7 @@ Public Class clsDrawObject
     End Sub
 
     Private Sub SkrivText(g As Graphics, font As Font, brush As Brush, s As String, x As Single, z As Single, ah As enumAlignHorizontalText, av As enumAlignVerticalText)
-        If String.IsNullOrEmpty(s) OrElse Single.IsNaN(x) OrElse Single.IsNaN(z) Then Return
+        If String.IsNullOrEmpty(s) Then Return
         Dim sz As SizeF = TextBox(g, font, s)
         Select Case ah
             Case enumAlignHorizontalText.eCenter : x -= sz.Width / 2
@@ -341,15 +319,14 @@ Public Class clsDrawObject
                 Dim ff As FontFamily = font.FontFamily
                 z -= font.Size * ff.GetCellAscent(FontStyle.Regular) / ff.GetEmHeight(FontStyle.Regular)
         End Select
-        Dim pt As PointF = Klamp(New PointF(x, z))
         If m_bTextPath Then
             Using gp As Drawing2D.GraphicsPath = TextPath(font, s), m As New Drawing2D.Matrix()
-                m.Translate(pt.X, pt.Y)
+                m.Translate(x, z)
                 gp.Transform(m)
                 g.FillPath(brush, gp)
             End Using
         Else
-            g.DrawString(s, font, brush, pt.X, pt.Y)
+            g.DrawString(s, font, brush, x, z)
         End If
     End Sub
 

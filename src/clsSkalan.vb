@@ -7,7 +7,6 @@ Public Class clsSkalan
         Dim vmin As Double = 0, vmax As Double = 0
         If values IsNot Nothing Then
             For Each v As Single In values
-                If Single.IsNaN(v) OrElse Single.IsInfinity(v) Then Continue For
                 vmin = Math.Min(vmin, v)
                 vmax = Math.Max(vmax, v)
             Next
@@ -23,7 +22,6 @@ Public Class clsSkalan
         _TicMin = CSng(-stp)
         Dim avail As Double = If(n >= 2, 0.45, 0.7) * length
         _Skala = CSng(avail / Math.Max(Math.Max(_LengdMax, -_LengdMin), stp))
-        If Single.IsNaN(_Skala) OrElse Single.IsInfinity(_Skala) Then _Skala = 0
         _MaxAxel = vmax > 0
         _MinAxel = vmin < 0
     End Sub

@@ -80,13 +80,9 @@ Public Class DrawingTests
         Assert.Equal(2.5F, s.TicMax)
         Assert.Equal(10.0F, s.LengdMax)
 
-        ' Sentinels and NaN.
+        ' Sentinels.
         s.SetSkala(500, 2, {99999000.0F, -99999000.0F})
         Assert.True(s.MinAxel And s.MaxAxel)
-        s.SetSkala(500, 2, {Single.NaN, 0})
-        Assert.False(s.MinAxel Or s.MaxAxel)
-        Assert.False(Single.IsNaN(s.Skala) Or Single.IsInfinity(s.Skala))
-        Assert.True(s.Skala > 0)
     End Sub
 
     <Fact>
