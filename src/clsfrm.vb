@@ -10,7 +10,7 @@ Public Class clsfrm
     Public Shared Property CurrentLanguage As enumLanguage = enumLanguage.En
 
     Private m_bGuide As Boolean
-    ''' <summary>Kept alive: Mono's X11 clipboard serves it lazily.</summary>
+    ''' <summary>The bitmap last put on the clipboard; under Mono 6.8 another program cannot paste it.</summary>
     Private Shared m_ClipBitmap As Bitmap
 
     Public Function ShowDlgModal(owner As Form, dlg As Form) As DialogResult
