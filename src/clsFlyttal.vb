@@ -79,7 +79,7 @@ Public Class clsFlyttal
             Return txt
         End If
         bCancel = True
-        ShowLimits((MinTal * f).ToString(FormatTal, CultureInfo.InvariantCulture), (MaxTal * f).ToString(FormatTal, CultureInfo.InvariantCulture))
+        ShowLimits((MinTal * f).ToString(FormatTal, CultureInfo.InvariantCulture), (MaxTal * f).ToString(FormatTal, CultureInfo.InvariantCulture), szText)
         Return szText
     End Function
 
@@ -89,11 +89,24 @@ Public Class clsFlyttal
         Return Double.TryParse(s.Trim().Replace(",", "."), NumberStyles.Float, CultureInfo.InvariantCulture, v) AndAlso Not Double.IsNaN(v) AndAlso Not Double.IsInfinity(v)
     End Function
 
-    Friend Shared Sub ShowLimits(szMin As String, szMax As String)
+    ''' <summary>The refusal shown last, until the program is idle again.</summary>
+    Private Shared s_szVisad As String
+
+    ''' <summary>One message per refusal: Mono validates a box twice when another text box is clicked.</summary>
+    Friend Shared Sub ShowLimits(szMin As String, szMax As String, szText As String)
+        Dim sz As String = szMin & vbLf & szMax & vbLf & szText
+        If sz = s_szVisad Then Exit Sub
         If clsfrm.CurrentLanguage = enumLanguage.Sv Then
             MsgBox("Värdet måste ligga mellan " & szMin & " och " & szMax, MsgBoxStyle.Exclamation, Application.ProductName)
         Else
             MsgBox("The value must be between " & szMin & " and " & szMax, MsgBoxStyle.Exclamation, Application.ProductName)
         End If
+        s_szVisad = sz
+        AddHandler Application.Idle, AddressOf Idle
+    End Sub
+
+    Private Shared Sub Idle(sender As Object, e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf Idle
+        s_szVisad = Nothing
     End Sub
 End Class

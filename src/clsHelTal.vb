@@ -55,7 +55,7 @@ Public Class clsHelTal
             Return txt
         End If
         bCancel = True
-        clsFlyttal.ShowLimits(MinTal.ToString(CultureInfo.InvariantCulture), MaxTal.ToString(CultureInfo.InvariantCulture))
+        clsFlyttal.ShowLimits(MinTal.ToString(CultureInfo.InvariantCulture), MaxTal.ToString(CultureInfo.InvariantCulture), szText)
         Return szText
     End Function
 

@@ -34,6 +34,7 @@ Public Class FrameworkTests
             cancel = False
             Assert.Equal("abc", f.Validate("abc", cancel))
             Assert.True(cancel)
+            f.Validate("abc", cancel) ' Mono's second validation of the same click shows no second message
             Assert.Equal(2, mc.Closed)
         End Using
         Assert.Equal(0.02F, f.num, 6)
