@@ -270,12 +270,13 @@ Public Class clsGridViewEdit
         Return False
     End Function
 
-    ''' <summary>Blanks every cell.</summary>
+    ''' <summary>Blanks every cell and error mark.</summary>
     Public Sub Clear()
         For Each r As DataGridViewRow In Rows
             For Each c As DataGridViewCell In r.Cells
                 c.Value = ""
             Next
+            r.ErrorText = ""
         Next
     End Sub
 
@@ -294,4 +295,10 @@ Public Class clsGridViewEdit
         End If
         CurrentCol = saveCol
     End Sub
+
+    ''' <summary>Esc cancels the edit and the row's error mark (Mono raises no CellEndEdit then).</summary>
+    Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
+        If e.KeyCode = Keys.Escape AndAlso CurrentCell IsNot Nothing Then Rows(CurrentCell.RowIndex).ErrorText = ""
+        Return MyBase.ProcessDataGridViewKey(e)
+    End Function
 End Class

@@ -140,9 +140,11 @@ Public Class FrameworkTests
             i += 1
         Loop
         Assert.Equal({0.0F, 1.5F, 3.0F}, got.ToArray())
+        g.Rows(1).ErrorText = "x"
         g.Clear()
         g.CurrentRow = 1
         Assert.Equal(0.0F, g.Num)
+        Assert.Equal("", g.Rows(1).ErrorText)
         Assert.Equal(3, g.NumberOfRows)
     End Sub
 
