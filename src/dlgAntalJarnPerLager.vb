@@ -24,12 +24,6 @@ Public Class dlgAntalJarnPerLager
         edtAntalUk.Text = synolorApp.Construction.DimConcreteULS.Section.nPerLayerBottom.Validate(edtAntalUk.Text, e.Cancel)
     End Sub
 
-    ''' <summary>Esc validates the boxes first; a refused value keeps the dialog open.</summary>
-    Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
-        If keyData = Keys.Escape AndAlso Not Me.ValidateChildren() Then Return True
-        Return MyBase.ProcessDialogKey(keyData)
-    End Function
-
     Private Sub OKButton_Click() Handles OKButton.Click
         Me.Hide()
         Status = enumDialogStatus.eNext

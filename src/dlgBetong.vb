@@ -84,12 +84,6 @@ Public Class dlgBetong
         End With
     End Sub
 
-    ''' <summary>Esc validates the boxes first; a refused value keeps the dialog open.</summary>
-    Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
-        If keyData = Keys.Escape AndAlso Not Me.ValidateChildren() Then Return True
-        Return MyBase.ProcessDialogKey(keyData)
-    End Function
-
     Private Sub OKButton_Click() Handles OKButton.Click
         GetGUIValues()
         Me.Hide()

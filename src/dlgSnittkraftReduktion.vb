@@ -60,12 +60,6 @@ Public Class dlgSnittkraftReduktion
         r.RedSection = Math.Max(0, Math.Min(iSista, If(r.Left, r.Section - 1, r.Section)))
     End Sub
 
-    ''' <summary>Esc validates the boxes first; a refused value keeps the dialog open.</summary>
-    Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
-        If keyData = Keys.Escape AndAlso Not Me.ValidateChildren() Then Return True
-        Return MyBase.ProcessDialogKey(keyData)
-    End Function
-
     Private Sub OKButton_Click() Handles OKButton.Click
         Me.Hide()
     End Sub
