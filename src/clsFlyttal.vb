@@ -52,10 +52,7 @@ Public Class clsFlyttal
     End Property
 
     ''' <summary>The value as text in SI units.</summary>
-    Public Property txtbase As String
-        Get
-            Return m_num.ToString(FormatTal, CultureInfo.InvariantCulture)
-        End Get
+    Public WriteOnly Property txtbase As String
         Set(value As String)
             Dim v As Double
             If Not ParseTal(value, v) Then v = 0

@@ -29,15 +29,10 @@ Public Class clsHelTal
         End Set
     End Property
 
-    Public Property txt As String
+    Public ReadOnly Property txt As String
         Get
             Return m_num.ToString(CultureInfo.InvariantCulture)
         End Get
-        Set(value As String)
-            Dim v As Integer
-            If Not ParseHel(value, v) Then v = 0
-            num = v
-        End Set
     End Property
 
     ''' <summary>Read and clear.</summary>
