@@ -187,7 +187,7 @@ Public Class clsULSShear
             Dim cotP As Double = Math.Min(Math.Max(1 / Math.Tan(inp.TetaProvDeg * Math.PI / 180), 1.0), 2.5)
             r.VRds = CSng(Math.Min(inp.AswProv * z * inp.fywd * (cotP + cotA) * sinA, VRdmax(inp, cotP, cotA)))
         End If
-        If r.Status = clsShearBuffer.enumShearStatus.Ok And r.Aswreq > 0 And r.Aswprov < r.Aswreq Then
+        If r.Status = clsShearBuffer.enumShearStatus.Ok And r.Aswreq > 0 And r.VRds < V Then
             r.Status = clsShearBuffer.enumShearStatus.AswProvTooSmall
         End If
         Return r
@@ -225,8 +225,8 @@ Public Class clsULSShear
             Next
         Next
         doc.EndTable()
-        doc.AddText(If(sv, "MAX = VRd,max överskriden, PRV = inlagd Asw/s < erforderlig",
-                           "MAX = VRd,max exceeded, PRV = provided Asw/s < required"))
+        doc.AddText(If(sv, "MAX = VRd,max överskriden, PRV = VRd,s < |VEd-VpEd|",
+                           "MAX = VRd,max exceeded, PRV = VRd,s < |VEd-VpEd|"))
     End Sub
 
     Public Shared Function StatusCode(e As clsShearBuffer.enumShearStatus) As String

@@ -38,6 +38,9 @@ Public Class CalcShearFatigueTests
         Assert.Equal(1797.0, r.Aswreq * 1000000.0, 0)
         Assert.Equal(1.21997, r.VRds, 3)
         Assert.Equal(clsShearBuffer.enumShearStatus.Ok, r.Status)
+        ' θ = 45°: VRd,s = 0.002·0.81·434.78 = 0.70435 < 1.2, though 2000 ≥ 1797 mm²/m
+        inp.TetaProvDeg = 45
+        Assert.Equal(clsShearBuffer.enumShearStatus.AswProvTooSmall, clsULSShear.ShearSection(inp, 0, 1.3F, 0.1F).Status)
         Assert.Equal(clsShearBuffer.enumShearStatus.AswProvTooSmall, clsULSShear.ShearSection(Rect(), 0, 1.2F, 0).Status)
         ' α = 45°: VRd,max(2.5) = 2.90822·3.5/7.25 = 1.40397 ≥ 1.2; Asw/s = 1.2/(0.81·434.78·3.5·sin 45°) = 1376.8
         inp = Rect() : inp.AlfaDeg = 45
