@@ -13,6 +13,7 @@ Public Enum enumSLSStatusCode
     NoSolution
     StressExceeded
     SectionError
+    ToManyLayers
 End Enum
 
 ''' <summary>Status of a ULS bending result; Ok = 0.</summary>

@@ -106,6 +106,7 @@ Public Class clsAsCalc
                 Case enumSLSStatusCode.NoSolution : Return "NOS"
                 Case enumSLSStatusCode.SectionError : Return "SEC"
                 Case enumSLSStatusCode.StressExceeded : Return "NOK"
+                Case enumSLSStatusCode.ToManyLayers : Return "LAY"
                 Case Else : Return "OK"
             End Select
         End If
@@ -168,6 +169,7 @@ Public Class clsAsCalc
                     Case enumSLSStatusCode.Uncracked : szText = If(sv, "osprucket", "uncracked")
                     Case enumSLSStatusCode.NoSolution : szText = If(sv, "ingen lösning inom 0.04 Ac", "no solution within 0.04 Ac")
                     Case enumSLSStatusCode.SectionError : szText = If(sv, "tvärsnittsfel", "section error")
+                    Case enumSLSStatusCode.ToManyLayers : szText = If(sv, clsRebar_bas.RebarStatusCode(enumRebarStatusCode.ToManyLayers), "too many layers")
                     Case Else : szText = "Ok"
                 End Select
             Else

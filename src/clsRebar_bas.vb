@@ -120,13 +120,17 @@ Public Class clsRebar_bas
         Return DeltaFst
     End Function
 
-    ''' <summary>k1 of EC2 7.3.4(3): 0.8 for ribbed bars, 1.6 for plain bars (SS260S)</summary>
+    ''' <summary>Värdet Kappa1 från EKS eller BKR</summary>
     Function Kappa1() As Single
         ' Checked before the first letter, because "S" would otherwise fall through to 1.6.
         If mDesc = "S420a" Then Return 0.8
         Select Case Left(mDesc, 1)
-            Case "K", "B", "P", "N"
+            Case "K", "B"
                 Return 0.8
+            Case "P"
+                Return 1.2
+            Case "N"
+                Return 1.2
             Case Else
                 Return 1.6
         End Select

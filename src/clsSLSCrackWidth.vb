@@ -55,7 +55,7 @@ Public Class clsSLSCrackWidth
         Dim bBottomT As Boolean = (env = enumEnvelope.max)
         Dim bar As clsRebar_bas = uls.Bar(env)
         Dim r As New clsAsCalc.Result With {.MEd = M, .NEd = N, .fi = bar.fi}
-        w = New WkResult With {.k1 = bar.Kappa1(), .Status = enumSLSStatusCode.Ok}
+        w = New WkResult With {.k1 = K1Of(bar), .Status = enumSLSStatusCode.Ok}
         Dim Mc As Single = M + N * sc.nexc
         Dim Mface As Single = If(bBottomT, Mc, -Mc)
         Dim wkmax As Single = If(bBottomT, sls.wkmaxbottom, sls.wkmaxtop)
@@ -88,6 +88,7 @@ Public Class clsSLSCrackWidth
             Next
         End If
         f(hi)
+        If w.Status = enumSLSStatusCode.Ok And w.Layers > uls.Section.MaxLayers Then w.Status = enumSLSStatusCode.ToManyLayers
         r.As_ = hi : r.d = w.d : r.nBars = w.nBars : r.Layers = w.Layers
         r.xd = If(w.d > 0, w.xn / w.d, 0)
         r.Status = w.Status
@@ -132,12 +133,17 @@ Public Class clsSLSCrackWidth
         End If
         Dim rho As Single = As_ / (sc.EdgeWidth(Not bBottomT) * hcef)
         Dim c As Single = cT + fiw
-        w.k1 = bar.Kappa1()
+        w.k1 = K1Of(bar)
         w.SRM = 3.4F * c + 0.425F * w.k1 * k2 * bar.fi / rho
         Dim ae As Single = bar.Es / mat.Ecm
         w.esmecm = Max((ss - kt * mat.fctm / rho * (1 + ae * rho)) / bar.Es, 0.6F * ss / bar.Es)
         w.WK = w.SRM * w.esmecm
         Return w.WK
+    End Function
+
+    ''' <summary>k1 of EC2 7.3.4(3): 0.8 ribbed, 1.6 plain (SS260S).</summary>
+    Private Shared Function K1Of(bar As clsRebar_bas) As Single
+        Return If(bar.Desc = "SS260S", 1.6F, 0.8F)
     End Function
 
     ''' <summary>Crack-width table (calc.md §14.7).</summary>
@@ -148,7 +154,7 @@ Public Class clsSLSCrackWidth
         Dim doc As clsDoc = synolorApp.Doc
         doc.AddRows(2)
         doc.AddText(If(sv, "SLS, Sprickbredd, 7.3.4....@", "SLS, Crack width, 7.3.4....@"))
-        doc.AddWrite(New String() {"A", "T50", "F4.2", "A", "F4.2"}, New Object() {If(sv, "k1 ök / uk", "k1 top / bottom"), uls.AsTop.Kappa1(), " / ", uls.AsBottom.Kappa1()})
+        doc.AddWrite(New String() {"A", "T50", "F4.2", "A", "F4.2"}, New Object() {If(sv, "k1 ök / uk", "k1 top / bottom"), K1Of(uls.AsTop), " / ", K1Of(uls.AsBottom)})
         doc.AddWrite(New String() {"A", "T50", "F5.2"}, New Object() {"kt", kt})
         Dim head1 As String = If(sv, "Linj Sn Kant", "Line Sec Edg") & "     MEd     NEd     As    Mcr sig,s srmx   esm   wk wkmx  St"
         Dim head2 As String = If(sv, "  nr nr     ", "  no  no    ") & "     kNm      kN    mm2    kNm   MPa   mm  o/oo   mm   mm    "
@@ -167,7 +173,7 @@ Public Class clsSLSCrackWidth
                         doc.AddRows(1) : doc.AddText(head1) : doc.AddText(head2)
                     End If
                     Dim wkmax As Single = If(env = enumEnvelope.min, sls.wkmaxtop, sls.wkmaxbottom)
-                    Dim szSt As String = If(st = enumSLSStatusCode.Uncracked, "UNC", If(st = enumSLSStatusCode.NoSolution, "NOS", If(st = enumSLSStatusCode.SectionError, "SEC", "OK")))
+                    Dim szSt As String = If(st = enumSLSStatusCode.Uncracked, "UNC", If(st = enumSLSStatusCode.NoSolution, "NOS", If(st = enumSLSStatusCode.SectionError, "SEC", If(st = enumSLSStatusCode.ToManyLayers, "LAY", "OK"))))
                     doc.AddWrite(New String() {"A", "I4", "1X", "A", "F8.1", "F8.1", "I7", "F7.1", "F6.1", "I5", "F6.3", "F5.2", "F5.2", "1X", "A"},
                         New Object() {clsLines.desc4(line), i + 1, edges(CInt(env)), r.MEd * 1000, r.NEd * 1000, r.As_ * 1000000.0F,
                                       MSPRIK * 1000, SST, SRM * 1000, esmecm * 1000, WK * 1000, wkmax * 1000, szSt})
@@ -175,8 +181,8 @@ Public Class clsSLSCrackWidth
             Next
         Next
         doc.EndTable()
-        doc.AddText(If(sv, "OK = wk <= wkmax, UNC = osprucket, NOS = ingen lösning inom 0.04 Ac, SEC = tvärsnittsfel",
-                       "OK = wk <= wkmax, UNC = uncracked, NOS = no solution within 0.04 Ac, SEC = section error"))
+        doc.AddText(If(sv, "OK = wk <= wkmax, UNC = osprucket, NOS = ingen lösning inom 0.04 Ac, SEC = tvärsnittsfel, LAY = för många lager",
+                       "OK = wk <= wkmax, UNC = uncracked, NOS = no solution within 0.04 Ac, SEC = section error, LAY = too many layers"))
     End Sub
 
 #Region "Indata"

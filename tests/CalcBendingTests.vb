@@ -110,6 +110,10 @@ Public Class CalcBendingTests
         Assert.Equal(CInt(enumSLSStatusCode.Uncracked), r.Status)
         Assert.Equal(0.0F, r.As_)
         Assert.Equal(0.036206, w.MSPRIK, 5)
+        ' two bars a layer: 4 layers > MaxLayers = 3
+        u.Section.nPerLayerBottom.num = 2
+        r = clsSLSCrackWidth.CalcFace(sc, enumEnvelope.max, 0.2F, 0, 0, u, sls, m, 0, False, w)
+        Assert.Equal(CInt(enumSLSStatusCode.ToManyLayers), r.Status)
     End Sub
 
     ''' <summary>Manual model: 5 sections over 20 m, 0.5 × 0.3.</summary>
