@@ -175,8 +175,8 @@ Public Class clsSectionForce_bas
             Me.keySectionForce.Line = 0
             Me.keySectionForce.Section = i
             SectionForceList.Add(Me.keySectionForce, Me.SectionForce)
-            SetCount(keySectionForce)
         Next
+        SetCount(keySectionForce)
     End Sub
     Public Sub Add(NoOfSections As Integer)
         For i = Me.Count(0) To NoOfSections - 1
@@ -184,8 +184,8 @@ Public Class clsSectionForce_bas
             Me.keySectionForce.Line = 0
             Me.keySectionForce.Section = i
             SectionForceList.Add(Me.keySectionForce, Me.SectionForce)
-            SetCount(keySectionForce)
         Next
+        SetCount(keySectionForce)
     End Sub
     Public Function Desc() As String
         Select Case Me.Type

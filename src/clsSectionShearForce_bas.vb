@@ -117,8 +117,9 @@ Public Class clsSectionShearForce_bas
             keyForce.Line = 0
             keyForce.Section = i
             SectionForceList.Add(keyForce, SectionForce)
-            SetCount(keyForce)
         Next
+        ' Records the last key of the loop, i.e. section NoOfSections - 1.
+        SetCount(keyForce)
 
     End Sub
     Public Sub Add(NoOfSections As Int32)
@@ -128,8 +129,8 @@ Public Class clsSectionShearForce_bas
             keyForce.Line = 0
             keyForce.Section = i
             SectionForceList.Add(keyForce, SectionForce)
-            SetCount(keyForce)
         Next
+        SetCount(keyForce)
     End Sub
 
     ''' <summary>
