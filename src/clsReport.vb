@@ -59,7 +59,7 @@ Public Class clsReport
         synolorApp.Doc.AddRub(sMain(1))
         synolorApp.Construction.ULSBending.AsCalc.ReportLayer(lines.ULSBending, CurrentNoOfSections, DimConcreteULS.Section)
         'Ut Reinforcement/Reinforcement for control crack stress
-        If lines.SLSBending.Count > 0 And synolorApp.Construction.SLSCrackWidth.Valid Then synolorApp.Construction.SLSCrackWidth.AsCalc.ReportLayer(lines.SLSBending, CurrentNoOfSections, DimConcreteULS.Section)
+        If lines.SLSBending.Count > 0 Then synolorApp.Construction.SLSCrackWidth.AsCalc.ReportLayer(lines.SLSBending, CurrentNoOfSections, DimConcreteULS.Section)
 
         synolorApp.Construction.CurrentReinforcment.AsBending.Actual.Report(lines.ULSBending, CurrentNoOfSections, DimConcreteULS.Section)
 
