@@ -126,7 +126,7 @@ Public Class clsConcreteDesigner
         Next
         b = b Or ULSShear.Force.Modifierad_SetIndataParam()
         b = b Or ConcreteMaterial.Modifierad_SetIndataParam() Or DimConcreteULS.Modifierad_SetIndataParam() Or DimConcreteSLS.Modifierad_SetIndataParam() Or
-            ULSBending.Modifierad_SetIndataParam() Or ULSShear.Modifierad_SetIndataParam() Or SLSCrackControl.Modifierad_SetIndataParam() Or
+            SLSCrackControl.Modifierad_SetIndataParam() Or
             SLSCrackWidth.Modifierad_SetIndataParam() Or Fatigue.Modifierad_SetIndataParam() Or
             Reportstd.Modifierad_SetIndataParam() Or Graphics.Modifierad_SetIndataParam()
         If Not b Then Exit Sub
@@ -415,8 +415,6 @@ Public Class clsConcreteDesigner
         ConcreteMaterial.GetIndataParam()
         DimConcreteULS.GetIndataParam()
         DimConcreteSLS.GetIndataParam()
-        ULSBending.GetIndataParam()
-        ULSShear.GetIndataParam()
         SLSCrackControl.GetIndataParam()
         SLSCrackWidth.GetIndataParam()
         Fatigue.GetIndataParam()
@@ -438,8 +436,6 @@ Public Class clsConcreteDesigner
         ConcreteMaterial.SetIndataParam()
         DimConcreteULS.SetIndataParam()
         DimConcreteSLS.SetIndataParam()
-        ULSBending.SetIndataParam()
-        ULSShear.SetIndataParam()
         SLSCrackControl.SetIndataParam()
         SLSCrackWidth.SetIndataParam()
         Fatigue.SetIndataParam()

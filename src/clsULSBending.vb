@@ -5,23 +5,6 @@ Public Class clsULSBending
     Public Force As New clsSectionForce_bas(enumSectionForceType.ULSBending)
     Public AsCalc As New clsAsCalc
 
-#Region "Indata"
-    ''' <summary>No own inputs.</summary>
-    Public Function Modifierad_SetIndataParam() As Boolean
-        Return False
-    End Function
-
-    Public Sub SetIndataParam()
-    End Sub
-
-    Public Sub GetIndataParam()
-    End Sub
-#End Region
-
-    ''' <summary>Forces present and results stored.</summary>
-    Public Function Valid() As Boolean
-        Return Force.Valid() And AsCalc.Count > 0
-    End Function
 
     ''' <summary>Sections of line to calculate; 0 for a line without forces.</summary>
     Public Shared Function SectionCount(f As clsSectionForce_bas, line As Integer) As Integer

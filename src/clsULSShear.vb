@@ -34,16 +34,6 @@ Public Class clsULSShear
         End Try
     End Function
 
-#Region "Input file"
-    ''' <summary>No parameters of its own.</summary>
-    Public Function Modifierad_SetIndataParam() As Boolean
-        Return False
-    End Function
-    Public Sub SetIndataParam()
-    End Sub
-    Public Sub GetIndataParam()
-    End Sub
-#End Region
 
     Public Function Valid() As Boolean
         Return Force.Valid() And synolorApp.Construction.CurrentReinforcment.ShearBuffer.Count > 0

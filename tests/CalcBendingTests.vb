@@ -141,7 +141,6 @@ Public Class CalcBendingTests
     Public Sub Recalculate_ManualModel_FillsCurvesAndReport()
         Dim c = Model({0, 100, 200, 100, 0})
         Assert.True(c.Valid, c.ToolTipMsg)
-        Assert.True(c.ULSBending.Valid(), "ULS")
         ' 200 kNm → 1180.4 mm² as above
         Dim X As New List(Of Single), Y As New List(Of Single)
         c.ULSBending.AsCalc.Asmm2(enumEnvelope.max, 0, 5, X, Y)
@@ -199,7 +198,7 @@ Public Class CalcBendingTests
         Next
         Assert.Empty(X) : Assert.Empty(Y)
         Assert.Equal(0.0F, c.ULSBending.AsCalc.GetAsmm2(0, 0, enumEnvelope.min))
-        Assert.False(c.ULSBending.Valid()) : Assert.False(c.SLSCrackWidth.Valid())
+        Assert.False(c.SLSCrackWidth.Valid())
         c.ULSBending.AsCalc.ReportLayer(lines, 5, c.DimConcreteULS.Section)
         c.SLSCrackWidth.AsCalc.ReportLayer(lines, 5, c.DimConcreteULS.Section)
     End Sub
