@@ -13,9 +13,7 @@ Public Class clsReinforcement
     Private m_iOldShearDimCount As Integer
 
     Public Function Modifierad_SetIndataParam() As Boolean
-        Dim bFlags As Boolean = ifBendingAverage.Modifierad() Or ifShearMax.Modifierad() Or ifShearAverage.Modifierad()
-        If bFlags Then SetFlags()
-        Dim b As Boolean = bFlags Or AsBending.Modifierad_SetIndataParam() Or AsShear.Modifierad_SetIndataParam()
+        Dim b As Boolean = AsBending.Modifierad_SetIndataParam() Or AsShear.Modifierad_SetIndataParam()
         Dim bDim As Boolean = ShearDimList.Count <> m_iOldShearDimCount
         For Each row In ShearDimList
             bDim = bDim Or row.Modifierad()
@@ -23,14 +21,6 @@ Public Class clsReinforcement
         If bDim Then SetShearDim()
         Return b Or bDim
     End Function
-
-    Private Sub SetFlags()
-        With synolorApp.InputParam
-            .SetIndataParamText(enumInPar.eArmering_omBendingAverage, ifBendingAverage.ValueJN, 0, 0)
-            .SetIndataParamText(enumInPar.eArmering_omShearMax, ifShearMax.ValueJN, 0, 0)
-            .SetIndataParamText(enumInPar.eArmering_omShearAverage, ifShearAverage.ValueJN, 0, 0)
-        End With
-    End Sub
 
     Private Sub SetShearDim()
         m_iOldShearDimCount = ShearDimList.Count
@@ -41,7 +31,6 @@ Public Class clsReinforcement
     End Sub
 
     Public Sub SetIndataParam()
-        SetFlags()
         AsBending.SetIndataParam()
         AsShear.SetIndataParam()
         SetShearDim()
@@ -49,11 +38,6 @@ Public Class clsReinforcement
 
     Public Sub GetIndataParam()
         With synolorApp.InputParam
-            If .GetOmIndataDefinierat(enumInPar.eArmering_omBendingAverage, 0, 0) Then
-                ifBendingAverage.ValueJN = .GetIndataParamText(enumInPar.eArmering_omBendingAverage, 0, 0)
-                ifShearMax.ValueJN = .GetIndataParamText(enumInPar.eArmering_omShearMax, 0, 0)
-                ifShearAverage.ValueJN = .GetIndataParamText(enumInPar.eArmering_omShearAverage, 0, 0)
-            End If
             AsBending.GetIndataParam()
             AsShear.GetIndataParam()
             ShearDimList.Clear()
@@ -65,6 +49,5 @@ Public Class clsReinforcement
             Next
             m_iOldShearDimCount = ShearDimList.Count
         End With
-        ifBendingAverage.Modifierad() : ifShearMax.Modifierad() : ifShearAverage.Modifierad()
     End Sub
 End Class

@@ -81,9 +81,6 @@ Public Enum enumInPar
     eGrunddata_omFatigue
     eGrunddata_omGeometri
     eSnittkraft_ULS_Idx_VpEd
-    eArmering_omBendingAverage
-    eArmering_omShearAverage
-    eArmering_omShearMax
     eArmering_Inlagd_Bojning_rad_Antal
     eArmering_Inlagd_Bojning_rad_kol_Antal
     eArmering_Inlagd_Bojning_rad_kol_Diam

@@ -185,7 +185,6 @@ Public Class ModelTests
         c.Geometry.path.Line = 0
         c.Geometry.path.Load(3) : c.Geometry.path.Nexc.num = -0.2F : c.Geometry.path.Save(3)
         With c.CurrentReinforcment
-            .ifBendingAverage.Value = True
             .AsBending.BendingList.Antal.num = 3 : .AsBending.BendingList.Diam.num = 0.025F
             .AsBending.BendingList.xBeg.num = 1 : .AsBending.BendingList.xEnd.num = 9 : .AsBending.BendingList.Kant = enumKant.eok
             .AsBending.BendingList.Save(0)
@@ -217,7 +216,6 @@ Public Class ModelTests
         Assert.Equal(-0.2F, nexc)
         Assert.Equal(6, typ)
         With r.CurrentReinforcment
-            Assert.True(.ifBendingAverage.Value)
             Assert.Equal(1, .AsBending.BendingList.Count)
             Dim b = .AsBending.BendingList.Bar(0)
             Assert.Equal({3.0F, 0.025F, 1.0F, 9.0F}, {CSng(b.Antal), b.Diam, b.xBeg, b.xEnd})
