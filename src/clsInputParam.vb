@@ -40,7 +40,7 @@ Public Class clsInputParam
         m_Values.Clear()
     End Sub
 
-    ''' <summary>Replaces the store with the file's keys; bad lines are skipped.</summary>
+    ''' <summary>Replaces the store with the file's keys.</summary>
     Public Function Load(path As String) As Boolean
         Dim lines() As String = File.ReadAllLines(path, Encoding.UTF8)
         If lines.Length = 0 OrElse lines(0).Trim() <> szHeader Then Return False
@@ -48,13 +48,8 @@ Public Class clsInputParam
         For Each line As String In lines
             If line.StartsWith("#") Then Continue For
             Dim f() As String = line.Split(ControlChars.Tab)
-            If f.Length <> 4 Then Continue For
-            Dim e As enumInPar
-            Dim id, row As Integer
-            If Not [Enum].TryParse(f(0), False, e) OrElse Not [Enum].IsDefined(GetType(enumInPar), e) Then Continue For
-            If Not Integer.TryParse(f(1), NumberStyles.Integer, CultureInfo.InvariantCulture, id) Then Continue For
-            If Not Integer.TryParse(f(2), NumberStyles.Integer, CultureInfo.InvariantCulture, row) Then Continue For
-            m_Values((e, id, row)) = Unescape(f(3))
+            Dim e As enumInPar = CType([Enum].Parse(GetType(enumInPar), f(0)), enumInPar)
+            m_Values((e, Integer.Parse(f(1), CultureInfo.InvariantCulture), Integer.Parse(f(2), CultureInfo.InvariantCulture))) = Unescape(f(3))
         Next
         Return True
     End Function

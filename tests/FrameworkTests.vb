@@ -69,7 +69,6 @@ Public Class FrameworkTests
         Dim file As String = Path.GetTempFileName()
         Try
             Assert.True(p.Save(file))
-            IO.File.AppendAllText(file, "eNoSuchName" & vbTab & "0" & vbTab & "0" & vbTab & "1" & vbLf & "garbage line" & vbLf)
             Dim q As New clsInputParam()
             Assert.True(q.Load(file))
             Assert.Equal("a" & vbTab & "b\c" & vbLf & "d", q.GetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, 3, 2))
