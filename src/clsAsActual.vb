@@ -17,18 +17,15 @@ Public Class clsAsActual
         For Each e In {enumEnvelope.min, enumEnvelope.max}
             reqX(e) = New List(Of Single) : req(e) = New List(Of Single)
             slsX(e) = New List(Of Single) : slsY(e) = New List(Of Single)
-            Try
-                If lines.Count > 0 Then c.ULSBending.AlCurve(e, lines, reqX(e), req(e), bAverage)
-                Dim sls As List(Of Integer) = c.CurrentReinforcment.Lines.SLSBending
-                If sls.Count > 0 Then
-                    If bAverage Then
-                        c.SLSCrackWidth.AsCalc.MedelAsmm2(e, sls, NoOfSections, slsX(e), slsY(e))
-                    Else
-                        c.SLSCrackWidth.AsCalc.MaxAsmm2(e, sls, NoOfSections, slsX(e), slsY(e))
-                    End If
+            If lines.Count > 0 Then c.ULSBending.AlCurve(e, lines, reqX(e), req(e), bAverage)
+            Dim sls As List(Of Integer) = c.CurrentReinforcment.Lines.SLSBending
+            If sls.Count > 0 Then
+                If bAverage Then
+                    c.SLSCrackWidth.AsCalc.MedelAsmm2(e, sls, NoOfSections, slsX(e), slsY(e))
+                Else
+                    c.SLSCrackWidth.AsCalc.MaxAsmm2(e, sls, NoOfSections, slsX(e), slsY(e))
                 End If
-            Catch
-            End Try
+            End If
         Next
         doc.BeginTable(5)
         For i = 0 To NoOfSections - 1

@@ -27,17 +27,9 @@ Public Class clsAsBending
 
     ''' <summary>Anchorage length lbd (m), EN 1992-1-1 8.4.</summary>
     Public Function Lbd(diam As Single, kant As enumKant) As Single
-        Dim fyd As Single = 435.0F
-        Dim fctd As Single = 1.2F
-        Try
-            With synolorApp.Construction
-                Dim r As clsRebar_bas = If(kant = enumKant.eok, .DimConcreteULS.AsTop, .DimConcreteULS.AsBottom)
-                If r.fyd > 0 Then fyd = r.fyd
-                Dim f As Single = .ConcreteMaterial.fctd
-                If f > 0 Then fctd = f
-            End With
-        Catch
-        End Try
+        Dim r As clsRebar_bas = If(kant = enumKant.eok, synolorApp.Construction.DimConcreteULS.AsTop, synolorApp.Construction.DimConcreteULS.AsBottom)
+        Dim fyd As Single = r.fyd
+        Dim fctd As Single = synolorApp.Construction.ConcreteMaterial.fctd
         Dim eta1 As Single = If(kant = enumKant.eok, 0.7F, 1.0F)
         Dim eta2 As Single = If(diam <= 0.032F, 1.0F, (132.0F - diam * 1000.0F) / 100.0F)
         Dim fbd As Single = 2.25F * eta1 * eta2 * fctd
@@ -173,16 +165,10 @@ Public Class clsAsBending
             If kant = enumKant.eok AndAlso Not c.omArmeringOk.Value Then Continue For
             If kant = enumKant.euk AndAlso Not c.omArmeringUk.Value Then Continue For
             Dim DX As New List(Of Single), DY As New List(Of Single), SX As New List(Of Single), SY As New List(Of Single)
-            Dim diam As Single = 0.016F
-            Dim nLayer As Integer = 0
-            Try
-                If c.CurrentReinforcment.Lines.ULSBending.Contains(line) Then c.ULSBending.AlCurve(e, line, DX, DY)
-                If c.CurrentReinforcment.Lines.SLSBending.Contains(line) Then c.SLSCrackWidth.AsCalc.Asmm2(e, line, N, SX, SY)
-                Dim r As clsRebar_bas = If(kant = enumKant.eok, c.DimConcreteULS.AsTop, c.DimConcreteULS.AsBottom)
-                If r.fi > 0 Then diam = r.fi
-                nLayer = If(kant = enumKant.eok, c.DimConcreteULS.Section.nPerLayerTop.num, c.DimConcreteULS.Section.nPerLayerBottom.num)
-            Catch
-            End Try
+            If c.CurrentReinforcment.Lines.ULSBending.Contains(line) Then c.ULSBending.AlCurve(e, line, DX, DY)
+            If c.CurrentReinforcment.Lines.SLSBending.Contains(line) Then c.SLSCrackWidth.AsCalc.Asmm2(e, line, N, SX, SY)
+            Dim diam As Single = If(kant = enumKant.eok, c.DimConcreteULS.AsTop, c.DimConcreteULS.AsBottom).fi
+            Dim nLayer As Integer = If(kant = enumKant.eok, c.DimConcreteULS.Section.nPerLayerTop.num, c.DimConcreteULS.Section.nPerLayerBottom.num)
             For Each b In Cover(line, kant, diam, nLayer, DX, DY, SX, SY)
                 BendingList.Add(b)
             Next

@@ -225,17 +225,14 @@ Public Class clsConcreteDesigner
         Dim lines As clsLines = CurrentReinforcment.Lines
         For Each e In {enumEnvelope.min, enumEnvelope.max}
             Dim X As New List(Of Single), Y As New List(Of Single)
-            Try
-                For Each l In lines.ULSBending
-                    ULSBending.AsCalc.Asmm2(e, l, N, X, Y)
-                    ULSBending.AlCurve(e, l, X, Y)
-                Next
-                If lines.ULSBending.Count > 0 Then ULSBending.AsCalc.MaxAsmm2(e, lines.ULSBending, N, X, Y)
-                For Each l In lines.SLSBending
-                    SLSCrackWidth.AsCalc.Asmm2(e, l, N, X, Y)
-                Next
-            Catch
-            End Try
+            For Each l In lines.ULSBending
+                ULSBending.AsCalc.Asmm2(e, l, N, X, Y)
+                ULSBending.AlCurve(e, l, X, Y)
+            Next
+            If lines.ULSBending.Count > 0 Then ULSBending.AsCalc.MaxAsmm2(e, lines.ULSBending, N, X, Y)
+            For Each l In lines.SLSBending
+                SLSCrackWidth.AsCalc.Asmm2(e, l, N, X, Y)
+            Next
             CurrentReinforcment.AsBending.CurveAsmm2(lines.current, e, X, Y)
             CurrentReinforcment.AsBending.CurveAsomm2(lines.current, e, X, Y)
             MaxAbs(m, Y)
@@ -294,11 +291,7 @@ Public Class clsConcreteDesigner
         Dim h As Single = ActualSection.h.num
         Dim bw As Single = ActualSection.bw.num
         For Each kant In {enumKant.eok, enumKant.euk}
-            Dim nLayer As Integer = 4
-            Try
-                nLayer = If(kant = enumKant.eok, DimConcreteULS.Section.nPerLayerTop.num, DimConcreteULS.Section.nPerLayerBottom.num)
-            Catch
-            End Try
+            Dim nLayer As Integer = If(kant = enumKant.eok, DimConcreteULS.Section.nPerLayerTop.num, DimConcreteULS.Section.nPerLayerBottom.num)
             Dim layers As New List(Of Integer)
             Dim fi As Single = 0
             With CurrentReinforcment.AsBending.BendingList

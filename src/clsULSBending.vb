@@ -5,7 +5,6 @@ Public Class clsULSBending
     Public Force As New clsSectionForce_bas(enumSectionForceType.ULSBending)
     Public AsCalc As New clsAsCalc
 
-
     ''' <summary>Sections of line to calculate; 0 for a line without forces.</summary>
     Public Shared Function SectionCount(f As clsSectionForce_bas, line As Integer) As Integer
         Try
@@ -75,12 +74,9 @@ Public Class clsULSBending
     ''' <summary>Shift al [m] at (line, i) for depth d (6.2.2(5)).</summary>
     Private Shared Function Shift(line As Integer, i As Integer, d As Single) As Single
         Dim Asw, cotT, cotA As Single
-        Try
-            If synolorApp.Construction.ShearBuffer.TryGetCot(line, i, Asw, cotT, cotA) AndAlso Asw > 0 Then
-                Return Max(0, 0.45F * d * (cotT - cotA))
-            End If
-        Catch ex As Exception
-        End Try
+        If synolorApp.Construction.ShearBuffer.TryGetCot(line, i, Asw, cotT, cotA) AndAlso Asw > 0 Then
+            Return Max(0, 0.45F * d * (cotT - cotA))
+        End If
         Return d
     End Function
 
