@@ -5,8 +5,8 @@ Public Class clsForceReduction
     Private m_iSavedCount As Integer
 
     ''' <summary>One row per support section of path.</summary>
-    Public Sub Synchronize(path As clsGeometryPath, Optional NoOfSections As Integer = -1)
-        If NoOfSections < 0 Then NoOfSections = synolorApp.Construction.NoOfSections.num
+    Public Sub Synchronize(path As clsGeometryPath)
+        Dim NoOfSections As Integer = synolorApp.Construction.NoOfSections.num
         Dim supports As New SortedSet(Of Integer)
         Dim iLine As Integer = path.Line
         For l = 0 To clsLines.Count - 1

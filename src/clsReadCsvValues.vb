@@ -7,10 +7,7 @@ Public Class clsReadCsvValues
     Private m_iCol As Integer
     Private m_chSep As Char = ";"c
 
-    Public Property Cols As Integer
-        Get
-            Return m_iCols
-        End Get
+    Public WriteOnly Property Cols As Integer
         Set(value As Integer)
             m_iCols = value
             ReDim Preserve m_szNames(value - 1)
@@ -19,10 +16,7 @@ Public Class clsReadCsvValues
     End Property
 
     ''' <summary>Current column; beyond Cols adds columns.</summary>
-    Public Property Col As Integer
-        Get
-            Return m_iCol
-        End Get
+    Public WriteOnly Property Col As Integer
         Set(value As Integer)
             m_iCol = value
             If value >= m_iCols Then Cols = value + 1

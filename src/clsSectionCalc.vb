@@ -277,15 +277,6 @@ Public Class clsSectionCalc
         Next
     End Sub
 
-    ''' <summary>Design anchorage length lbd [m].</summary>
-    Public Shared Function Lbd(fi As Single, fyd As Single, fctd As Single, bTopBar As Boolean) As Single
-        If fi <= 0 Or fctd <= 0 Then Return 0
-        Dim eta2 As Double = If(fi <= 0.032, 1.0, (0.132 - fi) / 0.1)
-        Dim fbd As Double = 2.25 * If(bTopBar, 0.7, 1.0) * eta2 * fctd
-        Dim lbrqd As Double = fi / 4 * fyd / fbd
-        Return CSng(Max(lbrqd, Max(0.3 * lbrqd, Max(10 * fi, 0.1))))
-    End Function
-
     ''' <summary>Checked reinforcement at face env [m²]: provided, else required.</summary>
     Public Shared Function AsCheck(line As Integer, i As Integer, env As enumEnvelope) As Single
         Dim X As New List(Of Single), Y As New List(Of Single)
