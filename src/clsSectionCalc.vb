@@ -281,11 +281,7 @@ Public Class clsSectionCalc
     Public Shared Function AsCheck(line As Integer, i As Integer, env As enumEnvelope) As Single
         Dim X As New List(Of Single), Y As New List(Of Single)
         Dim xs As Single = synolorApp.Construction.Geometry.path.GetScrd(line, i)
-        Try
-            synolorApp.Construction.CurrentReinforcment.AsBending.CurveAsmm2(line, env, X, Y)
-        Catch ex As Exception
-            X.Clear() : Y.Clear()
-        End Try
+        synolorApp.Construction.CurrentReinforcment.AsBending.CurveAsmm2(line, env, X, Y)
         If Y.Any(Function(v) Abs(v) > 0) Then Return Interp(X, Y, xs) / 1000000.0F
         Dim uls As Single = synolorApp.Construction.ULSBending.AsCalc.GetAsmm2(line, i, env)
         Dim sls As Single = synolorApp.Construction.SLSCrackWidth.AsCalc.GetAsmm2(line, i, env)
