@@ -181,8 +181,9 @@ Public Class clsSLSCrackWidth
             Next
         Next
         doc.EndTable()
-        doc.AddText(If(sv, "OK = wk <= wkmax, UNC = osprucket, NOS = ingen lösning inom 0.04 Ac, SEC = tvärsnittsfel, LAY = för många lager",
-                       "OK = wk <= wkmax, UNC = uncracked, NOS = no solution within 0.04 Ac, SEC = section error, LAY = too many layers"))
+        doc.AddText(If(sv, "OK = wk <= wkmax, UNC = osprucket, NOS = ingen lösning inom 0.04 Ac, SEC = tvärsnittsfel",
+                       "OK = wk <= wkmax, UNC = uncracked, NOS = no solution within 0.04 Ac, SEC = section error"))
+        doc.AddText(If(sv, "LAY = för många lager", "LAY = too many layers"))
     End Sub
 
 #Region "Indata"
