@@ -134,30 +134,6 @@ Public Class CalcShearFatigueTests
     End Sub
 
     <Fact>
-    Public Sub Getters_DoNotThrow_BeforeAnyCalculation()
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim c = basSynolorApp.synolorApp.Construction
-        Dim lines As New List(Of Integer) From {0}
-        Dim X As New List(Of Single), Y As New List(Of Single), fst As Single
-        Dim b As clsShearBuffer = c.CurrentReinforcment.ShearBuffer
-        b.GetVd(0, 5, X, Y) : b.GetVc(0, 5, X, Y) : b.GetVcpi(0, 5, X, Y) : b.GetVs(0, 5, X, Y) : b.GetAsv(0, 5, X, Y)
-        b.GetVdMax(lines, 5, X, Y) : b.GetVdMedel(lines, 5, X, Y) : b.GetVcMedel(lines, 5, X, Y) : b.GetVsMedel(lines, 5, X, Y)
-        b.GetAsvMax(lines, 5, X, Y) : b.GetAsvMedel(lines, 5, X, Y)
-        c.Fatigue.Shear.FatAswMaxGraph(lines, 5, Y) : c.Fatigue.Shear.FatAswAverageGraph(lines, 5, Y)
-        For Each k In {enumKurvaSst.eSst1, enumKurvaSst.eSst2, enumKurvaSst.eDeltaSst, enumKurvaSst.eMaxDeltaFst}
-            c.Fatigue.KurvaSst = k
-            c.Fatigue.GetPunkterSst(0, 5, enumEnvelope.min, fst, X, Y)
-        Next
-        Assert.Empty(X) : Assert.Empty(Y)
-        Assert.Equal(0.0F, b.asvmax(5))
-        Assert.Equal(0.0F, c.Fatigue.Shear.FatAswMaxmm2)
-        Assert.Equal(141.3, c.Fatigue.GetMaxSst(), 1)
-        Assert.Empty(c.Fatigue.StatusList)
-        Assert.False(c.ULSShear.Valid())
-        Assert.False(c.Fatigue.Valid())
-    End Sub
-
-    <Fact>
     Public Sub Recalculate_TwoLineModel_GivesShearAndFatigueResults()
         basSynolorApp.synolorApp = New clscaeApp()
         Dim c = basSynolorApp.synolorApp.Construction

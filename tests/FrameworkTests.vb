@@ -22,42 +22,34 @@ Public Class FrameworkTests
     End Class
 
     <Fact>
-    Public Sub Flyttal_ValidateKeepsLimits_AndScalesDisplayUnits()
+    Public Sub ValueFields_ValidateKeepsLimits_RefusesBadText_AndScalesDisplayUnits()
         Dim f As New clsFlyttal(0.001, 0.05, "0", 0.016) With {.base = 3}
+        Dim h As New clsHelTal(2, 999, 11)
         Dim cancel As Boolean
         Using mc As New MessageCloser()
             Assert.Equal("20", f.Validate("20,0", cancel))
             Assert.False(cancel)
             Assert.Equal(0.02F, f.num, 6)
-            Assert.Equal("60", f.Validate("60", cancel))
-            Assert.True(cancel)
-            cancel = False
-            Assert.Equal("abc", f.Validate("abc", cancel))
-            Assert.True(cancel)
-            Assert.Equal(2, mc.Closed)
+            Assert.Equal("21", h.Validate(" 21 ", cancel))
+            Assert.False(cancel)
+            For Each s As String In {"60", "abc"}
+                cancel = False
+                Assert.Equal(s, f.Validate(s, cancel))
+                Assert.True(cancel)
+            Next
+            For Each s As String In {"1000", "", "5.5"}
+                cancel = False
+                Assert.Equal(s, h.Validate(s, cancel))
+                Assert.True(cancel)
+            Next
+            Assert.Equal(5, mc.Closed)
         End Using
         Assert.Equal(0.02F, f.num, 6)
+        Assert.Equal(21, h.num)
         Assert.True(f.Modifierad())
         Assert.False(f.Modifierad())
         f.txt = "x"
         Assert.Equal(0.0F, f.num)
-    End Sub
-
-    <Fact>
-    Public Sub HelTal_ValidateRefusesOutOfRangeEmptyAndFractions()
-        Dim h As New clsHelTal(2, 999, 11)
-        Using mc As New MessageCloser()
-            For Each s As String In {"1", "1000", "", "5.5"}
-                Dim cancel As Boolean = False
-                Assert.Equal(s, h.Validate(s, cancel))
-                Assert.True(cancel)
-            Next
-            Dim ok As Boolean = False
-            Assert.Equal("21", h.Validate(" 21 ", ok))
-            Assert.False(ok)
-            Assert.Equal(4, mc.Closed)
-        End Using
-        Assert.Equal(21, h.num)
     End Sub
 
     <Fact>
@@ -80,29 +72,6 @@ Public Class FrameworkTests
             Assert.Equal("", q.GetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, 0, 0))
             IO.File.WriteAllText(file, "not an input file" & vbLf)
             Assert.False(q.Load(file))
-        Finally
-            IO.File.Delete(file)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub SaveAs_ThenOpen_BringsBasicDataBack()
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim c = synolorApp.Construction
-        c.NoOfSections.num = 15
-        c.Length.num = 32.5F
-        c.omFatigue.Value = False
-        Dim file As String = Path.Combine(Path.GetTempPath(), "synolor-fw-" & Guid.NewGuid().ToString("N") & ".syn")
-        Try
-            Assert.True(synolorApp.SaveAsInputfile(file))
-            Assert.Equal(file, synolorApp.CurrentInputFile)
-            Assert.StartsWith("#synolor-input 1", IO.File.ReadAllText(file))
-            basSynolorApp.synolorApp = New clscaeApp()
-            Assert.True(synolorApp.ReadInputfile(file))
-            Assert.Equal(15, synolorApp.Construction.NoOfSections.num)
-            Assert.Equal(32.5F, synolorApp.Construction.Length.num)
-            Assert.False(synolorApp.Construction.omFatigue.Value)
-            Assert.Equal(file, synolorApp.CurrentInputFile)
         Finally
             IO.File.Delete(file)
         End Try

@@ -59,9 +59,12 @@ Public Class InputDialogTests
         DirectCast(Ctl(dlg, "cmbKvalitetOk"), ComboBox).Text = "K500C-T"
         Skriv(dlg, "edtDiameterOk", "25")
         Skriv(dlg, "edtTackskiktOk", "55")
+        Dim fore As Single = c.DimConcreteULS.Section.cStirrup.num
         Dim t As Timer = StangMeddelande()
         Skriv(dlg, "edtTackskiktByg", "500")
         t.Dispose()
+        Assert.Equal(fore, c.DimConcreteULS.Section.cStirrup.num)
+        Assert.Equal("500", Ctl(dlg, "edtTackskiktByg").Text)
         Skriv(dlg, "edtTackskiktByg", "30")
         Tryck(dlg, "OKButton")
 
@@ -74,20 +77,6 @@ Public Class InputDialogTests
         Assert.Equal(0.03F, c.DimConcreteULS.Section.cStirrup.num, 5)
         Assert.False(c.omArmeringUk.Value)
         Assert.True(c.omArmeringOk.Value)
-        dlg.Dispose()
-    End Sub
-
-    <Fact>
-    Public Sub Betong_RefusedCoverKeepsTheOldValue()
-        Dim c As clsConcreteDesigner = NyModell()
-        Dim dlg As New dlgBetong()
-        Visa(dlg)
-        Dim fore As Single = c.DimConcreteULS.Section.cBottom.num
-        Dim t As Timer = StangMeddelande()
-        Skriv(dlg, "edtTackskiktUk", "250")
-        t.Dispose()
-        Assert.Equal(fore, c.DimConcreteULS.Section.cBottom.num)
-        Assert.Equal("250", Ctl(dlg, "edtTackskiktUk").Text)
         dlg.Dispose()
     End Sub
 
@@ -165,6 +154,10 @@ Public Class InputDialogTests
         Assert.Equal(1.2F, c.Fatigue.Lambda_s_span.num, 4)
         Assert.Equal(2000000.0F, c.Fatigue.NoOfCycles.num)
         Assert.Equal(1.0F, c.ConcreteMaterial.alfacc.num, 4)
+        ' Accidental: γc = 1.2, γs = 1.0.
+        c.CheckModifierad(False)
+        Assert.Equal(c.ConcreteMaterial.fck / 1.2F, c.ConcreteMaterial.fcd, 3)
+        Assert.Equal(500.0F, c.DimConcreteULS.AsBottom.fyd)
         c.ConcreteMaterial.Designsituation.Value = enumDesignsituation.Persistanttransientsituations
         dlg.Dispose()
     End Sub

@@ -54,6 +54,7 @@ Public Class ModelIOTests
         Assert.Equal(2, c.Geometry.Shapes.List.Count)
         Assert.Equal({2, 3, 6, 5}, c.Geometry.Shapes.List(1).Nodes.ToArray())
         Assert.Equal(10.0, c.Geometry.Shapes.NodeRepresentations(5).xcoord)
+        Assert.True(c.Geometry.path.isSupport(2))
     End Sub
 
     <Fact>
@@ -126,25 +127,72 @@ Public Class ModelIOTests
     End Sub
 
     <Fact>
-    Public Sub InputFile_RoundTrip_SiblingXml_VpEd_AndReductions()
-        Dim c = ReadTwoLines()
-        c.ForceReduction.list(1).eMoment = enumForceRowReduction.SupportEdge
-        c.ForceReduction.list(1).UpplagsBredd.num = 0.5F
+    Public Sub InputFile_SaveAsThenOpen_BringsTheModelBack_AndTheResultFileBesideIt()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        c.NoOfSections.num = 6 : c.Length.num = 15 : c.omFatigue.Value = False : c.omGeometri.Value = True
+        c.Tvarsnitt.Typ = 6 : c.Tvarsnitt.h.num = 1.4F
+        c.ConcreteMaterial.Betongklass.text = "C45/55" : c.ConcreteMaterial.Designsituation.Value = enumDesignsituation.Accidental
+        c.DimConcreteULS.Section.cBottom.num = 0.05F : c.DimConcreteSLS.wkmaxbottom = 0.0002F : c.SLSCrackWidth.Fieff.num = 1.5F
+        c.CheckModifierad(False)
+        c.Geometry.path.Line = 0
+        c.Geometry.path.Load(3) : c.Geometry.path.Nexc.num = -0.2F : c.Geometry.path.Save(3)
+        With c.CurrentReinforcment
+            .AsBending.BendingList.Antal.num = 3 : .AsBending.BendingList.xBeg.num = 1 : .AsBending.BendingList.xEnd.num = 9
+            .AsBending.BendingList.Save(0)
+            .AsShear.Data.xBeg.num = 2 : .AsShear.Data.xEnd.num = 5 : .AsShear.Data.Save(0)
+            .ShearDimList.Add(New clsShearDim With {.eAlternative = enumShearDim.eBeta})
+        End With
+        c.ULSBending.Force.Line = 0
+        c.ULSBending.Force.Load(2) : c.ULSBending.Force.MEdmax.num = 1234 : c.ULSBending.Force.Save(2)
+        c.ULSShear.Force.Load(2) : c.ULSShear.Force.VpEd.num = 25 : c.ULSShear.Force.Save(2)
         Dim syn As String = Path.Combine(Path.GetTempPath(), "synolor_b2_" & Guid.NewGuid().ToString("N") & ".syn")
         Dim xml As String = Path.ChangeExtension(syn, ".xml")
         Try
             Assert.True(basSynolorApp.synolorApp.SaveAsInputfile(syn))
-            c.SaveBrigadeFile(True)
-            Assert.True(File.Exists(xml))
-            Assert.Equal(xml, c.ReadBrigadeFile.FileName)
+            Assert.StartsWith("#synolor-input 1", File.ReadAllText(syn))
+            basSynolorApp.synolorApp = New clscaeApp()
+            Dim r As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+            Assert.True(basSynolorApp.synolorApp.ReadInputfile(syn))
+            Assert.Equal(syn, basSynolorApp.synolorApp.CurrentInputFile)
+            r.CheckModifierad(False)
+            Assert.True(r.Valid, r.ToolTipMsg)
+            Assert.Equal({6, 15}, {r.NoOfSections.num, CInt(r.Length.num)})
+            Assert.Equal({False, True}, {r.omFatigue.Value, r.omGeometri.Value})
+            Assert.Equal({6.0F, 1.4F}, {CSng(r.Tvarsnitt.Typ), r.Tvarsnitt.h.num})
+            Assert.Equal(45.0F, r.ConcreteMaterial.fck)
+            Assert.Equal(enumDesignsituation.Accidental, r.ConcreteMaterial.Designsituation.Value)
+            Assert.Equal({0.05F, 0.0002F, 1.5F}, {r.DimConcreteULS.Section.cBottom.num, r.DimConcreteSLS.wkmaxbottom, r.SLSCrackWidth.Fieff.num})
+            Dim typ As Integer, nexc As Single, r1(8) As Single
+            r.Geometry.path.GetMatt(0, 3, enumEnvelope.min, typ, r1, nexc)
+            Assert.Equal(-0.2F, nexc)
+            With r.CurrentReinforcment
+                Dim b = .AsBending.BendingList.Bar(0)
+                Assert.Equal({3.0F, 1.0F, 9.0F}, {CSng(b.Antal), b.xBeg, b.xEnd})
+                .AsShear.Data.Load(0)
+                Assert.Equal({2.0F, 5.0F}, {.AsShear.Data.xBeg.num, .AsShear.Data.xEnd.num})
+                Assert.Equal(enumShearDim.eBeta, .ShearDimList.Single().eAlternative)
+            End With
+            Assert.Equal(1234.0F, r.ULSBending.Force.GetForce(0, 2).MEdmax)
+            Assert.Equal(25.0F, r.ULSShear.Force.GetForce(0, 2).VpEd)
+            Assert.False(r.DimConcreteSLS.Modifierad_SetIndataParam())
+            r.DimConcreteSLS.wkmaxtop = 0.0004F
+            Assert.True(r.DimConcreteSLS.Modifierad_SetIndataParam())
+            r.ConcreteMaterial.Designsituation.Value = enumDesignsituation.Persistanttransientsituations
 
+            ' A read result file is saved beside the input file, with the reductions.
+            c = ReadTwoLines()
+            c.ForceReduction.list(1).eMoment = enumForceRowReduction.SupportEdge
+            c.ForceReduction.list(1).UpplagsBredd.num = 0.5F
+            Assert.True(basSynolorApp.synolorApp.SaveAsInputfile(syn))
+            c.SaveBrigadeFile(True)
+            Assert.Equal(xml, c.ReadBrigadeFile.FileName)
             basSynolorApp.synolorApp = New clscaeApp()
             Dim c2 As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
             Assert.True(basSynolorApp.synolorApp.ReadInputfile(syn))
             Assert.Equal(xml, c2.ReadBrigadeFile.FileName)
-            Assert.Equal(900.0F, c2.ULSBending.Force.GetForce(0, 1).MEdmax)
             Assert.Equal(-35.0F, c2.Fatigue.VarShear.GetForce(1, 2).VEdmin)
-            Dim row = c2.ForceReduction.list.Single(Function(r) r.Section = 2)
+            Dim row = c2.ForceReduction.list.Single(Function(rr) rr.Section = 2)
             Assert.Equal(enumForceRowReduction.SupportEdge, row.eMoment)
             Assert.Equal(0.5F, row.UpplagsBredd.num)
 
@@ -158,15 +206,5 @@ Public Class ModelIOTests
             File.Delete(syn)
             File.Delete(xml)
         End Try
-
-        Dim h As New clsSectionShearForce_bas With {.SetAndGetIndataParam = True}
-        h.VEd.num = 100 : h.VpEd.num = 25
-        h.Save(0)
-        basSynolorApp.synolorApp.InputParam.Clear()
-        h.SetIndataParam()
-        Dim h2 As New clsSectionShearForce_bas
-        h2.GetIndataParam()
-        Assert.Equal(25.0F, h2.GetForce(0, 0).VpEd)
-        Assert.Equal(100.0F, h2.GetForce(0, 0).VEd)
     End Sub
 End Class

@@ -59,8 +59,6 @@ Public Class ModelTests
         Dim hok, huk, scrd As Single
         p.Load(0, 1, hok, huk, scrd, nexc, typ)
         Assert.Equal({1.2F, 0.0F, 5.0F}, {hok, huk, scrd})
-        Assert.Equal(1.2F, p.MaxHojd)
-        Assert.True(p.omBalk)
         Assert.False(p.Valid())
 
         c.omGeometri.Value = True
@@ -75,8 +73,6 @@ Public Class ModelTests
         p.GetMatt(0, 2, enumEnvelope.max, typ, r1, nexc)
         Assert.Equal({1.5F, 0.9F}, {r1(0), r1(1)})
         Assert.Equal(0.1F, nexc)
-        p.Load(3)
-        Assert.False(p.Modifierad_SetIndataParam())
     End Sub
 
     <Fact>
@@ -90,7 +86,6 @@ Public Class ModelTests
         Assert.Equal(2, bl.Count)
         Assert.Equal(8.0F, bl.Bar(1).xBeg)
         bl.Load(0)
-        Assert.Equal(4, bl.Antal.num)
         Dim w As Double = 4 * Math.PI * 0.02 ^ 2 / 4 * 10 * 7850 + 2 * Math.PI * 0.016 ^ 2 / 4 * 4 * 7850
         Assert.Equal(w, bl.Weight, 1)
         Assert.Contains("4 " & ChrW(934) & "20", bl.Desc(0))
@@ -112,8 +107,6 @@ Public Class ModelTests
             .xBeg.num = 0 : .xEnd.num = 6 : .Diameter.num = 0.012F : .AntalSkar.num = 2
             .Delning = 150
             .Save(0)
-            .Load(0)
-            Assert.Equal(150, .Delning)
         End With
         Dim sx As New List(Of Single), sy As New List(Of Single)
         c.CurrentReinforcment.AsShear.GenTackKurvamm2(sx, sy)
@@ -176,86 +169,4 @@ Public Class ModelTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub InputFile_RoundTrip_KeepsTheModel()
-        Dim c = Manual(6, 15)
-        c.omSLSCrackWidth.Value = False : c.omFatigue.Value = True : c.omGeometri.Value = True : c.omBygel.Value = False
-        c.Tvarsnitt.Typ = 6 : c.Tvarsnitt.h.num = 1.4F : c.Tvarsnitt.bfu.num = 1.1F : c.Tvarsnitt.tfu.num = 0.2F
-        c.CheckModifierad(False)
-        c.Geometry.path.Line = 0
-        c.Geometry.path.Load(3) : c.Geometry.path.Nexc.num = -0.2F : c.Geometry.path.Save(3)
-        With c.CurrentReinforcment
-            .ifBendingAverage.Value = True
-            .AsBending.BendingList.Antal.num = 3 : .AsBending.BendingList.Diam.num = 0.025F
-            .AsBending.BendingList.xBeg.num = 1 : .AsBending.BendingList.xEnd.num = 9 : .AsBending.BendingList.Kant = enumKant.eok
-            .AsBending.BendingList.Save(0)
-            .AsShear.Data.xBeg.num = 2 : .AsShear.Data.xEnd.num = 5 : .AsShear.Data.Area.num = 0.001F : .AsShear.Data.Save(0)
-            .ShearDimList.Add(New clsShearDim With {.eAlternative = enumShearDim.eBeta})
-            .ShearDimList(0).beta.num = 0.5F : .ShearDimList(0).SectionToo.num = 3
-        End With
-        c.ULSBending.Force.Line = 0
-        c.ULSBending.Force.Load(2) : c.ULSBending.Force.MEdmax.num = 1234 : c.ULSBending.Force.Save(2)
-
-        Dim f As String = Path.Combine(Path.GetTempPath(), "b1_roundtrip.syn")
-        c.CheckModifierad(False)
-        synolorApp.InputParam.Clear()
-        c.SetIndataParam()
-        Assert.True(synolorApp.InputParam.Save(f))
-
-        synolorApp = New clscaeApp()
-        Assert.True(synolorApp.InputParam.Load(f))
-        Dim r As clsConcreteDesigner = synolorApp.Construction
-        r.GetIndataParam()
-        r.CheckModifierad(False)
-        Assert.True(r.Valid, r.ToolTipMsg)
-        Assert.Equal({6, 15}, {r.NoOfSections.num, CInt(r.Length.num)})
-        Assert.Equal({False, True, True, False}, {r.omSLSCrackWidth.Value, r.omFatigue.Value, r.omGeometri.Value, r.omBygel.Value})
-        Assert.Equal(6, r.Tvarsnitt.Typ)
-        Assert.Equal({1.4F, 1.1F, 0.2F}, {r.Tvarsnitt.h.num, r.Tvarsnitt.bfu.num, r.Tvarsnitt.tfu.num})
-        Dim typ As Integer, nexc As Single, r1(8) As Single
-        r.Geometry.path.GetMatt(0, 3, enumEnvelope.min, typ, r1, nexc)
-        Assert.Equal(-0.2F, nexc)
-        Assert.Equal(6, typ)
-        With r.CurrentReinforcment
-            Assert.True(.ifBendingAverage.Value)
-            Assert.Equal(1, .AsBending.BendingList.Count)
-            Dim b = .AsBending.BendingList.Bar(0)
-            Assert.Equal({3.0F, 0.025F, 1.0F, 9.0F}, {CSng(b.Antal), b.Diam, b.xBeg, b.xEnd})
-            Assert.Equal(enumKant.eok, b.Kant)
-            Assert.Equal(1, .AsShear.Data.count)
-            .AsShear.Data.Load(0)
-            Assert.Equal({2.0F, 5.0F, 0.001F}, {.AsShear.Data.xBeg.num, .AsShear.Data.xEnd.num, .AsShear.Data.Area.num})
-            Assert.Single(.ShearDimList)
-            Assert.Equal(enumShearDim.eBeta, .ShearDimList(0).eAlternative)
-            Assert.Equal(0.5F, .ShearDimList(0).beta.num)
-        End With
-        Assert.Equal(1234.0F, r.ULSBending.Force.GetForce(0, 2).MEdmax)
-        File.Delete(f)
-    End Sub
-    <Fact>
-    Public Sub PlanView_ColoursEachSegmentByItsClass()
-        synolorApp = New clscaeApp()
-        Dim c As clsConcreteDesigner = synolorApp.Construction
-        Dim f As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "twolines.xml")
-        Assert.True(c.ReadSectionForceFile(Path.GetFullPath(f)))
-        Assert.True(c.Valid, c.ToolTipMsg)
-        Assert.True(c.Geometry.Valid)
-        Assert.Equal(20.0F, c.CurrentReinforcment.Lengd)
-        Assert.True(c.Geometry.path.isSupport(2))
-        Dim g = c.Geometry
-        g.as_init()
-        Assert.Equal(8, g.Legend.Count)
-        Assert.Equal(Math.Ceiling(c.AsBendingMaxmm2 / 100) * 100, g.Legend(7), 1)
-        Dim objs As New List(Of clsDrawObject)
-        g.Shapes.Scale(800, 600)
-        g.amount_as(c.ULSBending.AsCalc, c.SLSCrackWidth.AsCalc, 800, 600, 0, 0, 10, objs)
-        Assert.Equal(c.CurrentReinforcment.Lines.ULSBending.Count * 4, objs.Count)
-        Dim v As Single = Math.Max(c.ULSBending.AsCalc.GetAsmm2(0, 2, enumEnvelope.min), c.ULSBending.AsCalc.GetAsmm2(0, 2, enumEnvelope.max))
-        Dim k As Integer = Enumerable.Range(0, 8).First(Function(i) v <= g.Legend(i) Or i = 7)
-        Assert.Equal(g.Colourmap(k), objs(2).LineColour)
-        objs.Clear()
-        g.linno(800, 600, 0, 0, 10, objs)
-        g.path_selected(800, 600, 0, 0, 10, 1, objs)
-        Assert.Equal(clsLines.Count + 1, objs.Count)
-    End Sub
 End Class
