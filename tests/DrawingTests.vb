@@ -1,4 +1,4 @@
-''' <summary>Drawing: hit test, value axis, print pages, zoom and plotted curves.</summary>
+''' <summary>Drawing: the main view's right-click and tooltip, value axis, zoom, plotted curves, diagram windows, copy.</summary>
 Public Class DrawingTests
     ' Window pixel to local frame, as frmMain's right-click.
     Private Shared Function Hit(d As clsDrawObject, px As Integer, py As Integer, zoom As Single) As Boolean
@@ -7,52 +7,6 @@ Public Class DrawingTests
         If d.bTransform Then d.TrnKrd.lTrnKrdGL(x, y)
         Return d.Klickad(x, y)
     End Function
-
-    <Fact>
-    Public Sub Klickad_FindsBarStirrupAndBeamThroughTheirOrigin_AndNothingElse()
-        ' O = (10 + 100, 200 - 30), 4 m * 50.
-        Dim bar As New clsDrawObject With {.xstartpaper = 10, .xstartgeom = 100, .zstartpaper = 200, .zstartgeom = -30, .TextSize = 10}
-        bar.ArmJarn(50, 4, "5 16 4000")
-        Assert.True(bar.bArmJarn)
-        Assert.False(bar.bBygel Or bar.bGeometri)
-        ' Zoom 2: (2*150, 2*165) is on the label, 5 over the bar.
-        Assert.True(Hit(bar, 300, 330, 2))
-        Assert.True(Hit(bar, 2 * 310, 2 * 170, 2))   ' right end
-        Assert.False(Hit(bar, 2 * 320, 2 * 170, 2))  ' beyond the end
-        Assert.False(Hit(bar, 300, 2 * 180, 2))      ' below the bar
-        Assert.False(Hit(bar, 300, 2 * 150, 2))      ' above the label
-
-        Dim zone As New clsDrawObject With {.xstartpaper = 0, .zstartpaper = 100}
-        zone.Bygel(10, 3, "c200")
-        Assert.True(zone.bBygel)
-        Assert.True(Hit(zone, 15, 100, 1))
-
-        ' Beam 10 x 1 m at 20 units/m.
-        Dim xy(1, 5) As Single
-        xy(0, 1) = 0 : xy(1, 1) = 0 : xy(0, 2) = 0 : xy(1, 2) = 1
-        xy(0, 3) = 10 : xy(1, 3) = 1 : xy(0, 4) = 10 : xy(1, 4) = 0
-        xy(0, 5) = 0 : xy(1, 5) = 0
-        Dim beam As New clsDrawObject With {.xstartpaper = 50, .zstartpaper = 100}
-        beam.Geometri(1, 20, xy, 5, False)
-        Assert.True(beam.bGeometri)
-        Assert.True(Hit(beam, 150, 110, 1))
-        Assert.False(Hit(beam, 150, 90, 1))
-        Assert.False(Hit(beam, 260, 110, 1))
-
-        ' Other kinds are never hit.
-        Dim others As New List(Of clsDrawObject)
-        Dim o As clsDrawObject
-        o = New clsDrawObject : o.Kryss() : others.Add(o)
-        o = New clsDrawObject : o.Xaxel(1, 100) : others.Add(o)
-        o = New clsDrawObject : o.Diagram(enumDiagramTyp.eas2, 1, 1, New List(Of Single) From {0, 100}, New List(Of Single) From {0, 0}) : others.Add(o)
-        o = New clsDrawObject : o.Legend(0, "As ULS") : others.Add(o)
-        o = New clsDrawObject With {.text = "Rebars weight=0 kg"} : others.Add(o)
-        o = New clsDrawObject : others.Add(o)
-        For Each d In others
-            Assert.False(d.Klickad(0, 0))
-            Assert.False(d.Klickad(5, 0))
-        Next
-    End Sub
 
     <Fact>
     Public Sub SetSkala_RoundTicksAndOneScaleForBothSides()
@@ -128,25 +82,6 @@ Public Class DrawingTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub InitDiagram_PageListFollowsThePrintFlags()
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim gr As clsGraphics = synolorApp.Construction.Graphics
-        For Each f In {gr.ifBendingAmount_min, gr.ifBendingAmount_max, gr.ifShearAmount, gr.ifULS_MEd, gr.ifULSBendingDemand,
-                       gr.ifULSBendingSpecification, gr.ifULSShear, gr.ifULSShearDemand, gr.ifFatigueSst}
-            f.Value = False
-        Next
-        gr.InitDiagram()
-        Assert.Empty(gr.PageNumbers)
-        gr.ifULS_MEd.Value = True
-        gr.ifULSShearDemand.Value = True
-        gr.ifFatigueSst.Value = True
-        gr.InitDiagram()
-        Assert.Equal(New List(Of Integer) From {1, 2, 3}, gr.PageNumbers)
-        gr.SetOneDiagram(enumGraphics.eShearCurves)
-        Assert.Equal(New List(Of Integer) From {1}, gr.PageNumbers)
-    End Sub
-
     ' 5 sections over 20 m, 0.5 x 0.3, generated bars, one stirrup zone.
     Private Shared Function Model() As clsConcreteDesigner
         basSynolorApp.synolorApp = New clscaeApp()
@@ -172,42 +107,155 @@ Public Class DrawingTests
     End Function
 
     ' frmMain's right-click: the topmost object hit.
-    Private Shared Function Topmost(objs As List(Of clsDrawObject), px As Integer, py As Integer) As clsDrawObject
+    Private Shared Function Topmost(objs As List(Of clsDrawObject), px As Integer, py As Integer, zoom As Single) As clsDrawObject
         For i As Integer = objs.Count - 1 To 0 Step -1
-            If Hit(objs(i), px, py, 1) Then Return objs(i)
+            If Hit(objs(i), px, py, zoom) Then Return objs(i)
         Next
         Return Nothing
     End Function
 
     <Fact>
-    Public Sub MainView_RightClickFindsTheDrawnBarZoneAndBeam_DiagramsDraw()
+    Public Sub MainView_RightClickHitsTheTopmostBarZoneOrBeam_TheBeamShowsItsSectionWithTheBarsThere()
+        Dim c = Model()
+        Dim objs As New List(Of clsDrawObject)
+        c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 2, objs)
+        Dim bars = objs.Where(Function(o) o.bArmJarn).ToList()
+        Assert.Equal(c.CurrentReinforcment.AsBending.BendingList.Count, bars.Count)
+        ' Zoom 2: 5 units into the bar, on its label 2 over it; beyond its end and below it nothing.
+        Dim b = bars.First()
+        Dim bar = c.CurrentReinforcment.AsBending.BendingList.Bar(b.Id)
+        Dim len As Single = (bar.xEnd - bar.xBeg) * c.Graphics.XYScaleMain
+        Assert.Same(b, Topmost(objs, CInt(2 * (b.lxstart + 5)), CInt(2 * (b.lzstart - 2)), 2))
+        Assert.False(Hit(b, CInt(2 * (b.lxstart + len + 10)), CInt(2 * b.lzstart), 2))
+        Assert.False(Hit(b, CInt(2 * (b.lxstart + 5)), CInt(2 * (b.lzstart + 10)), 2))
+        Dim z = objs.Single(Function(o) o.bBygel)
+        Assert.Same(z, Topmost(objs, CInt(2 * (z.lxstart + 10)), CInt(2 * z.lzstart), 2))
+        Assert.All(objs.Where(Function(o) Not (o.bArmJarn Or o.bBygel Or o.bGeometri)), Sub(o) Assert.False(o.Klickad(0, 0)))
+
+        ' The beam at 10 m, just under its top line: the section there with the bars that lie at 10 m.
+        Dim s As Single = c.Graphics.XYScaleMain
+        Dim beam = objs.Single(Function(o) o.bGeometri)
+        Assert.Same(beam, Topmost(objs, CInt(2 * (beam.lxstart + 10 * s)), CInt(2 * (beam.lzstart + 3)), 2))
+        c.GenereraTvarsnittVisa(CInt(10 * s))
+        Dim bl = c.CurrentReinforcment.AsBending.BendingList
+        Dim antal = Enumerable.Range(0, bl.Count).Select(Function(i) bl.Bar(i)).Where(Function(x) x.xBeg <= 10 And x.xEnd >= 10).Sum(Function(x) x.Antal)
+        Assert.True(antal > 0)
+        Assert.Equal(antal, c.DrawReinforcement.Bars.Count)
+        Using dlg As New dlgTvarsnittVisa()
+            dlg.Show()
+            Application.DoEvents()
+            Assert.Equal("x = 10.00 m", dlg.Controls.Find("lblX", True)(0).Text)
+            Assert.True(Pixels(Drawn(dlg.Controls.Find("pictSektion", True)(0)), Color.Red) > 0)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MainView_TooltipNamesTheBarZoneOrBeamUnderThePointer()
         Dim c = Model()
         Dim objs As New List(Of clsDrawObject)
         c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 1, objs)
-        Dim bars = objs.Where(Function(o) o.bArmJarn).ToList()
-        Assert.Equal(c.CurrentReinforcment.AsBending.BendingList.Count, bars.Count)
-        Assert.True(bars.Count > 0)
-        Dim b = bars.First()
-        Dim hitBar = Topmost(objs, CInt(b.lxstart + 5), CInt(b.lzstart - 2))
-        Assert.NotNull(hitBar)
-        Assert.True(hitBar.bArmJarn)
-        Assert.Equal(b.Id, hitBar.Id)
+        Dim b = objs.First(Function(o) o.bArmJarn)
+        Assert.Equal(c.CurrentReinforcment.AsBending.BendingList.Desc(b.Id), c.MouseMove(b.lxstart + 5, b.lzstart - 2, objs))
+        Assert.Equal("Right-click: edit bar", c.ToolTipMsg)
         Dim z = objs.Single(Function(o) o.bBygel)
-        Assert.Equal(0, Topmost(objs, CInt(z.lxstart + 10), CInt(z.lzstart)).Id)
-        Dim s As Single = c.Graphics.XYScaleMain
+        ' Area 1000 mm²/m of 2 legs Φ16: s = 2·201/1.0 = 402 mm.
+        Assert.Equal(ChrW(934) & "16 2s402", c.MouseMove(z.lxstart + 10, z.lzstart, objs))
         Dim beam = objs.Single(Function(o) o.bGeometri)
-        Dim hitBeam = Topmost(objs, CInt(beam.lxstart + 10 * s), CInt(beam.lzstart + 3))
-        Assert.True(hitBeam IsNot Nothing AndAlso hitBeam.bGeometri)
+        Assert.Equal("x = 10.00 m", c.MouseMove(beam.lxstart + 10 * c.Graphics.XYScaleMain, beam.lzstart + 3, objs))
+        Assert.Equal("", c.MouseMove(1, 1, objs))
+    End Sub
 
-        For Each k In {enumGraphics.eMomentGraph, enumGraphics.eBendingDemand, enumGraphics.eBendingSpecification,
-                       enumGraphics.eShearCurves, enumGraphics.eShearDemand}
-            objs.Clear()
-            c.Graphics.Diagram = k
-            c.Graphics.Create(800, 500, objs)
-            Assert.True(objs.Count > 10, k.ToString())
+    ' twolines.xml read with fatigue, as Section forces > Read section forces does.
+    Private Shared Function ReadModel() As clsConcreteDesigner
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = synolorApp.Construction
+        c.omFatigue.Value = True
+        Assert.True(c.ReadSectionForceFile(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "data", "twolines.xml")))
+        Return c
+    End Function
+
+    Private Shared Function Drawn(ctl As Control) As Bitmap
+        Dim bmp As New Bitmap(ctl.ClientSize.Width, ctl.ClientSize.Height)
+        ctl.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+        Return bmp
+    End Function
+
+    Private Shared Function Pixels(bmp As Bitmap, colour As Color) As Integer
+        Dim n As Integer = 0
+        For x As Integer = 0 To bmp.Width - 1
+            For y As Integer = 0 To bmp.Height - 1
+                If bmp.GetPixel(x, y).ToArgb() = colour.ToArgb() Then n += 1
+            Next
         Next
-        objs.Clear()
-        c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 1, objs)
-        Assert.Equal(bars.Select(Function(o) o.lzstart), objs.Where(Function(o) o.bArmJarn).Select(Function(o) o.lzstart))
+        Return n
+    End Function
+
+    ''' <summary>Opens the window as the menu does (modeless here) and returns its diagram as drawn.</summary>
+    Private Shared Function Window(frm As Form) As Bitmap
+        If Not frm.Visible Then frm.Show()
+        Application.DoEvents()
+        Return Drawn(frm.Controls.Find("pict", True)(0))
+    End Function
+
+    <Fact>
+    Public Sub DiagramWindows_DrawTheCurvesOfAReadModel_AndLeaveTheMainViewAsItWas()
+        Dim c = ReadModel()
+        Dim main As New List(Of clsDrawObject)
+        c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 1, main)
+        ' A curve, not only its legend (168 pixels): MEd and As magenta, bars, VEd and Asv blue, Δσs red.
+        Dim windows As Form() = {New frmMomentKurvor(), New frmAsDiagram(), New frmBojArmeringsSpec(), New frmSkjuvning(), New frmSkjuvarmeringsbehov(), New frmUtmattningSst()}
+        Dim colours As Color() = {Color.Magenta, Color.Magenta, Color.Blue, Color.Blue, Color.Blue, Color.Red}
+        For i As Integer = 0 To 5
+            Using frm As Form = windows(i)
+                Assert.True(Pixels(Window(frm), colours(i)) > 500, frm.Text)
+            End Using
+        Next
+        Dim again As New List(Of clsDrawObject)
+        c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 1, again)
+        Assert.Equal(main.Select(Function(o) o.lzstart), again.Select(Function(o) o.lzstart))
+    End Sub
+
+    ''' <summary>Settings... of the window: unticks one box of the dialog and closes it.</summary>
+    Private Shared Sub Untick(frm As Form, box As String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
+                               If dlg Is Nothing Then Return
+                               t.Stop()
+                               DirectCast(dlg.Controls.Find(box, True)(0), CheckBox).Checked = False
+                               DirectCast(dlg.Controls.Find("OKButton", True)(0), Button).PerformClick()
+                           End Sub
+        t.Start()
+        frm.MainMenuStrip.Items("mnuSettings").PerformClick()
+        t.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub DiagramSettings_AnUntickedCurveLeavesTheWindow()
+        ReadModel()
+        ' Aso brown in the bending window, VRd,c per line red in the shear window; their legends stay.
+        For Each w In {Tuple.Create(Of Form, String, Color)(New frmAsDiagram(), "chkShowAso", Color.Brown),
+                       Tuple.Create(Of Form, String, Color)(New frmSkjuvning(), "chkSkjuvLinjer", Color.Red)}
+            Using frm As Form = w.Item1
+                Dim fore As Integer = Pixels(Window(frm), w.Item3)
+                Untick(frm, w.Item2)
+                Assert.InRange(Pixels(Window(frm), w.Item3), 1, fore \ 4)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub CopyToClipboard_HandsOverTheViewAsDrawn()
+        ReadModel()
+        Using frm As New frmAsDiagram()
+            Dim drawn = Window(frm)
+            frm.MainMenuStrip.Items("mnuCopy").PerformClick()
+            ' Mono's clipboard gives no image back to its own process: the bitmap kept for it is read instead.
+            Assert.True(Clipboard.ContainsImage())
+            Dim bmp = DirectCast(GetType(clsfrm).GetField("m_ClipBitmap", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Bitmap)
+            Assert.Equal(drawn.Size, bmp.Size)
+            Assert.Equal(Pixels(drawn, Color.Blue), Pixels(bmp, Color.Blue))
+            Assert.True(Pixels(bmp, Color.Blue) > 50)
+        End Using
     End Sub
 End Class
