@@ -46,7 +46,7 @@ Public Class ReportWriterTests
 End Class
 
 ''' <summary>
-''' The whole report of a model read from an XML result file, in English and in Swedish.
+''' The whole report of a model read from an XML result file, in English and in Swedish; its printing and print settings.
 ''' </summary>
 Public Class ReportContentTests
 
@@ -80,6 +80,76 @@ Public Class ReportContentTests
             Assert.DoesNotContain("Provided bending reinforcement", sv)
         Finally
             clsfrm.CurrentLanguage = enumLanguage.En
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Report_PrintsItsTextPagesAndOnePagePerChosenDiagram()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = synolorApp.Construction
+        c.omFatigue.Value = True
+        Assert.True(c.ReadSectionForceFile(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "data", "twolines.xml")))
+        ' As Results > Report: the printer's page list, then the preview; its document is printed.
+        c.Graphics.Diagram = enumGraphics.ePrinter
+        c.Graphics.InitDiagram()
+        Dim pages As Integer = 0
+        Using owner As New Form(), preview As New synolorPrintPreviewDialog(), t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   If Not preview.Visible Then Return
+                                   t.Stop()
+                                   Dim pc As New Printing.PreviewPrintController()
+                                   preview.Document.PrintController = pc
+                                   preview.Document.Print()
+                                   pages = pc.GetPreviewPageInfo().Length
+                                   preview.Close()
+                               End Sub
+            t.Start()
+            preview.PreViewReport(owner, 10)
+        End Using
+        Assert.True(synolorApp.Doc.Pages.Count > 1)
+        Assert.True(c.Graphics.PageNumbers.Count > 0)
+        Assert.Equal(synolorApp.Doc.Pages.Count + c.Graphics.PageNumbers.Count, pages)
+    End Sub
+
+    ''' <summary>Results > Print settings, as shown.</summary>
+    Private Shared Function Utskriftsval() As dlgUtskriftsVal
+        Dim dlg As New dlgUtskriftsVal()
+        dlg.Show()
+        Application.DoEvents()
+        Return dlg
+    End Function
+
+    Private Shared Function Rutor(dlg As Form) As CheckBox()
+        Return dlg.Controls.OfType(Of CheckBox)().ToArray()
+    End Function
+
+    <Fact>
+    Public Sub PrintSettings_UntickedPagesLeaveTheNextReport_AndStayUntickedWhenReadAgain()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim fore As Boolean() = Nothing
+        Try
+            Using dlg = Utskriftsval()
+                fore = Rutor(dlg).Select(Function(b) b.Checked).ToArray()
+                For Each b In Rutor(dlg)
+                    b.Checked = b.Name <> "chkULS_MEd" And b.Name <> "chkFatigueSst"
+                Next
+                DirectCast(dlg.Controls.Find("OKButton", True)(0), Button).PerformClick()
+            End Using
+            ' No plan view without a result file: demand, specification, shear and stirrups are left.
+            synolorApp.Construction.Graphics.InitDiagram()
+            Assert.Equal(New List(Of Integer) From {1, 2, 3, 4}, synolorApp.Construction.Graphics.PageNumbers)
+            basSynolorApp.synolorApp = New clscaeApp()
+            Using dlg = Utskriftsval()
+                Assert.Equal({"chkULS_MEd", "chkFatigueSst"}, Rutor(dlg).Where(Function(b) Not b.Checked).Select(Function(b) b.Name))
+            End Using
+        Finally
+            ' The settings outlive the test: the boxes as they were.
+            Using dlg = Utskriftsval()
+                For i As Integer = 0 To If(fore, {}).Length - 1
+                    Rutor(dlg)(i).Checked = fore(i)
+                Next
+                DirectCast(dlg.Controls.Find("OKButton", True)(0), Button).PerformClick()
+            End Using
         End Try
     End Sub
 
