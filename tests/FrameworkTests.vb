@@ -3,17 +3,21 @@ Imports System.Reflection
 ''' <summary>Framework: value fields, input file, angles, grid and Basic data dialog (never frmMain).</summary>
 Public Class FrameworkTests
 
-    ''' <summary>Closes refusal message boxes and counts them.</summary>
-    Private Class MessageCloser
+    ''' <summary>Closes message boxes, counts them and keeps their texts (Mono's message box holds its text in msgbox_text).</summary>
+    Friend Class MessageCloser
         Implements IDisposable
         Private WithEvents m_Timer As New Timer With {.Interval = 100}
         Public Closed As Integer
+        Public Texts As New List(Of String)
         Public Sub New()
             m_Timer.Start()
         End Sub
         Private Sub Tick() Handles m_Timer.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If f.Modal Then f.Close() : Closed += 1
+                If f.Modal Then
+                    Texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)))
+                    f.Close() : Closed += 1
+                End If
             Next
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -145,5 +149,33 @@ Public Class FrameworkTests
             synolorApp.frm.EndGuide()
             dlg.Dispose()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Help_AboutSupportAndManual_ShowTheProgramsTexts()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Using dlg As New dlgAbout()
+            dlg.Show()
+            Application.DoEvents()
+            Assert.Equal("About synolor", dlg.Text)
+            Assert.StartsWith("synolor ", dlg.Controls.OfType(Of Label)().Single().Text)
+            Dim rows = dlg.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.Cast(Of Control)().Select(Function(l) l.Text).ToList()
+            Dim szRad As String = "", bRubrik As Boolean, r As Integer = 0
+            Do While synolorApp.GetAboutText(r, szRad, bRubrik)
+                Assert.Equal(szRad, rows(r))
+                r += 1
+            Loop
+            Assert.True(r > 1)
+        End Using
+        Using dlg As New dlgArende()
+            dlg.Show()
+            Application.DoEvents()
+            Assert.StartsWith("Product: synolor" & vbCrLf & "Version: ", dlg.Controls.Find("txtInfo", True)(0).Text)
+        End Using
+        ' No handler for the web address on this machine: the message gives it.
+        Using mc As New MessageCloser()
+            synolorApp.Info.ManualWebService()
+            Assert.Matches("^The manual could not be opened\. It is at:\r\nhttps?://\S+$", mc.Texts.Single())
+        End Using
     End Sub
 End Class

@@ -1,4 +1,4 @@
-''' <summary>Model IO: result XML, its refusal, force reductions, CSV import and input-file round trip.</summary>
+''' <summary>Model IO: result XML and its dialog, force reductions, CSV import, input-file round trip, File > Information, DXF.</summary>
 Public Class ModelIOTests
     Private Shared Function DataFile(name As String) As String
         Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
@@ -18,11 +18,23 @@ Public Class ModelIOTests
     End Function
 
     <Fact>
-    Public Sub ReadXml_KeepsConcurrentEnvelopes_AndEveryLineInEveryHolder()
-        Dim c = ReadTwoLines()
+    Public Sub ReadDialog_KeepsConcurrentEnvelopes_AndEveryLineInEveryHolder_RefusesABadFile()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        ' Section forces > Read section forces: a bad file after a good one is refused with a message, the model kept.
+        For Each f In {"twolines.xml", "badsections.xml"}
+            Using dlg As New dlgLasSnittkrafter(), mc As New FrameworkTests.MessageCloser()
+                dlg.Show()
+                Application.DoEvents()
+                dlg.Controls.Find("edtFilnamn", True)(0).Text = DataFile(f)
+                DirectCast(dlg.Controls.Find("btnLas", True)(0), Button).PerformClick()
+                Assert.Equal(f = "badsections.xml", dlg.Visible)
+                Assert.Equal(If(f = "badsections.xml", 1, 0), mc.Texts.Count)
+            End Using
+        Next
         Assert.Equal(2, clsLines.Count)
         Assert.Equal("Girder 2", clsLines.desc(1))
-        Assert.EndsWith("twolines.xml", c.ReadBrigadeFile.FileName)
+        Assert.Equal(DataFile("twolines.xml"), c.ReadBrigadeFile.FileName)
 
         ' Max from ULS1 (M 900), min from ULS2 (M -200).
         Dim fe = c.ULSBending.Force.GetForce(0, 1)
@@ -206,5 +218,34 @@ Public Class ModelIOTests
             File.Delete(syn)
             File.Delete(xml)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Information_ShowsTheFilesAndTheSizeOfTheModel()
+        ReadTwoLines()
+        Using dlg As New dlgInformation()
+            dlg.Show()
+            Application.DoEvents()
+            Dim t = Function(namn As String) dlg.Controls.Find(namn, True)(0).Text
+            Assert.Equal({"-", DataFile("twolines.xml")}, {t("lblInputFil"), t("lblBrigadeFil")})
+            Assert.Equal({"20.00 m", "5", "2"}, {t("lblLangd"), t("lblAntalSnitt"), t("lblAntalLinjer")})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Dxf_IsWrittenWhereItsMessageSays()
+        Dim c = ReadTwoLines()
+        Dim fore As Date = Date.Now.AddSeconds(-2)
+        Using mc As New FrameworkTests.MessageCloser()
+            c.ShowDxf()
+            ' No program for .dxf files on this machine.
+            Dim m = Text.RegularExpressions.Regex.Match(mc.Texts.Single(), "^The sketch was written to (.+\.dxf) \(no program for DXF files was found\)\.$")
+            Assert.True(m.Success, mc.Texts.Single())
+            Dim f As String = m.Groups(1).Value
+            Assert.True(File.GetLastWriteTime(f) > fore)
+            Dim rader = File.ReadAllLines(f)
+            Assert.Contains("ENTITIES", rader)
+            Assert.Equal("EOF", rader.Last().Trim())
+        End Using
     End Sub
 End Class
