@@ -1,4 +1,4 @@
-''' <summary>Model core: input file, path, bars, stirrups, generation.</summary>
+''' <summary>Model core: validity, path, bars, stirrups, generation.</summary>
 Public Class ModelTests
 
     ''' <summary>New app with a rebuilt manual model: n sections over l m.</summary>

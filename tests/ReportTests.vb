@@ -57,39 +57,13 @@ Public Class ReportContentTests
     End Function
 
     <Fact>
-    Public Sub Report_HoldsEveryTable_InBothLanguages()
+    Public Sub Report_PrintsEveryTableAndOnePagePerChosenDiagram_InBothLanguages()
         basSynolorApp.synolorApp = New clscaeApp()
         Dim c As clsConcreteDesigner = synolorApp.Construction
         c.omFatigue.Value = True
         Assert.True(c.ReadSectionForceFile(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "data", "twolines.xml")))
-        c.CheckModifierad(True)
         Assert.True(c.Valid, c.ToolTipMsg)
-        Dim en As String = Rapport()
-        For Each rubrik As String In {"Materials", "SLS, concrete", "ULS, Applied forces for bending design", "ULS, Applied forces for shear design",
-                                      "SLS, Applied forces for crack control", "ULS, Bending reinforcement", "Provided bending reinforcement",
-                                      "ULS, Shear design", "SLS, Stress limitation", "SLS, Crack width", "Fatigue, reinforcement"}
-            Assert.Contains(rubrik, en)
-        Next
-        ' The SLS force tables carry their own caption, not the ULS one.
-        Assert.Equal(1, (en.Length - en.Replace("ULS, Applied forces for bending design", "").Length) \ "ULS, Applied forces for bending design".Length)
-        Assert.Contains("C35/45", en)
-        clsfrm.CurrentLanguage = enumLanguage.Sv
-        Try
-            Dim sv As String = Rapport()
-            Assert.Contains("Armering", sv)
-            Assert.DoesNotContain("Provided bending reinforcement", sv)
-        Finally
-            clsfrm.CurrentLanguage = enumLanguage.En
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub Report_PrintsItsTextPagesAndOnePagePerChosenDiagram()
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim c As clsConcreteDesigner = synolorApp.Construction
-        c.omFatigue.Value = True
-        Assert.True(c.ReadSectionForceFile(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "data", "twolines.xml")))
-        ' As Results > Report: the printer's page list, then the preview; its document is printed.
+        ' As Results > Report: the printer's page list, then the preview, which writes the report; its document is printed.
         c.Graphics.Diagram = enumGraphics.ePrinter
         c.Graphics.InitDiagram()
         Dim pages As Integer = 0
@@ -109,6 +83,24 @@ Public Class ReportContentTests
         Assert.True(synolorApp.Doc.Pages.Count > 1)
         Assert.True(c.Graphics.PageNumbers.Count > 0)
         Assert.Equal(synolorApp.Doc.Pages.Count + c.Graphics.PageNumbers.Count, pages)
+
+        Dim en As String = String.Join(vbLf, synolorApp.Doc.Pages.SelectMany(Function(p) p).Select(Function(r) r.Text))
+        For Each rubrik As String In {"Materials", "SLS, concrete", "ULS, Applied forces for bending design", "ULS, Applied forces for shear design",
+                                      "SLS, Applied forces for crack control", "ULS, Bending reinforcement", "Provided bending reinforcement",
+                                      "ULS, Shear design", "SLS, Stress limitation", "SLS, Crack width", "Fatigue, reinforcement"}
+            Assert.Contains(rubrik, en)
+        Next
+        ' The SLS force tables carry their own caption, not the ULS one.
+        Assert.Equal(1, (en.Length - en.Replace("ULS, Applied forces for bending design", "").Length) \ "ULS, Applied forces for bending design".Length)
+        Assert.Contains("C35/45", en)
+        clsfrm.CurrentLanguage = enumLanguage.Sv
+        Try
+            Dim sv As String = Rapport()
+            Assert.Contains("Armering", sv)
+            Assert.DoesNotContain("Provided bending reinforcement", sv)
+        Finally
+            clsfrm.CurrentLanguage = enumLanguage.En
+        End Try
     End Sub
 
     ''' <summary>Results > Print settings, as shown.</summary>
