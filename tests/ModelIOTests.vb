@@ -163,6 +163,8 @@ Public Class ModelIOTests
         Try
             Assert.True(basSynolorApp.synolorApp.SaveAsInputfile(syn))
             Assert.StartsWith("#synolor-input 1", File.ReadAllText(syn))
+            ' The design situation is shared by every model: back to the default before the file is read.
+            c.ConcreteMaterial.Designsituation.Value = enumDesignsituation.Persistanttransientsituations
             basSynolorApp.synolorApp = New clscaeApp()
             Dim r As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
             Assert.True(basSynolorApp.synolorApp.ReadInputfile(syn))
@@ -238,13 +240,14 @@ Public Class ModelIOTests
         Dim fore As Date = Date.Now.AddSeconds(-2)
         Using mc As New FrameworkTests.MessageCloser()
             c.ShowDxf()
-            ' No program for .dxf files on this machine.
+            ' No program for .dxf files on this machine. The sketch of the 20 m beam, with its length's text.
             Dim m = Text.RegularExpressions.Regex.Match(mc.Texts.Single(), "^The sketch was written to (.+\.dxf) \(no program for DXF files was found\)\.$")
             Assert.True(m.Success, mc.Texts.Single())
             Dim f As String = m.Groups(1).Value
             Assert.True(File.GetLastWriteTime(f) > fore)
             Dim rader = File.ReadAllLines(f)
             Assert.Contains("ENTITIES", rader)
+            Assert.Contains("20000", rader)
             Assert.Equal("EOF", rader.Last().Trim())
         End Using
     End Sub

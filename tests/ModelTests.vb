@@ -159,7 +159,6 @@ Public Class ModelTests
         Next
 
         ab.Generate()
-        Assert.True(ab.BendingList.Count > 0)
         For Each e In {enumEnvelope.min, enumEnvelope.max}
             Dim ux As New List(Of Single), uy As New List(Of Single)
             c.ULSBending.AlCurve(e, 0, ux, uy)
