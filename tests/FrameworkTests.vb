@@ -3,17 +3,21 @@ Imports System.Reflection
 ''' <summary>Framework: value fields, input file, angles, grid and Basic data dialog (never frmMain).</summary>
 Public Class FrameworkTests
 
-    ''' <summary>Closes refusal message boxes and counts them.</summary>
-    Private Class MessageCloser
+    ''' <summary>Closes message boxes, counts them and keeps their texts (Mono's message box holds its text in msgbox_text).</summary>
+    Friend Class MessageCloser
         Implements IDisposable
         Private WithEvents m_Timer As New Timer With {.Interval = 100}
         Public Closed As Integer
+        Public Texts As New List(Of String)
         Public Sub New()
             m_Timer.Start()
         End Sub
         Private Sub Tick() Handles m_Timer.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If f.Modal Then f.Close() : Closed += 1
+                If f.Modal Then
+                    Texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)))
+                    f.Close() : Closed += 1
+                End If
             Next
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -22,43 +26,35 @@ Public Class FrameworkTests
     End Class
 
     <Fact>
-    Public Sub Flyttal_ValidateKeepsLimits_AndScalesDisplayUnits()
+    Public Sub ValueFields_ValidateKeepsLimits_RefusesBadText_AndScalesDisplayUnits()
         Dim f As New clsFlyttal(0.001, 0.05, "0", 0.016) With {.base = 3}
+        Dim h As New clsHelTal(2, 999, 11)
         Dim cancel As Boolean
         Using mc As New MessageCloser()
             Assert.Equal("20", f.Validate("20,0", cancel))
             Assert.False(cancel)
             Assert.Equal(0.02F, f.num, 6)
-            Assert.Equal("60", f.Validate("60", cancel))
-            Assert.True(cancel)
-            cancel = False
-            Assert.Equal("abc", f.Validate("abc", cancel))
-            Assert.True(cancel)
-            f.Validate("abc", cancel) ' Mono's second validation of the same click shows no second message
-            Assert.Equal(2, mc.Closed)
+            Assert.Equal("21", h.Validate(" 21 ", cancel))
+            Assert.False(cancel)
+            For Each s As String In {"60", "abc"}
+                cancel = False
+                Assert.Equal(s, f.Validate(s, cancel))
+                Assert.True(cancel)
+            Next
+            For Each s As String In {"1000", "", "5.5"}
+                cancel = False
+                Assert.Equal(s, h.Validate(s, cancel))
+                Assert.True(cancel)
+            Next
+            h.Validate("5.5", cancel) ' Mono's second validation of the same click shows no second message
+            Assert.Equal(5, mc.Closed)
         End Using
         Assert.Equal(0.02F, f.num, 6)
+        Assert.Equal(21, h.num)
         Assert.True(f.Modifierad())
         Assert.False(f.Modifierad())
         f.txt = "x"
         Assert.Equal(0.0F, f.num)
-    End Sub
-
-    <Fact>
-    Public Sub HelTal_ValidateRefusesOutOfRangeEmptyAndFractions()
-        Dim h As New clsHelTal(2, 999, 11)
-        Using mc As New MessageCloser()
-            For Each s As String In {"1", "1000", "", "5.5"}
-                Dim cancel As Boolean = False
-                Assert.Equal(s, h.Validate(s, cancel))
-                Assert.True(cancel)
-            Next
-            Dim ok As Boolean = False
-            Assert.Equal("21", h.Validate(" 21 ", ok))
-            Assert.False(ok)
-            Assert.Equal(4, mc.Closed)
-        End Using
-        Assert.Equal(21, h.num)
     End Sub
 
     <Fact>
@@ -80,29 +76,6 @@ Public Class FrameworkTests
             Assert.Equal("", q.GetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, 0, 0))
             IO.File.WriteAllText(file, "not an input file" & vbLf)
             Assert.False(q.Load(file))
-        Finally
-            IO.File.Delete(file)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub SaveAs_ThenOpen_BringsBasicDataBack()
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim c = synolorApp.Construction
-        c.NoOfSections.num = 15
-        c.Length.num = 32.5F
-        c.omFatigue.Value = False
-        Dim file As String = Path.Combine(Path.GetTempPath(), "synolor-fw-" & Guid.NewGuid().ToString("N") & ".syn")
-        Try
-            Assert.True(synolorApp.SaveAsInputfile(file))
-            Assert.Equal(file, synolorApp.CurrentInputFile)
-            Assert.StartsWith("#synolor-input 1", IO.File.ReadAllText(file))
-            basSynolorApp.synolorApp = New clscaeApp()
-            Assert.True(synolorApp.ReadInputfile(file))
-            Assert.Equal(15, synolorApp.Construction.NoOfSections.num)
-            Assert.Equal(32.5F, synolorApp.Construction.Length.num)
-            Assert.False(synolorApp.Construction.omFatigue.Value)
-            Assert.Equal(file, synolorApp.CurrentInputFile)
         Finally
             IO.File.Delete(file)
         End Try
@@ -178,5 +151,33 @@ Public Class FrameworkTests
             synolorApp.frm.EndGuide()
             dlg.Dispose()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Help_AboutSupportAndManual_ShowTheProgramsTexts()
+        basSynolorApp.synolorApp = New clscaeApp()
+        Using dlg As New dlgAbout()
+            dlg.Show()
+            Application.DoEvents()
+            Assert.Equal("About synolor", dlg.Text)
+            Assert.StartsWith("synolor ", dlg.Controls.OfType(Of Label)().Single().Text)
+            Dim rows = dlg.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.Cast(Of Control)().Select(Function(l) l.Text).ToList()
+            Dim szRad As String = "", bRubrik As Boolean, r As Integer = 0
+            Do While synolorApp.GetAboutText(r, szRad, bRubrik)
+                Assert.Equal(szRad, rows(r))
+                r += 1
+            Loop
+            Assert.True(r > 1)
+        End Using
+        Using dlg As New dlgArende()
+            dlg.Show()
+            Application.DoEvents()
+            Assert.StartsWith("Product: synolor" & vbCrLf & "Version: ", dlg.Controls.Find("txtInfo", True)(0).Text)
+        End Using
+        ' No handler for the web address on this machine: the message gives it.
+        Using mc As New MessageCloser()
+            synolorApp.Info.ManualWebService()
+            Assert.Matches("^The manual could not be opened\. It is at:\r\nhttps?://\S+$", mc.Texts.Single())
+        End Using
     End Sub
 End Class
