@@ -34,7 +34,6 @@ Public Class clsULSShear
         End Try
     End Function
 
-
     Public Function Valid() As Boolean
         Return Force.Valid() And synolorApp.Construction.CurrentReinforcment.ShearBuffer.Count > 0
     End Function

@@ -62,7 +62,6 @@ Public Class dlgTvarsnitt
                 For Each drw As clsDrawObject In list
                     drw.Plot(e.Graphics, True, False)
                 Next
-            Catch ex As Exception
             Finally
                 .Diagram = enumGraphics.ePaintMain_std
             End Try

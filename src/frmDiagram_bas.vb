@@ -18,14 +18,10 @@ Public MustInherit Class frmDiagram_bas
         e.Graphics.Clear(Color.White)
         drawObjects.Clear()
         If synolorApp.Construction.Valid Then
-            Try
-                With synolorApp.Construction.Graphics
-                    .Diagram = Kind
-                    .Create(pict.ClientSize.Width, pict.ClientSize.Height, drawObjects)
-                End With
-            Catch ex As Exception
-                drawObjects.Clear()
-            End Try
+            With synolorApp.Construction.Graphics
+                .Diagram = Kind
+                .Create(pict.ClientSize.Width, pict.ClientSize.Height, drawObjects)
+            End With
         End If
         For Each d As clsDrawObject In drawObjects
             d.Plot(e.Graphics, True, False)
