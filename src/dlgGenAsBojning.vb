@@ -13,8 +13,4 @@ Public Class dlgGenAsBojning
         _Generated = True
         Me.DialogResult = DialogResult.OK
     End Sub
-
-    Private Sub btnAvbryt_Click() Handles btnAvbryt.Click
-        _Generated = False
-    End Sub
 End Class
