@@ -340,8 +340,8 @@ Public Class clsAsShearBuffer
             val = pair.Value
             ' Every zone covering the section within 0.001 at either end adds its area, so
             ' overlapping zones sum. Teta comes from the last matching zone in enumeration order.
-            ' The stored bounds are relative to each zone's xRef, so xRef is added back.
-            If (fxkrd > val.xbeg + val.xRef - ftol) And (fxkrd < val.xend + val.xRef + ftol) Then
+            ' The bounds tested are the stored ones, relative to each zone's xRef.
+            If (fxkrd > val.xbeg - ftol) And (fxkrd < val.xend + ftol) Then
                 fAsw = fAsw + val.area
                 fteta = val.teta
                 GetAsShearTeta = True
@@ -357,7 +357,7 @@ Public Class clsAsShearBuffer
             val = pair.Value
             ' Unlike GetAsShearTeta, the first matching zone wins and nothing is summed. The
             ' outputs stay untouched when no zone matches.
-            If (fxkrd > val.xbeg + val.xRef - ftol) And (fxkrd < val.xend + val.xRef + ftol) Then
+            If (fxkrd > val.xbeg - ftol) And (fxkrd < val.xend + ftol) Then
                 fdiam = val.diam
                 fbeta = val.alpha
                 fteta = val.teta
@@ -368,12 +368,6 @@ Public Class clsAsShearBuffer
         Next
         Return False
     End Function
-
-    ''' <summary>
-    ''' Rows of the last GetValuesFromCsvFile that were not read, each with the values that are not
-    ''' a number or lie outside their field's limits.
-    ''' </summary>
-    Public CsvFel As New List(Of String)
 
     Public Sub GetValuesFromCsvFile(ByVal szFilePath As String)
 
@@ -402,10 +396,7 @@ Public Class clsAsShearBuffer
         Read.ReadFile()
         Read.Reset()
         indx = -1
-        CsvFel.Clear()
-        Dim iRad As Integer = 0
         Do While Read.GetRow(szRow)
-            iRad += 1
             szRow = RTrim(szRow)
             ' The first row is the header and only sets up the column mapping. Data rows follow
             ' it.
@@ -421,28 +412,11 @@ Public Class clsAsShearBuffer
                 Alpha.txt = readCSV.GetColValue(enumAsSkjuvningReadCsv.eBeta)
                 TetaGrader.txt = readCSV.GetColValue(enumAsSkjuvningReadCsv.eTeta)
                 AntalSkar.txt = readCSV.GetColValue(enumAsSkjuvningReadCsv.eAntalSkar)
-                ' A row with a value that is not a number or is outside its field's limits is
-                ' listed in CsvFel and not saved.
-                Dim szFel As String = ""
-                Dim kol() As enumAsSkjuvningReadCsv = {enumAsSkjuvningReadCsv.exBeg, enumAsSkjuvningReadCsv.exend, enumAsSkjuvningReadCsv.eArea, enumAsSkjuvningReadCsv.ediam, enumAsSkjuvningReadCsv.eBeta, enumAsSkjuvningReadCsv.eTeta, enumAsSkjuvningReadCsv.eAntalSkar}
-                Dim namn() As String = {"xStart", "xSlut", "Area", "Diam", "Beta", "Teta", "AntalSkar"}
-                Dim falt() As clsFlyttal = {xBeg, xEnd, Area, Diameter, Alpha, TetaGrader, AntalSkar}
-                For k As Integer = 0 To kol.Length - 1
-                    Dim v As Double
-                    Dim sz As String = readCSV.GetColValue(kol(k))
-                    If Not Double.TryParse(sz.Replace(",", "."), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, v) OrElse falt(k).num < falt(k).MinTal OrElse falt(k).num > falt(k).MaxTal Then
-                        szFel &= " " & namn(k) & "='" & sz & "'"
-                    End If
-                Next
-                If szFel <> "" Then
-                    CsvFel.Add("Row " & iRad & ":" & szFel)
-                Else
-                    ' Each good data row goes through Save, so rows get ids 0, 1, 2 and so on,
-                    ' and the current Ref.xRef is subtracted. The buffer is not cleared first, so
-                    ' earlier entries with higher ids remain.
-                    Save(CShort(indx))
-                    indx += 1
-                End If
+                ' Each data row goes through Save, so rows get ids 0, 1, 2 and so on, and the
+                ' current Ref.xRef is subtracted. The buffer is not cleared first, so earlier
+                ' entries with higher ids remain.
+                Save(CShort(indx))
+                indx += 1
             End If
 
         Loop

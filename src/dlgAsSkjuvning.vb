@@ -76,7 +76,7 @@ Public Class dlgAsSkjuvning
         End If
     End Sub
 
-    ''' <summary>The file's zones replace the present ones; bad rows are listed.</summary>
+    ''' <summary>The file's zones replace the present ones.</summary>
     Private Sub btnLasCsv_Click() Handles btnLasCsv.Click
         Using dlg As New OpenFileDialog()
             dlg.Title = "Read stirrup zones"
@@ -93,9 +93,6 @@ Public Class dlgAsSkjuvning
             .Littera = ""
             .GetValuesFromCsvFile(szFil)
             FyllLista(0)
-            If .CsvFel.Count > 0 Then
-                MsgBox("These rows of " & Path.GetFileName(szFil) & " were not read:" & vbCrLf & String.Join(vbCrLf, .CsvFel), MsgBoxStyle.Exclamation)
-            End If
         End With
     End Sub
 

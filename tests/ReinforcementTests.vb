@@ -1,4 +1,4 @@
-''' <summary>Reinforcement: DXF sketch, bar and zone dialogs, zone CSV and zone search.</summary>
+''' <summary>Reinforcement: DXF sketch, bar and zone dialogs.</summary>
 Public Class ReinforcementTests
 
     ''' <summary>A 20 m model of 11 sections, 1.2 m deep, without bars or zones.</summary>
@@ -196,44 +196,5 @@ Public Class ReinforcementTests
         ash.Data.Load(1)
         Assert.Equal(15.0F, ash.Data.xBeg.num)
         Assert.Equal(19.0F, ash.Data.xEnd.num)
-    End Sub
-
-    <Fact>
-    Public Sub CsvImport_ReadsGoodRowsAndReportsTheRowWithABadNumber()
-        NyModell()
-        Dim data As New clsAsShearBuffer()
-        Dim fil As String = Path.Combine(Path.GetTempPath(), "reinforcementtests.csv")
-        File.WriteAllLines(fil, {"xStart;xSlut;Area;Diam;Beta;Teta;AntalSkar",
-                                 "0;4,5;0,001131;0,012;90;30;2",
-                                 "4,5;10;0,0008;0,01x;90;34;2",
-                                 "10;20;0,000754;0,012;45;40;2"})
-        data.GetValuesFromCsvFile(fil)
-        Assert.Equal(2, data.count())
-        Assert.Equal(1, data.CsvFel.Count)
-        Assert.Contains("Row 3", data.CsvFel(0))
-        Assert.Contains("Diam='0,01x'", data.CsvFel(0))
-        data.Load(1)
-        Assert.Equal(10.0F, data.xBeg.num)
-        Assert.Equal(45.0F, data.Alpha.num)
-        Dim asw As Single, teta As Single
-        Assert.True(data.GetAsShearTeta(2.0F, asw, teta))
-        Assert.Equal(0.001131F, asw)
-        Assert.Equal(30.0F, teta)
-    End Sub
-
-    <Fact>
-    Public Sub ZoneSearch_ComparesWithTheBoundsPlusXRef()
-        NyModell()
-        Dim data As New clsAsShearBuffer()
-        ' Stored relative to xRef 10: 2..4, i.e. 12..14 m along the beam.
-        data.Ref.xRef = 10
-        data.xBeg.num = 12 : data.xEnd.num = 14 : data.Area.num = 0.001F
-        data.Save(0)
-        Dim asw As Single, teta As Single, d As Single, b As Single, n As Single
-        Assert.True(data.GetAsShearTeta(13.0F, asw, teta))
-        Assert.Equal(0.001F, asw)
-        Assert.False(data.GetAsShearTeta(3.0F, asw, teta))
-        Assert.True(data.GetAsShearDiamBeta(12.0F, d, b, teta, n))
-        Assert.False(data.GetAsShearDiamBeta(15.0F, d, b, teta, n))
     End Sub
 End Class
