@@ -55,7 +55,6 @@ Partial Class dlgArmeringsJarn
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New Size(90, 26)
         Me.OKButton.Text = "Close"
-        Me.OKButton.DialogResult = DialogResult.Cancel
         Me.AutoScaleMode = AutoScaleMode.None
         Me.ClientSize = New Size(280, 202)
         Me.Controls.Add(Me.lblAntal)
@@ -69,7 +68,6 @@ Partial Class dlgArmeringsJarn
         Me.Controls.Add(Me.lblKant)
         Me.Controls.Add(Me.cmbKant)
         Me.Controls.Add(Me.OKButton)
-        Me.CancelButton = Me.OKButton
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -1,6 +1,8 @@
-''' <summary>Edits the loaded bar group of AsBending.BendingList; the caller saves it.</summary>
+''' <summary>Edits the loaded bar group of AsBending.BendingList; the caller saves it. Closed without storing, the loaded bar is put back.</summary>
 Public Class dlgArmeringsJarn
     Public Property AsBending As clsAsBending
+    Private m_Bar As clsBendingList.structBar
+    Private m_bSparad As Boolean
 
     Private Sub dlgArmeringsJarn_Load() Handles MyBase.Load
         OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
@@ -8,8 +10,10 @@ Public Class dlgArmeringsJarn
     End Sub
 
     Private Sub dlgArmeringsJarn_Shown() Handles MyBase.Shown
+        m_bSparad = False
         lblAntal.Text = If(synolorApp.Construction.Geometry.path.omBalk, "Number of bars", "Spacing s (mm)")
         With AsBending.BendingList
+            m_Bar.Antal = .Antal.num : m_Bar.Diam = .Diam.num : m_Bar.xBeg = .xBeg.num : m_Bar.xEnd = .xEnd.num : m_Bar.Kant = .Kant
             edtAntal.Text = .Antal.txt
             edtDiameter.Text = (.Diam.num * 1000).ToString("0")
             edtxBeg.Text = .xBeg.txt
@@ -33,28 +37,26 @@ Public Class dlgArmeringsJarn
     ''' <summary>Writes the boxes to the bar; False when a value is refused.</summary>
     Friend Function Spara() As Boolean
         Dim bCancel As Boolean = False
-        Dim v As Double
         With AsBending.BendingList
             .Antal.Validate(edtAntal.Text, bCancel)
             .xBeg.Validate(edtxBeg.Text, bCancel)
             .xEnd.Validate(edtxEnd.Text, bCancel)
+            ValidateMm(edtDiameter.Text, .Diam.MinTal, .Diam.MaxTal, "0", .Diam.num, bCancel)
             If bCancel Then Return False
-            If .xEnd.num <= .xBeg.num Then
-                MsgBox("The bar must end after its start.", MsgBoxStyle.Exclamation)
-                Return False
-            End If
-            If Not dlgBygel.LasTal(edtDiameter.Text, .Diam.MinTal * 1000, .Diam.MaxTal * 1000, v) Then Return False
-            .Diam.num = CSng(v / 1000)
             .Kant = If(cmbKant.SelectedIndex = 1, enumKant.euk, enumKant.eok)
         End With
         Return True
     End Function
 
+    ''' <summary>Only stored values end the dialog (DialogResult OK).</summary>
     Private Sub OKButton_Click() Handles OKButton.Click
-        If Spara() Then
-            Me.Hide()
-        Else
-            Me.DialogResult = DialogResult.None
-        End If
+        If Spara() Then m_bSparad = True : Me.DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub dlgArmeringsJarn_FormClosed() Handles Me.FormClosed
+        If m_bSparad Then Return
+        With AsBending.BendingList
+            .Antal.num = m_Bar.Antal : .Diam.num = m_Bar.Diam : .xBeg.num = m_Bar.xBeg : .xEnd.num = m_Bar.xEnd : .Kant = m_Bar.Kant
+        End With
     End Sub
 End Class

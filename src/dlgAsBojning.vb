@@ -45,11 +45,10 @@ Public Class dlgAsBojning
         End If
     End Sub
 
-    ''' <summary>Edits loaded bar i and saves it under i (i = Count adds it).</summary>
+    ''' <summary>Edits loaded bar i and saves it under i (i = Count adds it) when the dialog stored it.</summary>
     Private Sub Redigera(i As Integer)
         dlgArmeringsJarn.AsBending = AsBending
-        synolorApp.frm.ShowDlgModal(Me, dlgArmeringsJarn)
-        AsBending.BendingList.Save(i)
+        If synolorApp.frm.ShowDlgModal(Me, dlgArmeringsJarn) = DialogResult.OK Then AsBending.BendingList.Save(i)
         FyllLista(i)
     End Sub
 

@@ -33,7 +33,7 @@ Public Class dlgAsSkjuvning
         FyllLista(lstZoner.SelectedIndex)
     End Sub
 
-    ''' <summary>A new zone runs from the last zone's end to the beam's end, with its stirrups.</summary>
+    ''' <summary>A new zone runs from the last zone's end to the beam's end, with its stirrups; it goes again unless the dialog stored it.</summary>
     Private Sub btnNy_Click() Handles btnNy.Click
         With AsSkjuvning.Data
             Dim n As Integer = .count()
@@ -48,7 +48,7 @@ Public Class dlgAsSkjuvning
             .xEnd.num = lengd
             .Littera = ""
             .Save(n)
-            Redigera(n)
+            If Not Redigera(n) Then .Delete(n) : FyllLista(n)
         End With
     End Sub
 
@@ -59,14 +59,14 @@ Public Class dlgAsSkjuvning
         End If
     End Sub
 
-    ''' <summary>Edits loaded zone i and saves it under i (i = count adds it).</summary>
-    Private Sub Redigera(i As Integer)
+    ''' <summary>Edits zone i and saves it under i when the dialog stored it; True then.</summary>
+    Private Function Redigera(i As Integer) As Boolean
         dlgBygel.nr = i
         dlgBygel.AsSkjuvning = AsSkjuvning
-        synolorApp.frm.ShowDlgModal(Me, dlgBygel)
-        AsSkjuvning.Data.Save(i)
+        Redigera = synolorApp.frm.ShowDlgModal(Me, dlgBygel) = DialogResult.OK
+        If Redigera Then AsSkjuvning.Data.Save(i)
         FyllLista(i)
-    End Sub
+    End Function
 
     Private Sub btnTaBort_Click() Handles btnTaBort.Click
         If lstZoner.SelectedIndex >= 0 Then

@@ -86,7 +86,6 @@ Partial Class dlgBygel
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New Size(90, 26)
         Me.OKButton.Text = "Close"
-        Me.OKButton.DialogResult = DialogResult.Cancel
         Me.AutoScaleMode = AutoScaleMode.None
         Me.ClientSize = New Size(280, 314)
         Me.Controls.Add(Me.lblNr)
@@ -107,7 +106,6 @@ Partial Class dlgBygel
         Me.Controls.Add(Me.lblTeta)
         Me.Controls.Add(Me.edtTeta)
         Me.Controls.Add(Me.OKButton)
-        Me.CancelButton = Me.OKButton
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False

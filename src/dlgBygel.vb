@@ -1,27 +1,20 @@
-''' <summary>Edits stirrup zone nr of AsSkjuvning.Data; the caller saves it under nr.</summary>
+''' <summary>Edits stirrup zone nr of AsSkjuvning.Data; the caller saves it under nr. Closed without storing, zone nr is loaded again.</summary>
 Public Class dlgBygel
 
     Private m_szDelning As String
     Private m_szTeta As String
+    Private m_bSparad As Boolean
 
     Public Property nr As Integer
 
     Public Property AsSkjuvning As clsAsShear
-
-    ''' <summary>Reads a number typed in a box ("," or "."); False with a message when it is not a number or lies outside min..max. Used for the fields that are not clsFlyttal.</summary>
-    Friend Shared Function LasTal(szText As String, min As Double, max As Double, ByRef v As Double) As Boolean
-        If Double.TryParse(szText.Replace(",", "."), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, v) AndAlso v >= min - 0.0000001 AndAlso v <= max + 0.0000001 Then
-            Return True
-        End If
-        MsgBox("The value must be between " & min.ToString(Globalization.CultureInfo.InvariantCulture) & " and " & max.ToString(Globalization.CultureInfo.InvariantCulture), MsgBoxStyle.Exclamation)
-        Return False
-    End Function
 
     Private Sub dlgBygel_Load() Handles MyBase.Load
         OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
     End Sub
 
     Private Sub dlgBygel_Shown() Handles MyBase.Shown
+        m_bSparad = False
         ' The main view's paint loads other zones, so zone nr is loaded again.
         AsSkjuvning.Data.Load(nr)
         With AsSkjuvning.Data
@@ -70,7 +63,6 @@ Public Class dlgBygel
     ''' <summary>Writes the boxes to the zone; False when refused. Spacing and θ only when changed.</summary>
     Friend Function Spara() As Boolean
         Dim bCancel As Boolean = False
-        Dim v As Double
         AsSkjuvning.Data.Load(nr)
         With AsSkjuvning.Data
             Dim diam As Single = .Diameter.num
@@ -79,36 +71,36 @@ Public Class dlgBygel
             .xEnd.Validate(edtxEnd.Text, bCancel)
             .AntalSkar.Validate(edtAntalSkar.Text, bCancel)
             .Alpha.Validate(edtAlpha.Text, bCancel)
+            ValidateMm(edtDiameter.Text, .Diameter.MinTal, .Diameter.MaxTal, "0", .Diameter.num, bCancel)
             If bCancel Then Return False
-            If .xEnd.num <= .xBeg.num Then
-                MsgBox("The zone must end after its start.", MsgBoxStyle.Exclamation)
-                Return False
-            End If
-            If Not LasTal(edtDiameter.Text, .Diameter.MinTal * 1000, .Diameter.MaxTal * 1000, v) Then Return False
-            .Diameter.num = CSng(v / 1000)
             .Littera = edtLittera.Text
             If .omGeDelning.Value Then
                 If edtDelning.Text <> m_szDelning Or diam <> .Diameter.num Or skar <> .AntalSkar.num Then
-                    If Not LasTal(edtDelning.Text, 0, 10000, v) Then Return False
-                    .Delning = CShort(Math.Round(v))
+                    Dim s As New clsHelTal(0, 10000, 0)
+                    s.Validate(edtDelning.Text, bCancel)
+                    If bCancel Then Return False
+                    .Delning = CShort(s.num)
                 End If
             ElseIf edtDelning.Text <> m_szDelning Then
                 .Area.Validate(edtDelning.Text, bCancel)
                 If bCancel Then Return False
             End If
             If edtTeta.Text <> m_szTeta Then
-                If Not LasTal(edtTeta.Text, .TetaMinTal, .TetaMaxTal, v) Then Return False
-                .Teta = CSng(v)
+                Dim t As New clsFlyttal(.TetaMinTal, .TetaMaxTal, .TetaFormatTal)
+                t.Validate(edtTeta.Text, bCancel)
+                If bCancel Then Return False
+                .Teta = t.num
             End If
         End With
         Return True
     End Function
 
+    ''' <summary>Only stored values end the dialog (DialogResult OK).</summary>
     Private Sub OKButton_Click() Handles OKButton.Click
-        If Spara() Then
-            Me.Hide()
-        Else
-            Me.DialogResult = DialogResult.None
-        End If
+        If Spara() Then m_bSparad = True : Me.DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub dlgBygel_FormClosed() Handles Me.FormClosed
+        If Not m_bSparad Then AsSkjuvning.Data.Load(nr)
     End Sub
 End Class

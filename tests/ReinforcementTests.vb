@@ -35,6 +35,30 @@ Public Class ReinforcementTests
         DirectCast(dlg.Controls.Find(namn, True)(0), Button).PerformClick()
     End Sub
 
+    ''' <summary>Closes the refusal messages (modal forms not of the program) until disposed.</summary>
+    Private Shared Function Meddelanden() As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If f.Modal AndAlso f.GetType().Assembly IsNot GetType(dlgBygel).Assembly Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>Once the program shows its dialog T, act fills it and presses.</summary>
+    Private Shared Sub Sedan(Of T As Form)(act As Action(Of T))
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                If d Is Nothing Then Return
+                                tm.Dispose()
+                                act(d)
+                            End Sub
+        tm.Start()
+    End Sub
+
     <Fact>
     Public Sub Sketch_WritesR12SectionsLayersAndEntitiesOfBarZoneAndLength()
         Dim c As clsConcreteDesigner = NyModell()
@@ -128,31 +152,50 @@ Public Class ReinforcementTests
     End Sub
 
     <Fact>
-    Public Sub BarDialog_ChangeOfEndAndEdgeIsKeptInTheBendingList()
+    Public Sub BendingReinforcement_AddChangeRemove_ListAndWeightFollow()
         Dim c As clsConcreteDesigner = NyModell()
-        Dim asb As clsAsBending = c.CurrentReinforcment.AsBending
-        With asb.BendingList
-            .Antal.num = 5 : .Diam.num = 0.016F : .xBeg.num = 2 : .xEnd.num = 6 : .Kant = enumKant.euk
-            .Save(0)
-        End With
-        ' As frmMain's right-click: Load(Id), the dialog, Save(Id).
-        asb.BendingList.Load(0)
-        Using dlg As New dlgArmeringsJarn()
-            dlg.AsBending = asb
+        Dim lista As clsBendingList = c.CurrentReinforcment.AsBending.BendingList
+        Using m As Timer = Meddelanden(), dlg As New dlgAsBojning()
+            dlg.AsBending = c.CurrentReinforcment.AsBending
             Visa(dlg)
-            Assert.Equal("16", dlg.Controls.Find("edtDiameter", True)(0).Text)
-            SattText(dlg, "edtxEnd", "7,5")
-            SattText(dlg, "edtDiameter", "20")
-            DirectCast(dlg.Controls.Find("cmbKant", True)(0), ComboBox).SelectedIndex = 0
-            Tryck(dlg, "OKButton")
-            Assert.False(dlg.Visible)
+            Dim lst As ListBox = DirectCast(dlg.Controls.Find("lstJarn", True)(0), ListBox)
+            ' Add: Φ80 is refused, the dialog stays open and nothing is stored; Φ20 is stored.
+            Dim bKvar As Boolean
+            Sedan(Of dlgArmeringsJarn)(Sub(d)
+                                           SattText(d, "edtAntal", "4") : SattText(d, "edtDiameter", "80")
+                                           Tryck(d, "OKButton")
+                                           Sedan(Of dlgArmeringsJarn)(Sub(d2)
+                                                                          bKvar = lista.Count = 0
+                                                                          SattText(d2, "edtDiameter", "20")
+                                                                          Tryck(d2, "OKButton")
+                                                                      End Sub)
+                                       End Sub)
+            Tryck(dlg, "btnNy")
+            Assert.True(bKvar)
+            Assert.Equal("1  4 " & ChrW(934) & "20  x = 0.00 - 20.00 m  bottom", lst.Items(0))
+            Assert.Equal(197.3F, lista.Weight, 1)
+            ' Change: the bar ends at 10 m.
+            Sedan(Of dlgArmeringsJarn)(Sub(d)
+                                           SattText(d, "edtxEnd", "10")
+                                           Tryck(d, "OKButton")
+                                       End Sub)
+            Tryck(dlg, "btnAndra")
+            Assert.Equal("1  4 " & ChrW(934) & "20  x = 0.00 - 10.00 m  bottom", lst.Items(0))
+            Assert.Equal(98.6F, lista.Weight, 1)
+            ' Closed by X after a count was typed: the bar, and the fields frmMain saves after the dialog, stay.
+            Sedan(Of dlgArmeringsJarn)(Sub(d)
+                                           SattText(d, "edtAntal", "9")
+                                           d.ValidateChildren()
+                                           d.Close()
+                                       End Sub)
+            Tryck(dlg, "btnAndra")
+            Assert.Equal(4, lista.Bar(0).Antal)
+            Assert.Equal(4, lista.Antal.num)
+            ' Remove.
+            Tryck(dlg, "btnTaBort")
+            Assert.Equal(0, lst.Items.Count)
+            Assert.Equal(0.0F, lista.Weight)
         End Using
-        asb.BendingList.Save(0)
-        Dim b = asb.BendingList.Bar(0)
-        Assert.Equal(7.5F, b.xEnd)
-        Assert.Equal(0.02F, b.Diam)
-        Assert.Equal(enumKant.eok, b.Kant)
-        Assert.Equal(5, b.Antal)
     End Sub
 
     <Fact>
@@ -182,16 +225,45 @@ Public Class ReinforcementTests
         Assert.Equal(150, ash.Data.Delning)
         Assert.Equal(2 * Math.PI * 0.008 ^ 2 * 1000 / 150, ash.Data.Area.num, 6)
 
+        ' Zone 1 closed without storing while a paint loads zone 0: frmMain's Save(1) after it keeps zone 1.
+        ash.Data.Load(1)
+        Using dlg As New dlgBygel()
+            dlg.nr = 1
+            dlg.AsSkjuvning = ash
+            Visa(dlg)
+            ash.Data.Load(0)
+            dlg.Close()
+        End Using
+        ash.Data.Save(1)
+        ash.Data.Load(1)
+        Assert.Equal(5.0F, ash.Data.xBeg.num)
+        Assert.Equal(300, ash.Data.Delning)
+
+        ' Add: an empty count of legs is refused and the dialog stays open; closed by X then, it adds no zone.
         ' Removing zone 1 moves zone 2 down to id 1.
+        Dim m As Timer = Meddelanden()
         Using dlg As New dlgAsSkjuvning()
             dlg.AsSkjuvning = ash
             Visa(dlg)
             Dim lst As ListBox = DirectCast(dlg.Controls.Find("lstZoner", True)(0), ListBox)
+            Dim bKvar As Boolean
+            Sedan(Of dlgBygel)(Sub(d)
+                                   SattText(d, "edtAntalSkar", "")
+                                   Tryck(d, "OKButton")
+                                   Sedan(Of dlgBygel)(Sub(d2)
+                                                          bKvar = True
+                                                          SattText(d2, "edtAntalSkar", "2")
+                                                          d2.Close()
+                                                      End Sub)
+                               End Sub)
+            Tryck(dlg, "btnNy")
+            Assert.True(bKvar)
             Assert.Equal(3, lst.Items.Count)
             lst.SelectedIndex = 1
             Tryck(dlg, "btnTaBort")
             Assert.Equal(2, lst.Items.Count)
         End Using
+        m.Dispose()
         Assert.Equal(2, ash.Data.count())
         ash.Data.Load(1)
         Assert.Equal(15.0F, ash.Data.xBeg.num)
