@@ -2,7 +2,8 @@
 Public Class dlgArmeringsJarn
     Public Property AsBending As clsAsBending
     Private m_Bar As clsBendingList.structBar
-    Private m_bSparad As Boolean
+    ''' <summary>True when the dialog stored its values.</summary>
+    Public ReadOnly Property Sparad As Boolean
 
     Private Sub dlgArmeringsJarn_Load() Handles MyBase.Load
         OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
@@ -10,7 +11,7 @@ Public Class dlgArmeringsJarn
     End Sub
 
     Private Sub dlgArmeringsJarn_Shown() Handles MyBase.Shown
-        m_bSparad = False
+        _Sparad = False
         lblAntal.Text = If(synolorApp.Construction.Geometry.path.omBalk, "Number of bars", "Spacing s (mm)")
         With AsBending.BendingList
             m_Bar.Antal = .Antal.num : m_Bar.Diam = .Diam.num : m_Bar.xBeg = .xBeg.num : m_Bar.xEnd = .xEnd.num : m_Bar.Kant = .Kant
@@ -50,11 +51,11 @@ Public Class dlgArmeringsJarn
 
     ''' <summary>Only stored values end the dialog (DialogResult OK).</summary>
     Private Sub OKButton_Click() Handles OKButton.Click
-        If Spara() Then m_bSparad = True : Me.DialogResult = DialogResult.OK
+        If Spara() Then _Sparad = True : Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub dlgArmeringsJarn_FormClosed() Handles Me.FormClosed
-        If m_bSparad Then Return
+        If _Sparad Then Return
         With AsBending.BendingList
             .Antal.num = m_Bar.Antal : .Diam.num = m_Bar.Diam : .xBeg.num = m_Bar.xBeg : .xEnd.num = m_Bar.xEnd : .Kant = m_Bar.Kant
         End With

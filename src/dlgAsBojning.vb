@@ -48,7 +48,8 @@ Public Class dlgAsBojning
     ''' <summary>Edits loaded bar i and saves it under i (i = Count adds it) when the dialog stored it.</summary>
     Private Sub Redigera(i As Integer)
         dlgArmeringsJarn.AsBending = AsBending
-        If synolorApp.frm.ShowDlgModal(Me, dlgArmeringsJarn) = DialogResult.OK Then AsBending.BendingList.Save(i)
+        synolorApp.frm.ShowDlgModal(Me, dlgArmeringsJarn)
+        If dlgArmeringsJarn.Sparad Then AsBending.BendingList.Save(i)
         FyllLista(i)
     End Sub
 

@@ -63,7 +63,8 @@ Public Class dlgAsSkjuvning
     Private Function Redigera(i As Integer) As Boolean
         dlgBygel.nr = i
         dlgBygel.AsSkjuvning = AsSkjuvning
-        Redigera = synolorApp.frm.ShowDlgModal(Me, dlgBygel) = DialogResult.OK
+        synolorApp.frm.ShowDlgModal(Me, dlgBygel)
+        Redigera = dlgBygel.Sparad
         If Redigera Then AsSkjuvning.Data.Save(i)
         FyllLista(i)
     End Function

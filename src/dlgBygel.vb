@@ -3,7 +3,8 @@ Public Class dlgBygel
 
     Private m_szDelning As String
     Private m_szTeta As String
-    Private m_bSparad As Boolean
+    ''' <summary>True when the dialog stored its values.</summary>
+    Public ReadOnly Property Sparad As Boolean
 
     Public Property nr As Integer
 
@@ -14,7 +15,7 @@ Public Class dlgBygel
     End Sub
 
     Private Sub dlgBygel_Shown() Handles MyBase.Shown
-        m_bSparad = False
+        _Sparad = False
         ' The main view's paint loads other zones, so zone nr is loaded again.
         AsSkjuvning.Data.Load(nr)
         With AsSkjuvning.Data
@@ -97,10 +98,10 @@ Public Class dlgBygel
 
     ''' <summary>Only stored values end the dialog (DialogResult OK).</summary>
     Private Sub OKButton_Click() Handles OKButton.Click
-        If Spara() Then m_bSparad = True : Me.DialogResult = DialogResult.OK
+        If Spara() Then _Sparad = True : Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub dlgBygel_FormClosed() Handles Me.FormClosed
-        If Not m_bSparad Then AsSkjuvning.Data.Load(nr)
+        If Not _Sparad Then AsSkjuvning.Data.Load(nr)
     End Sub
 End Class

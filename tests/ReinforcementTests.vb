@@ -239,13 +239,16 @@ Public Class ReinforcementTests
         Assert.Equal(5.0F, ash.Data.xBeg.num)
         Assert.Equal(300, ash.Data.Delning)
 
-        ' Add: an empty count of legs is refused and the dialog stays open; closed by X then, it adds no zone.
+        ' After a stored change of zone 1 as it is, Add: an empty count of legs is refused and the dialog stays
+        ' open; closed by X then, it adds no zone.
         ' Removing zone 1 moves zone 2 down to id 1.
         Dim m As Timer = Meddelanden()
         Using dlg As New dlgAsSkjuvning()
             dlg.AsSkjuvning = ash
             Visa(dlg)
             Dim lst As ListBox = DirectCast(dlg.Controls.Find("lstZoner", True)(0), ListBox)
+            Sedan(Of dlgBygel)(Sub(d) Tryck(d, "OKButton"))
+            Tryck(dlg, "btnAndra")
             Dim bKvar As Boolean
             Sedan(Of dlgBygel)(Sub(d)
                                    SattText(d, "edtAntalSkar", "")
