@@ -59,14 +59,13 @@ Public Class dlgAsSkjuvning
         End If
     End Sub
 
-    ''' <summary>Edits zone i and saves it under i when the dialog stored it; True then.</summary>
+    ''' <summary>Edits zone i in dlgBygel, which saves it; True when it did.</summary>
     Private Function Redigera(i As Integer) As Boolean
         dlgBygel.nr = i
         dlgBygel.AsSkjuvning = AsSkjuvning
         synolorApp.frm.ShowDlgModal(Me, dlgBygel)
-        Redigera = dlgBygel.Sparad
-        If Redigera Then AsSkjuvning.Data.Save(i)
         FyllLista(i)
+        Return dlgBygel.Sparad
     End Function
 
     Private Sub btnTaBort_Click() Handles btnTaBort.Click

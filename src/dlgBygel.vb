@@ -1,4 +1,4 @@
-''' <summary>Edits stirrup zone nr of AsSkjuvning.Data; the caller saves it under nr. Closed without storing, zone nr is loaded again.</summary>
+''' <summary>Edits stirrup zone nr of AsSkjuvning.Data and saves it when the values are stored.</summary>
 Public Class dlgBygel
 
     Private m_szDelning As String
@@ -96,12 +96,14 @@ Public Class dlgBygel
         Return True
     End Function
 
-    ''' <summary>Only stored values end the dialog (DialogResult OK).</summary>
+    ''' <summary>Only stored values end the dialog (DialogResult OK); zone nr is saved then.</summary>
     Private Sub OKButton_Click() Handles OKButton.Click
-        If Spara() Then _Sparad = True : Me.DialogResult = DialogResult.OK
+        If Spara() Then AsSkjuvning.Data.Save(nr) : _Sparad = True : Me.DialogResult = DialogResult.OK
     End Sub
 
-    Private Sub dlgBygel_FormClosed() Handles Me.FormClosed
-        If Not _Sparad Then AsSkjuvning.Data.Load(nr)
+    ''' <summary>Closing enables the owner again, whose paint loads the other zones; zone nr, stored or as it was, is loaded after it for the caller's Save.</summary>
+    Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+        MyBase.OnFormClosed(e)
+        AsSkjuvning.Data.Load(nr)
     End Sub
 End Class

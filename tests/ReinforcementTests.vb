@@ -225,13 +225,13 @@ Public Class ReinforcementTests
         Assert.Equal(150, ash.Data.Delning)
         Assert.Equal(2 * Math.PI * 0.008 ^ 2 * 1000 / 150, ash.Data.Area.num, 6)
 
-        ' Zone 1 closed without storing while a paint loads zone 0: frmMain's Save(1) after it keeps zone 1.
+        ' Zone 1 closed without storing while the owner's paint on closing loads zone 0: frmMain's Save(1) after it keeps zone 1.
         ash.Data.Load(1)
         Using dlg As New dlgBygel()
             dlg.nr = 1
             dlg.AsSkjuvning = ash
             Visa(dlg)
-            ash.Data.Load(0)
+            AddHandler dlg.FormClosed, Sub() ash.Data.Load(0)
             dlg.Close()
         End Using
         ash.Data.Save(1)
