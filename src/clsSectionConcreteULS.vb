@@ -4,18 +4,13 @@ Public Class clsSectionConcreteULS
     Public AsBottom As New clsRebar_bas With {.Desc = "B500B", .fi = 0.02}
     Public Stirrup As New clsRebar_bas With {.Desc = "B500B", .fi = 0.012}
     Public Section As New clsDesignSection
-    Private m_Concrete As clsConcreteMaterial
     Private m_szSaved As String
 
-    ''' <summary>The project's concrete unless set.</summary>
-    Public Property Concrete As clsConcreteMaterial
+    ''' <summary>The project's concrete.</summary>
+    Public ReadOnly Property Concrete As clsConcreteMaterial
         Get
-            If m_Concrete Is Nothing Then Return synolorApp.Construction.ConcreteMaterial
-            Return m_Concrete
+            Return synolorApp.Construction.ConcreteMaterial
         End Get
-        Set(value As clsConcreteMaterial)
-            m_Concrete = value
-        End Set
     End Property
 
     ''' <summary>Rebar of the top (env min) or bottom (env max) face.</summary>
