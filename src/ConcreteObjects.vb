@@ -40,7 +40,7 @@ Public Class clsAlternativLista
         Set(ByVal Value As Integer)
             ' Value is a visible position and is turned into a raw slot through m_Index, while Get
             ' returns the raw slot.
-            If Value >= 0 And Value <= m_sAntalItems Then SetIndex(m_Index(Value))
+            If Value >= 0 And Value < AntalItems() Then SetIndex(m_Index(Value))
         End Set
     End Property
     ReadOnly Property Antal() As Integer
@@ -124,7 +124,7 @@ Public Class clsAlternativLista
         m_Item(i) = sz
         m_Enable(i) = True
         m_Index(i) = i
-        If i > m_sAntalItems Then m_sAntalItems = i
+        If i >= m_sAntalItems Then m_sAntalItems = i + 1
     End Sub
     Function GetItem(ByVal i As Integer) As String
         GetItem = m_Item(i)
@@ -156,7 +156,7 @@ Public Class clsAlternativLista
             IndexAllItems = m_sIndexAllItems
         End Get
         Set(ByVal Value As Integer)
-            If Value >= 0 And Value <= m_sAntalItems Then SetIndex(Value)
+            If Value >= 0 And Value < m_sAntalItems Then SetIndex(Value)
         End Set
     End Property
     WriteOnly Property AddItem() As String

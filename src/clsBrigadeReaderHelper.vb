@@ -79,19 +79,24 @@ Public Class clsBrigadeReaderHelper
             Return input
         Catch ex As Exception
             Dim tempFileName As String = IO.Path.GetTempFileName()
-            ' As a fallback, the file is read with the system default ANSI code page. Every "N/A"
-            ' in the whole text, tags included, becomes "0" before a second attempt from a temp
-            ' file. A failure in that attempt is not caught and reaches the caller.
-            Dim xmlFileAsUnicodeString As String = Text.Encoding.Default.GetString(My.Computer.FileSystem.ReadAllBytes(FileName))
+            ' As a fallback, the file is read as UTF-8, XML's default, unless a byte order mark
+            ' says otherwise. Every "N/A" in the whole text, tags included, becomes "0" before a
+            ' second attempt from a temp file, which is deleted afterwards. A failure in that
+            ' attempt is not caught and reaches the caller.
+            Dim xmlFileAsUnicodeString As String = My.Computer.FileSystem.ReadAllText(FileName)
             xmlFileAsUnicodeString = Replace(xmlFileAsUnicodeString, "N/A", "0")
             ' WriteAllText without an encoding writes UTF-8, so the temp file's encoding can
             ' differ from the original's.
             My.Computer.FileSystem.WriteAllText(tempFileName, xmlFileAsUnicodeString, False)
 
-            Using fileStream As New IO.FileStream(tempFileName, IO.FileMode.Open)
-                Dim reader As Xml.XmlReader = Xml.XmlReader.Create(fileStream)
-                input = CType(xmlSerializer.Deserialize(reader), Input)
-            End Using
+            Try
+                Using fileStream As New IO.FileStream(tempFileName, IO.FileMode.Open)
+                    Dim reader As Xml.XmlReader = Xml.XmlReader.Create(fileStream)
+                    input = CType(xmlSerializer.Deserialize(reader), Input)
+                End Using
+            Finally
+                IO.File.Delete(tempFileName)
+            End Try
 
             Return input
         End Try

@@ -286,7 +286,7 @@ Partial Public Class clsGraphics
                         Case enumGraphics.eBendingSpecification
                             Rub(xwindow, zwindow, "Bending reinforcement specification", drawObjects)
                             weight(xwindow, zwindow, scale, drawObjects)
-                            BendingReinforcementSpecGraph(xwindow, zwindow, xstart, zOffset3, 0, 0.8, m_mainxyscalegeom, drawObjects)
+                            BendingReinforcementSpecGraph(xwindow, zwindow, xstart, zstart + zOffset3, 0, 0.8, m_mainxyscalegeom, drawObjects)
                             BendingReinforcementGraph(xwindow, zwindow, xstart, zstart + zOffset3, zdh, 0.8, m_diagram, m_mainxyscalegeom, drawObjects)
                             Supports(xstart, zstart + zOffset3, False, m_mainxyscalegeom, drawObjects)
                         Case enumGraphics.eShearCurves

@@ -185,7 +185,7 @@ Public Class clsSectionForce_bas
             Me.keySectionForce.Section = i
             SectionForceList.Add(Me.keySectionForce, Me.SectionForce)
         Next
-        SetCount(keySectionForce)
+        If NoOfSections > Me.Count(0) Then SetCount(keySectionForce)
     End Sub
     Public Function Desc() As String
         Select Case Me.Type

@@ -130,7 +130,7 @@ Public Class clsSectionShearForce_bas
             keyForce.Section = i
             SectionForceList.Add(keyForce, SectionForce)
         Next
-        SetCount(keyForce)
+        If NoOfSections > count(0) Then SetCount(keyForce)
     End Sub
 
     ''' <summary>

@@ -67,6 +67,12 @@ Public Class ModelIOTests
         Assert.Equal({2, 3, 6, 5}, c.Geometry.Shapes.List(1).Nodes.ToArray())
         Assert.Equal(10.0, c.Geometry.Shapes.NodeRepresentations(5).xcoord)
         Assert.True(c.Geometry.path.isSupport(2))
+
+        ' A file with N/A is read again with N/A as 0, and a UTF-8 line name keeps its letters.
+        Dim na As String = Path.Combine(Path.GetTempPath(), "synolor-na.xml")
+        File.WriteAllText(na, File.ReadAllText(DataFile("twolines.xml")).Replace("Girder 1", "Balk Ö").Replace("<Mmax M=""0"" V=""350""/>", "<Mmax M=""N/A"" V=""350""/>"))
+        Assert.True(c.ReadSectionForceFile(na))
+        Assert.Equal("Balk Ö", clsLines.desc(0))
     End Sub
 
     <Fact>
