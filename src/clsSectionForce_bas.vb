@@ -584,7 +584,7 @@ Public Class clsSectionForce_bas
         For Each iLine As Integer In lines
             ' Only sections selected by omUtSnitt are printed, numbered from 1. The column heading
             ' is added only when PrintHeading(1) returns True.
-            For iSection = 0 To Count(iLine) - 1
+            For iSection = 0 To clsULSBending.SectionCount(Me, iLine) - 1
                 If synolorApp.Construction.Reportstd.omUtSnitt(iSection) Then
                     Me.Load(iLine, iSection, NEd, MEd, VEd, NEd_, MEd_, VEd_, "kN")
                     If synolorApp.Doc.PrintHeading(1) Then
@@ -608,7 +608,7 @@ Public Class clsSectionForce_bas
         Dim NEdmax As Single
         Dim MEdmax As Single
         Dim VEdmax As Single
-        For iSection = 0 To Count(line) - 1
+        For iSection = 0 To clsULSBending.SectionCount(Me, line) - 1
             GetDimMd(line, iSection, NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax)
             _scrd = synolorApp.Construction.Geometry.path.GetScrd(line, iSection)
             scrd.Add(_scrd)
@@ -660,7 +660,7 @@ Public Class clsSectionForce_bas
         Dim NEdmax As Single
         Dim MEdmax As Single
         Dim VEdmax As Single
-        For iSection = 0 To Count(line) - 1
+        For iSection = 0 To clsULSBending.SectionCount(Me, line) - 1
             GetDimMd(line, iSection, NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax)
             _scrd = synolorApp.Construction.Geometry.path.GetScrd(line, iSection)
             scrd.Add(_scrd)
@@ -685,7 +685,7 @@ Public Class clsSectionForce_bas
         Dim MEdmax As Single
         Dim VEdmax As Single
         For iLine = 0 To clsLines.Count - 1
-            For iSection = 0 To Me.Count(iLine) - 1
+            For iSection = 0 To clsULSBending.SectionCount(Me, iLine) - 1
                 Me.GetDimMd(iLine, iSection, NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax)
                 MaxMin(0) = Math.Min(MEdmin, MaxMin(0))
                 MaxMin(1) = Math.Max(MEdmax, MaxMin(1))

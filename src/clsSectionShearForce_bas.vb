@@ -464,7 +464,7 @@ Public Class clsSectionShearForce_bas
 
 
         For iLine = 0 To clsLines.Count - 1
-            For iSection As Int32 = 0 To count(iLine) - 1
+            For iSection As Int32 = 0 To Math.Min(count(iLine), synolorApp.Construction.CurrentReinforcment.NoOfSections) - 1
                 Load(iLine, iSection, v1, v2, v3, v4)
                 sVdmin = Math.Min(sVdmin, v3)
             Next
@@ -484,7 +484,7 @@ Public Class clsSectionShearForce_bas
 
 
         For iLine = 0 To clsLines.Count - 1
-            For iSection As Int32 = 0 To count(iLine) - 1
+            For iSection As Int32 = 0 To Math.Min(count(iLine), synolorApp.Construction.CurrentReinforcment.NoOfSections) - 1
                 Load(iLine, iSection, v1, v2, v3, v4)
                 sVdmax = Math.Max(sVdmax, v3)
             Next

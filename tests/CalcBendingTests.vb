@@ -160,6 +160,14 @@ Public Class CalcBendingTests
         Dim text = String.Join(vbLf, synolorApp.Doc.Pages.SelectMany(Function(p) p).Select(Function(l) l.Text))
         Assert.Contains("   1   3  10.00 Bot   200.0     0.0   1180", text)
         Assert.Contains("SLS, Crack width, 7.3.4", text)
+        ' Fewer sections in Basic data: the force curve and its scale keep to them.
+        c.NoOfSections.num = 2 : c.CheckModifierad(True)
+        X.Clear() : Y.Clear()
+        c.ULSBending.Force.MdCurve(enumEnvelope.max, 0, X, Y)
+        Dim mm(1) As Single
+        c.ULSBending.Force.MaxMin(mm)
+        Assert.Equal(2, X.Count)
+        Assert.True(mm(1) < 200, mm(1).ToString())
     End Sub
 
     <Fact>
