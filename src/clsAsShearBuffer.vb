@@ -334,20 +334,28 @@ Public Class clsAsShearBuffer
         Dim ftol As Single = 0.001
         ' fAsw is reset here, but fteta keeps its incoming value when no zone matches.
         fAsw = 0.0
+        Dim fAswEnd As Single = 0.0
         GetAsShearTeta = False
         For Each pair As KeyValuePair(Of AsShearKey, AsShearBufferValue) In AsShearBuffer
             Dim val As AsShearBufferValue
             val = pair.Value
-            ' Every zone covering the section within 0.001 at either end adds its area, so
-            ' overlapping zones sum. Teta comes from the last matching zone in enumeration order.
-            ' The bounds tested are the stored ones, relative to each zone's xRef.
+            ' Every zone covering the section within 0.001 at either end counts. Zones that run
+            ' past the section sum, so overlapping zones sum; of the zones that start or end at
+            ' it, only the largest area is added, so two zones that meet there are not summed.
+            ' Teta comes from the last matching zone in enumeration order. The bounds tested are
+            ' the stored ones, relative to each zone's xRef.
             If (fxkrd > val.xbeg - ftol) And (fxkrd < val.xend + ftol) Then
-                fAsw = fAsw + val.area
+                If (fxkrd < val.xbeg + ftol) Or (fxkrd > val.xend - ftol) Then
+                    fAswEnd = Math.Max(fAswEnd, val.area)
+                Else
+                    fAsw = fAsw + val.area
+                End If
                 fteta = val.teta
                 GetAsShearTeta = True
             End If
             val = New AsShearBufferValue()
         Next
+        fAsw = fAsw + fAswEnd
         Return GetAsShearTeta
     End Function
     Public Function GetAsShearDiamBeta(ByRef fxkrd As Single, ByRef fdiam As Single, ByRef fbeta As Single, ByRef fteta As Single, ByRef fAntalSkar As Single) As Boolean

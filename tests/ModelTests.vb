@@ -113,6 +113,14 @@ Public Class ModelTests
         Assert.Equal(5, sx.Count)
         Assert.Equal(1508.0F, sy(1), 0)
         Assert.Equal(0.0F, sy(2))
+        ' Zones 0..5 s150 and 5..20 s300 meet at section 1: the larger area counts there, not the sum.
+        With c.CurrentReinforcment.AsShear.Data
+            .xEnd.num = 5 : .Save(0)
+            .xBeg.num = 5 : .xEnd.num = 20 : .Delning = 300 : .Save(1)
+        End With
+        sx.Clear() : sy.Clear()
+        c.CurrentReinforcment.AsShear.GenTackKurvamm2(sx, sy)
+        Assert.Equal({1508, 1508, 754}, sy.Take(3).Select(Function(v) CInt(v)).ToArray())
     End Sub
 
     <Fact>
