@@ -159,6 +159,14 @@ Public Class DrawingTests
         Dim beam = objs.Single(Function(o) o.bGeometri)
         Assert.Equal("x = 10.00 m", c.MouseMove(beam.lxstart + 10 * c.Graphics.XYScaleMain, beam.lzstart + 3, objs))
         Assert.Equal("", c.MouseMove(1, 1, objs))
+        ' A fatigue mark after a segment without status starts at its own section (x = 5 m), not at the last mark's end.
+        c.Fatigue.StatusList.Clear()
+        For i = 0 To 4
+            c.Fatigue.StatusList.Add(New List(Of enumFatStatus))
+        Next
+        c.Fatigue.StatusList(1).Add(enumFatStatus.Status_Fat_687_NOK)
+        c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 1, objs)
+        Assert.Equal(objs.Single(Function(o) o.bGeometri).lxstart + 5 * c.Graphics.XYScaleMain, objs.Single(Function(o) o.Id = 1 AndAlso o.LineColour = enumFarg.eDeepPink).lxstart, 1)
     End Sub
 
     ' twolines.xml read with fatigue, as Section forces > Read section forces does.
