@@ -1,4 +1,4 @@
-''' <summary>Provided bending reinforcement against demand (calc.md §8, §14.4).</summary>
+''' <summary>Provided bending reinforcement against demand.</summary>
 Public Class clsAsActual
     ''' <summary>OK when provided ≥ required − 0.5 mm².</summary>
     Public Sub Report(lines As List(Of Integer), NoOfSections As Integer, Section As Object)

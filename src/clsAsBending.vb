@@ -93,7 +93,7 @@ Public Class clsAsBending
         Return pts.ToList()
     End Function
 
-    ''' <summary>Provided cover curve of side e (mm², signed; calc.md §8).</summary>
+    ''' <summary>Provided cover curve of side e (mm², signed).</summary>
     Public Sub CurveAsmm2(line As Integer, e As enumEnvelope, ByRef ScrdX As List(Of Single), ByRef AsY As List(Of Single))
         Dim bars As List(Of clsBendingList.structBar) = BarsOf(KantOf(e))
         For Each x In Points(bars, line, True)

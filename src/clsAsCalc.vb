@@ -1,6 +1,6 @@
 Imports System.Math
 
-''' <summary>Required bending As per line, section and face (calc.md §6); env min = top, max = bottom.</summary>
+''' <summary>Required bending As per line, section and face; env min = top, max = bottom.</summary>
 Public Class clsAsCalc
     ''' <summary>One result [m², m, MNm, MN]; Status an enumRebarStatusCode or enumSLSStatusCode.</summary>
     Public Class Result
@@ -98,7 +98,7 @@ Public Class clsAsCalc
         Next
     End Sub
 
-    ''' <summary>Status code of the report column (§14.3).</summary>
+    ''' <summary>Status code of the report column.</summary>
     Private Function StatusCode(s As Integer) As String
         If IsSLS Then
             Select Case CType(s, enumSLSStatusCode)
@@ -118,7 +118,7 @@ Public Class clsAsCalc
         End Select
     End Function
 
-    ''' <summary>Layer table (calc.md §14.3); nothing when no result is stored.</summary>
+    ''' <summary>Layer table; nothing when no result is stored.</summary>
     Public Sub ReportLayer(lines As List(Of Integer), NoOfSections As Integer, Section As clsDesignSection)
         If lines Is Nothing Then Return
         Dim r As Result = Nothing

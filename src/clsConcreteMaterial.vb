@@ -1,6 +1,6 @@
 Imports System.Math
 
-''' <summary>Concrete class and inputs (calc.md §15) with derived strengths [MPa]; material report.</summary>
+''' <summary>Concrete class and inputs with derived strengths [MPa]; material report.</summary>
 Public Class clsConcreteMaterial
     ''' <summary>Concrete class; fck is read from the text.</summary>
     Public Betongklass As New clsAlternativLista({"C12/15", "C16/20", "C20/25", "C25/30", "C30/37", "C35/45", "C40/50",
@@ -113,7 +113,7 @@ Public Class clsConcreteMaterial
         synolorApp.Doc.AddWrite(New String() {"A", "T50", "A"}, New Object() {szText, szValue})
     End Sub
 
-    ''' <summary>Material report (calc.md §14.2).</summary>
+    ''' <summary>Material report.</summary>
     Public Sub UtMaterial(AsTop As clsRebar_bas, AsBottom As clsRebar_bas, Stirrup As clsRebar_bas)
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         With synolorApp.Doc
@@ -154,7 +154,7 @@ Public Class clsConcreteMaterial
         End With
     End Sub
 
-    ''' <summary>SLS material block (calc.md §14.2).</summary>
+    ''' <summary>SLS material block.</summary>
     Public Sub ReportConcreteSLS()
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         With synolorApp.Doc

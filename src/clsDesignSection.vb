@@ -1,6 +1,6 @@
 Imports System.Math
 
-''' <summary>Layer data besides the rebars (calc.md §3): covers, bars per layer, max layers.</summary>
+''' <summary>Layer data besides the rebars: covers, bars per layer, max layers.</summary>
 Public Class clsDesignSection
     ''' <summary>Cover to the stirrups, top / bottom [m].</summary>
     Public cTop As New clsFlyttal(0, 0.2, "0.000", 0.04)

@@ -27,12 +27,12 @@ Partial Public Class clsGraphics
     ''' <summary>
     ''' Pixels per beam length unit, set by every Create call and by MainWindow_xz.
     ''' </summary>
-    Private m_mainxyscalegeom As Single 'OK
-    Private m_diagram As enumGraphics 'OK
+    Private m_mainxyscalegeom As Single
+    Private m_diagram As enumGraphics
     ''' <summary>
     ''' Diagrams in print order. Page n is entry n - 1.
     ''' </summary>
-    Private m_Lista As New List(Of enumGraphics) 'OK
+    Private m_Lista As New List(Of enumGraphics)
     ''' <summary>
     ''' Section count cached from the current reinforcement at the start of Create or CreateMain.
     ''' </summary>

@@ -1,6 +1,6 @@
 Imports System.Math
 
-''' <summary>SLS stress limitation (7.2, calc.md §10): σs ≤ 0.8 fyk, σc ≤ 0.6 fck at XD/XS edges.</summary>
+''' <summary>SLS stress limitation (7.2): σs ≤ 0.8 fyk, σc ≤ 0.6 fck at XD/XS edges.</summary>
 Public Class clsSLSCrackControl
     Public Force As New clsSectionForce_bas(enumSectionForceType.SLSCrackControl)
     ''' <summary>Effective creep coefficient φeff.</summary>
@@ -95,7 +95,7 @@ Public Class clsSLSCrackControl
         Return r
     End Function
 
-    ''' <summary>Stress table (calc.md §14.6).</summary>
+    ''' <summary>Stress table.</summary>
     Public Sub Report(lines As List(Of Integer), NoOfSections As Integer)
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         Dim head1 As String = If(sv, "Linj Sn Kant", "Line Sec Edg") & "     MEd     NEd  sig,s 0.8fyk  sig,c 0.6fck  St"

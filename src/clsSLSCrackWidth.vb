@@ -1,6 +1,6 @@
 Imports System.Math
 
-''' <summary>SLS crack width (7.3.4, calc.md §11): per face the least As with wk ≤ wkmax.</summary>
+''' <summary>SLS crack width (7.3.4): per face the least As with wk ≤ wkmax.</summary>
 Public Class clsSLSCrackWidth
     Public Force As New clsSectionForce_bas(enumSectionForceType.SLSCrackWidth)
     Public AsCalc As New clsAsCalc(True)
@@ -146,7 +146,7 @@ Public Class clsSLSCrackWidth
         Return If(bar.Desc = "SS260S", 1.6F, 0.8F)
     End Function
 
-    ''' <summary>Crack-width table (calc.md §14.7).</summary>
+    ''' <summary>Crack-width table.</summary>
     Public Sub Report(lines As List(Of Integer), NoOfSections As Integer)
         Dim sv As Boolean = clsfrm.CurrentLanguage = enumLanguage.Sv
         Dim sls As clsSectionConcreteSLS = synolorApp.Construction.DimConcreteSLS

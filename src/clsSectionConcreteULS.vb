@@ -1,4 +1,4 @@
-''' <summary>Section data of the ULS calculation (calc.md §3): rebars, concrete, layer data.</summary>
+''' <summary>Section data of the ULS calculation: rebars, concrete, layer data.</summary>
 Public Class clsSectionConcreteULS
     Public AsTop As New clsRebar_bas With {.Desc = "B500B", .fi = 0.02}
     Public AsBottom As New clsRebar_bas With {.Desc = "B500B", .fi = 0.02}

@@ -1,6 +1,6 @@
 Imports System.Math
 
-''' <summary>ULS bending design (6.1, calc.md §5) and the shift rule curve (9.2.1.3(2)).</summary>
+''' <summary>ULS bending design (6.1) and the shift rule curve (9.2.1.3(2)).</summary>
 Public Class clsULSBending
     Public Force As New clsSectionForce_bas(enumSectionForceType.ULSBending)
     Public AsCalc As New clsAsCalc
@@ -33,7 +33,7 @@ Public Class clsULSBending
         Next
     End Sub
 
-    ''' <summary>As of face env for M [MNm], N [MN], repeated until the layer count repeats (§4.3).</summary>
+    ''' <summary>As of face env for M [MNm], N [MN], repeated until the layer count repeats.</summary>
     Public Shared Function CalcFace(sc As clsSectionCalc, env As enumEnvelope, M As Single, N As Single,
             uls As clsSectionConcreteULS, mat As clsConcreteMaterial, bSlab As Boolean) As clsAsCalc.Result
         Dim bBottomT As Boolean = (env = enumEnvelope.max)
