@@ -6,15 +6,15 @@ Public Class dlgGrunddata
     Private ToolTipText As New ToolTip
     Private m_Status As enumDialogStatus
 
-    Private Sub dlgGrunddataBro11_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub dlgGrunddata_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Tooltips
         ToolTipText.AutomaticDelay = 250
         ToolTipText.SetToolTip(chkGeometri, "Varierande tvärsnitt eller koordinater")
 
     End Sub
 
-    Private Sub dlgGrunddataBro11_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        basSynolorApp.synolorApp.frm.SetOkAndBackaButton(OKButton, btnBacka, Nothing)
+    Private Sub dlgGrunddata_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+        synolorApp.frm.SetOkAndBackaButton(OKButton, btnBacka, Nothing)
         chkSLSCrackControl.Checked = synolorApp.Construction.omSLSCrackControl.Value
         chkSLSCrackWidth.Checked = synolorApp.Construction.omSLSCrackWidth.Value
         chkFatigue.Checked = synolorApp.Construction.omFatigue.Value
@@ -27,11 +27,11 @@ Public Class dlgGrunddata
     End Sub
   
     
-    Private Sub edtAntalSnitt_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles edtNoOfSections.Validating
+    Private Sub edtNoOfSections_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles edtNoOfSections.Validating
         ' The box shows whatever Validate returns, so the typed text may be replaced.
         edtNoOfSections.Text = synolorApp.Construction.NoOfSections.Validate(edtNoOfSections.Text, e.Cancel)
     End Sub
-    Private Sub edtLengd_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles edtLength.Validating
+    Private Sub edtLength_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles edtLength.Validating
         edtLength.Text = synolorApp.Construction.Length.Validate(edtLength.Text, e.Cancel)
     End Sub
 

@@ -77,7 +77,7 @@ Public Class dlgKrafterSkjuv
         GetDataFromGrid()
     End Sub
 
-    Private Sub dlgKrafterSkjuvBro11_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub dlgKrafterSkjuv_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         ' The grid needs its rows and columns before data can be written to it.
         Grid_Init()

@@ -139,7 +139,7 @@ Public Class frmMain
         EnableMenus()
     End Sub
 
-    Private Sub mnuArkiv_OpenFil_Click(sender As System.Object, e As System.EventArgs) Handles mnuArkiv_Open.Click
+    Private Sub mnuArkiv_Open_Click(sender As System.Object, e As System.EventArgs) Handles mnuArkiv_Open.Click
         OpenFile()
     End Sub
 
@@ -184,12 +184,12 @@ Public Class frmMain
     Private Sub Guiden()
         Dim dialogStatus As enumDialogStatus
 
-        Dim drawIndex = 1
+        Dim stepIndex = 1
         synolorApp.frm.BeginGuide()
         ' Steps run from 1 to 5. Previous on step 1 or Next on step 5 moves the index out of range
         ' and ends the guide. Any other status shows the same step again.
-        While (drawIndex > 0 And drawIndex < 6)
-            Select Case drawIndex
+        While (stepIndex > 0 And stepIndex < 6)
+            Select Case stepIndex
                 Case 1
                     synolorApp.frm.ShowDlgModal(Me, dlgGrunddata)
                     dialogStatus = dlgGrunddata.Status
@@ -220,9 +220,9 @@ Public Class frmMain
 
             Select Case dialogStatus
                 Case enumDialogStatus.ePrevious
-                    drawIndex -= 1
+                    stepIndex -= 1
                 Case enumDialogStatus.eNext
-                    drawIndex += 1
+                    stepIndex += 1
                 Case enumDialogStatus.eBreak
                     Exit While
             End Select
@@ -249,7 +249,7 @@ Public Class frmMain
                 Guiden()
 
             Case buttonGenerateRebars.Name
-                mnuGenAsBojning()
+                GenAsBojning()
                 Modifierad()
 
             Case buttonArrangeRebars.Name
@@ -274,9 +274,9 @@ Public Class frmMain
         End Select
     End Sub
 
-    Private Sub mnuGenAsBojning()
+    Private Sub GenAsBojning()
         If synolorApp.Construction.Valid Then
-            dlgGenAsBojning.asbojning = synolorApp.Construction.CurrentReinforcment.AsBending
+            dlgGenAsBojning.AsBojning = synolorApp.Construction.CurrentReinforcment.AsBending
             synolorApp.frm.ShowDlgModal(Me, dlgGenAsBojning)
 
             ' The diagram opens only when the dialog actually generated bars.
@@ -355,7 +355,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuSectionForces_ULS_Bending_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_ULS_Bending.Click
-        dlgSectionForces.force = synolorApp.Construction.ULSBending.Force
+        dlgSectionForces.Force = synolorApp.Construction.ULSBending.Force
         synolorApp.frm.ShowDlgModal(Me, dlgSectionForces)
         Modifierad()
     End Sub
@@ -366,49 +366,49 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuSectionForces_SLS_CrackControl_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_SLS_CrackControl.Click
-        dlgSectionForces.force = synolorApp.Construction.SLSCrackControl.Force
+        dlgSectionForces.Force = synolorApp.Construction.SLSCrackControl.Force
         synolorApp.frm.ShowDlgModal(Me, dlgSectionForces)
         Modifierad()
     End Sub
 
     Private Sub mnuSectionForces_SLS_CrackWidth_Bending_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_SLS_CrackWidth_Bending.Click
-        dlgSectionForces.force = synolorApp.Construction.SLSCrackWidth.Force
+        dlgSectionForces.Force = synolorApp.Construction.SLSCrackWidth.Force
         synolorApp.frm.ShowDlgModal(Me, dlgSectionForces)
         Modifierad()
     End Sub
 
     Private Sub mnuSectionForces_Fatigue_Bending_Permanent_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_Fatigue_Bending_Permanent.Click
-        dlgSectionForces.force = synolorApp.Construction.Fatigue.PermBending
+        dlgSectionForces.Force = synolorApp.Construction.Fatigue.PermBending
         synolorApp.frm.ShowDlgModal(Me, dlgSectionForces)
         Modifierad()
     End Sub
 
     Private Sub mnuSectionForces_Fatigue_Bending_Variabel_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_Fatigue_Bending_Variabel.Click
-        dlgSectionForces.force = synolorApp.Construction.Fatigue.VarBending
+        dlgSectionForces.Force = synolorApp.Construction.Fatigue.VarBending
         synolorApp.frm.ShowDlgModal(Me, dlgSectionForces)
         Modifierad()
     End Sub
 
     Private Sub mnuSectionForces_Fatigue_Bending_Cyclic_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_Fatigue_Bending_Cyclic.Click
-        dlgSectionForces.force = synolorApp.Construction.Fatigue.CyclicBending
+        dlgSectionForces.Force = synolorApp.Construction.Fatigue.CyclicBending
         synolorApp.frm.ShowDlgModal(Me, dlgSectionForces)
         Modifierad()
     End Sub
 
     Private Sub mnuSectionForces_Fatigue_Shear_Permanent_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_Fatigue_Shear_Permanent.Click
-        dlgSectionForces.force = synolorApp.Construction.Fatigue.PermShear
+        dlgSectionForces.Force = synolorApp.Construction.Fatigue.PermShear
         synolorApp.frm.ShowDlgModal(Me, dlgSectionForces)
         Modifierad()
     End Sub
 
     Private Sub mnuSectionForces_Fatigue_Shear_Variabel_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_Fatigue_Shear_Variabel.Click
-        dlgSectionForces.force = synolorApp.Construction.Fatigue.VarShear
+        dlgSectionForces.Force = synolorApp.Construction.Fatigue.VarShear
         synolorApp.frm.ShowDlgModal(Me, dlgSectionForces)
         Modifierad()
     End Sub
 
     Private Sub mnuSectionForces_Fatigue_Shear_Cyclic_Click(sender As System.Object, e As System.EventArgs) Handles mnuSectionForces_Fatigue_Shear_Cyclic.Click
-        dlgSectionForces.force = synolorApp.Construction.Fatigue.CyclicShear
+        dlgSectionForces.Force = synolorApp.Construction.Fatigue.CyclicShear
         synolorApp.frm.ShowDlgModal(Me, dlgSectionForces)
         Modifierad()
     End Sub
@@ -443,7 +443,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub mnuResults_Shear_Report_Click(sender As System.Object, e As System.EventArgs) Handles mnuResults_Report.Click
+    Private Sub mnuResults_Report_Click(sender As System.Object, e As System.EventArgs) Handles mnuResults_Report.Click
         PreViewReport()
     End Sub
 
