@@ -1,8 +1,7 @@
-Imports System.Windows.Forms
 Public Class dlgInstAsDiagram
 
     Private Sub dlgInstAsDiagram_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.OKButton.Text = basSynolorApp.synolorApp.frm.OKButtonCaptionStang()
+        Me.OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
         btnVisa.Visible = False
     End Sub
     ''' <summary>
@@ -10,11 +9,11 @@ Public Class dlgInstAsDiagram
     ''' shown again keeps its checkbox states instead of rereading the settings.
     ''' </summary>
     Private Sub dlgInstAsDiagram_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        chkULSBendingCurves.Checked = basSynolorApp.synolorApp.Construction.Graphics.ifULSBendingCurves.Value
-        chkULSBendingActingCurves.Checked = basSynolorApp.synolorApp.Construction.Graphics.ifULSBendingActingCurves.Value
-        chkSLSBendingCurves.Checked = basSynolorApp.synolorApp.Construction.Graphics.ifSLSBendingCurves.Value
-        chkTackKurvor.Checked = basSynolorApp.synolorApp.Construction.Graphics.isBendingCoverCurve.Value
-        chkShowAso.Checked = basSynolorApp.synolorApp.Construction.Graphics.ifShowAso.Value
+        chkULSBendingCurves.Checked = synolorApp.Construction.Graphics.ifULSBendingCurves.Value
+        chkULSBendingActingCurves.Checked = synolorApp.Construction.Graphics.ifULSBendingActingCurves.Value
+        chkSLSBendingCurves.Checked = synolorApp.Construction.Graphics.ifSLSBendingCurves.Value
+        chkTackKurvor.Checked = synolorApp.Construction.Graphics.isBendingCoverCurve.Value
+        chkShowAso.Checked = synolorApp.Construction.Graphics.ifShowAso.Value
     End Sub
 
     ''' <summary>
@@ -31,11 +30,11 @@ Public Class dlgInstAsDiagram
     End Sub
 
     Private Sub GetDataFromGui()
-        basSynolorApp.synolorApp.Construction.Graphics.ifULSBendingCurves.Value = chkULSBendingCurves.Checked
-        basSynolorApp.synolorApp.Construction.Graphics.ifULSBendingActingCurves.Value = chkULSBendingActingCurves.Checked
-        basSynolorApp.synolorApp.Construction.Graphics.ifSLSBendingCurves.Value = chkSLSBendingCurves.Checked
-        basSynolorApp.synolorApp.Construction.Graphics.isBendingCoverCurve.Value = chkTackKurvor.Checked
-        basSynolorApp.synolorApp.Construction.Graphics.ifShowAso.Value = chkShowAso.Checked
+        synolorApp.Construction.Graphics.ifULSBendingCurves.Value = chkULSBendingCurves.Checked
+        synolorApp.Construction.Graphics.ifULSBendingActingCurves.Value = chkULSBendingActingCurves.Checked
+        synolorApp.Construction.Graphics.ifSLSBendingCurves.Value = chkSLSBendingCurves.Checked
+        synolorApp.Construction.Graphics.isBendingCoverCurve.Value = chkTackKurvor.Checked
+        synolorApp.Construction.Graphics.ifShowAso.Value = chkShowAso.Checked
     End Sub
 
 End Class

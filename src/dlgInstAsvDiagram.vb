@@ -1,15 +1,14 @@
-Imports System.Windows.Forms
 Public Class dlgInstAsvDiagram
     Private bAsvVdVcDiagram As Boolean
 
     Private Sub dlgInstAsvDiagram_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.OKButton.Text = basSynolorApp.synolorApp.frm.OKButtonCaptionStang()
+        Me.OKButton.Text = synolorApp.frm.OKButtonCaptionStang()
         btnVisa.Visible = False
     End Sub
 
     Private Sub dlgInstAsvDiagram_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        chkSkjuvLinjer.Checked = basSynolorApp.synolorApp.Construction.Graphics.ifULSShearCurves.Value
-        chkSkjuvTackKurva.Checked = basSynolorApp.synolorApp.Construction.Graphics.isShearCoverCurve.Value
+        chkSkjuvLinjer.Checked = synolorApp.Construction.Graphics.ifULSShearCurves.Value
+        chkSkjuvTackKurva.Checked = synolorApp.Construction.Graphics.isShearCoverCurve.Value
     End Sub
 
     ''' <summary>
@@ -37,8 +36,8 @@ Public Class dlgInstAsvDiagram
 
 
     Private Sub GetGuiData()
-        basSynolorApp.synolorApp.Construction.Graphics.ifULSShearCurves.Value = chkSkjuvLinjer.Checked
-        basSynolorApp.synolorApp.Construction.Graphics.isShearCoverCurve.Value = chkSkjuvTackKurva.Checked
+        synolorApp.Construction.Graphics.ifULSShearCurves.Value = chkSkjuvLinjer.Checked
+        synolorApp.Construction.Graphics.isShearCoverCurve.Value = chkSkjuvTackKurva.Checked
     End Sub
 
 End Class

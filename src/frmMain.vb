@@ -500,7 +500,6 @@ Public Class frmMain
         Me.mnuResults_Bending_ReinforcementSpecification.Enabled = enable
         Me.mnuResults_Shear_DesignForces.Enabled = enable
         Me.mnuResults_Shear_Reinforcement.Enabled = enable
-        Me.mnuResults_Shear_Reinforcement.Enabled = enable
         Me.mnuResults_Shear_ReinforcementSketch.Enabled = enable
         ' Fatigue results also need valid fatigue data.
         Me.mnuResults_Fatigue_ReinforcementDSigmast.Enabled = enable And synolorApp.Construction.Fatigue.Valid()
@@ -522,7 +521,6 @@ Public Class frmMain
         Me.mnuSectionForces_ULS_Shear.Enabled = enable
         Me.mnuSectionForces_SLS_CrackControl.Enabled = synolorApp.Construction.SLSCrackControl.Valid()
         Me.mnuSectionForces_SLS_CrackWidth_Bending.Enabled = enable
-        Me.mnuSectionForces_SLS_CrackControl.Enabled = synolorApp.Construction.SLSCrackControl.Valid()
 
         Me.mnuSectionForces_Fatigue.Enabled = synolorApp.Construction.omFatigue.Value
         ' Support reduction is offered only when at least one reduction exists.
