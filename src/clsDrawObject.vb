@@ -278,7 +278,7 @@ Public Class clsDrawObject
                     g.FillRectangle(clsColour.GetBrush(LineColour), 0, r + 0.2F * ts, 2 * ts, 0.6F * ts)
                     SkrivText(g, font, Brushes.Black, m_label, 2.5F * ts, r + 0.5F * ts, enumAlignHorizontalText.eLeft, enumAlignVerticalText.eMiddle)
                 Case enumKind.eLegendRam
-                    Dim w As Single = TextBox(g, font, m_label).Width
+                    Dim w As Single = MeasureText(g, font, m_label).Width
                     g.DrawRectangle(pen, -0.5F * ts, -0.25F * ts, 3.5F * ts + w, (m_n + 1) * 1.5F * ts + 0.5F * ts)
                 Case enumKind.eZaxel
                     Linjer(g, pen, New PointF(0, 0), New PointF(0, -m_len * m_skala))
@@ -307,7 +307,7 @@ Public Class clsDrawObject
 
     Private Sub SkrivText(g As Graphics, font As Font, brush As Brush, s As String, x As Single, z As Single, ah As enumAlignHorizontalText, av As enumAlignVerticalText)
         If String.IsNullOrEmpty(s) Then Return
-        Dim sz As SizeF = TextBox(g, font, s)
+        Dim sz As SizeF = MeasureText(g, font, s)
         Select Case ah
             Case enumAlignHorizontalText.eCenter : x -= sz.Width / 2
             Case enumAlignHorizontalText.eRight : x -= sz.Width
@@ -332,11 +332,11 @@ Public Class clsDrawObject
 
     Private Shared Function TextPath(font As Font, s As String) As Drawing2D.GraphicsPath
         Dim gp As New Drawing2D.GraphicsPath()
-        gp.AddString(s, font.FontFamily, CInt(FontStyle.Regular), font.Size, New PointF(0, 0), StringFormat.GenericDefault)
+        gp.AddString(s, font.FontFamily, FontStyle.Regular, font.Size, New PointF(0, 0), StringFormat.GenericDefault)
         Return gp
     End Function
 
-    Private Function TextBox(g As Graphics, font As Font, s As String) As SizeF
+    Private Function MeasureText(g As Graphics, font As Font, s As String) As SizeF
         If Not m_bTextPath Then Return g.MeasureString(s, font)
         Dim ff As FontFamily = font.FontFamily
         Using gp As Drawing2D.GraphicsPath = TextPath(font, s)

@@ -85,65 +85,65 @@ Partial Public Class clsGraphics
     ''' the same length.
     ''' </summary>
     Public Sub InitDiagram()
-        Dim m_ListPageNumbers As New List(Of Integer)
-        Dim countPage As Integer = 0 'Blr nytt diagram fr varje nytt diagram
-        m_Lista.Clear() 'nollstllas i init diagram
+        Dim lstPageNumbers As New List(Of Integer)
+        Dim countPage As Integer = 0 'Blir nytt diagram för varje nytt diagram
+        m_Lista.Clear() 'nollställas i init diagram
         ' The three plan-view amount pages are listed only while the geometry is valid. All other
         ' pages depend only on their own flag.
         If (synolorApp.Construction.Geometry.Valid And ifBendingAmount_min.Value) Then
             countPage += 1
             m_Lista.Add(enumGraphics.eBendingAmount_min)
-            m_ListPageNumbers.Add(countPage)
+            lstPageNumbers.Add(countPage)
         End If
         If (synolorApp.Construction.Geometry.Valid And ifBendingAmount_max.Value) Then
             countPage += 1
             m_Lista.Add(enumGraphics.eBendingAmount_max)
-            m_ListPageNumbers.Add(countPage)
+            lstPageNumbers.Add(countPage)
         End If
         If (synolorApp.Construction.Geometry.Valid And ifShearAmount.Value) Then
             countPage += 1
             m_Lista.Add(enumGraphics.eShearAmount)
-            m_ListPageNumbers.Add(countPage)
+            lstPageNumbers.Add(countPage)
         End If
         If ifULS_MEd.Value Then
             countPage += 1
             m_Lista.Add(enumGraphics.eMomentGraph)
-            m_ListPageNumbers.Add(countPage)
+            lstPageNumbers.Add(countPage)
         End If
         If ifULSBendingDemand.Value Then
             countPage += 1
             m_Lista.Add(enumGraphics.eBendingDemand)
-            m_ListPageNumbers.Add(countPage)
+            lstPageNumbers.Add(countPage)
         End If
         If ifULSBendingSpecification.Value Then
             countPage += 1
             m_Lista.Add(enumGraphics.eBendingSpecification)
-            m_ListPageNumbers.Add(countPage)
+            lstPageNumbers.Add(countPage)
         End If
         If (ifULSShear.Value) Then
             countPage += 1
             m_Lista.Add(enumGraphics.eShearCurves)
-            m_ListPageNumbers.Add(countPage)
+            lstPageNumbers.Add(countPage)
         End If
         If (ifULSShearDemand.Value) Then
             countPage += 1
             m_Lista.Add(enumGraphics.eShearDemand)
-            m_ListPageNumbers.Add(countPage)
+            lstPageNumbers.Add(countPage)
         End If
         If (ifFatigueSst.Value) Then
             countPage += 1
             m_Lista.Add(enumGraphics.eFatigueSst)
-            m_ListPageNumbers.Add(countPage)
+            lstPageNumbers.Add(countPage)
         End If
         ' The page numbers go to the base class. They must match m_Lista entry for entry, because
         ' the printer branch of Create reads m_Lista by pageNumber.
-        PageNumbers = m_ListPageNumbers
+        PageNumbers = lstPageNumbers
     End Sub
     ''' <summary>
     ''' Replaces the print list with one diagram on page 1.
     ''' </summary>
     Sub SetOneDiagram(ByVal diagram As enumGraphics)
-        m_Lista.Clear() 'nollstllas i init diagram
+        m_Lista.Clear() 'nollställas i init diagram
         m_Lista.Add(diagram)
         PageNumbers = New List(Of Integer) From {1}
     End Sub
@@ -179,7 +179,6 @@ Partial Public Class clsGraphics
         If (Valid(xwindow, zwindow) And synolorApp.Construction.CurrentReinforcment IsNot Nothing) Then
             ' Vertical baselines as fractions of the window height. For zwindow 600 they are 510,
             ' 480, 330, 300 and 240.
-            Dim zOffset0 As Integer = Math.Round(zwindow * 0.85)
             Dim zOffset1 As Integer = Math.Round(zwindow * 0.8)
             Dim zOffset2 As Integer = Math.Round(zwindow * 0.55)
             Dim zOffset3 As Integer = Math.Round(zwindow * 0.5)
@@ -261,7 +260,7 @@ Partial Public Class clsGraphics
                     ' m_Lista is 0-based and pageNumber is 1-based, so page n draws m_Lista(n -
                     ' 1). InitDiagram or SetOneDiagram must fill the list first, and pageNumber
                     ' must lie between 1 and m_Lista.Count, or this lookup throws.
-                    Select Case m_Lista.Item(pageNumber - 1) 'Nr p ett diagram i listan pageNumber
+                    Select Case m_Lista.Item(pageNumber - 1) 'Nr på ett diagram i listan pageNumber
                         Case enumGraphics.eBendingAmount_min
                             Rub(xwindow, zwindow, "Bending reinforcement min requirement", drawObjects)
                             BendingAmount(xwindow, zwindow, xstart, zstart, False, drawObjects)
@@ -359,15 +358,13 @@ Partial Public Class clsGraphics
 
         n += 1
         xy(0, n) = 0 : xy(1, n) = 0 'Endpunkt ursprung
-        Dim dr As clsDrawObject = Nothing
-        dr = New clsDrawObject
+        Dim dr As New clsDrawObject
         dr.xstartpaper = xstart
         dr.zstartpaper = zstart
         dr.Geometri(1, xyscalegeom, xy, n, False)
         dr.FillColour = enumFarg.eGrey
         drawObjects.Add(dr)
-        '********Hjlpboxar********
-        dr = Nothing
+        '********Hjälpboxar********
         dr = New clsDrawObject
         dr.xstartpaper = xstart
         If bAtBottom Then
@@ -388,12 +385,11 @@ Partial Public Class clsGraphics
         lstScrd.Clear()
         lstNexc.Clear()
 
-        For i = 0S To (CurrentNoOfSections - 1)
+        For i = 0 To CurrentNoOfSections - 1
             synolorApp.Construction.Geometry.path.Load(i)
             lstScrd.Add(synolorApp.Construction.Geometry.path.scrd.num)
             lstNexc.Add(synolorApp.Construction.Geometry.path.huk.num)
         Next
-        dr = Nothing
         dr = New clsDrawObject
         dr.xstartpaper = xstart
         dr.zstartpaper = zstart
@@ -403,14 +399,13 @@ Partial Public Class clsGraphics
         '********Nexcentricitet*******
         lstScrd.Clear()
         lstNexc.Clear()
-        For i = 0S To (CurrentNoOfSections - 1)
+        For i = 0 To CurrentNoOfSections - 1
             synolorApp.Construction.Geometry.path.Load(i)
             lstScrd.Add(synolorApp.Construction.Geometry.path.scrd.num)
             ' Nexc is negated before plotting, while huk above is plotted as it is.
             lstNexc.Add(-synolorApp.Construction.Geometry.path.Nexc.num)
         Next
 
-        dr = Nothing
         dr = New clsDrawObject
         dr.xstartpaper = xstart
         dr.zstartpaper = zstart
@@ -437,8 +432,7 @@ Partial Public Class clsGraphics
                 Dim scrd_n As Single = synolorApp.Construction.Geometry.path.scrd.num
 
                 If synolorApp.Construction.Fatigue.StatusList(i - 1).Count > 0 Then
-                    Dim dr As clsDrawObject = Nothing
-                    dr = New clsDrawObject
+                    Dim dr As New clsDrawObject
                     dr.xstartpaper = xstart + scrd * xyscalegeom
                     dr.zstartpaper = zstart - 5
                     dr.Linje(xyscalegeom, scrd_n - scrd)
@@ -459,7 +453,7 @@ Partial Public Class clsGraphics
         Dim n As Integer = 0
         ' n counts supports only, so the labels run 0, 1, 2 over the supports, whatever section
         ' numbers they sit at.
-        For i = 0S To (CurrentNoOfSections - 1)
+        For i = 0 To CurrentNoOfSections - 1
             synolorApp.Construction.Geometry.path.Load(i)
             If synolorApp.Construction.Geometry.path.isSupport(i) Then
                 Dim dr As New clsDrawObject
@@ -621,7 +615,6 @@ Partial Public Class clsGraphics
         ' A cross marks each section position on the axis.
         For i = 0 To (CurrentNoOfSections - 1)
             synolorApp.Construction.Geometry.path.Load(i)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -632,8 +625,6 @@ Partial Public Class clsGraphics
             dr.Kryss()
             drawObjects.Add(dr)
         Next
-        Dim str As String = ""
-        str = "Brott"
 
         ' Legend text is 12 output units high over scale. Its x is 100 units left of the right
         ' edge, in paper units.
@@ -681,8 +672,8 @@ Partial Public Class clsGraphics
             dr.zstartpaper = zstart
             dr.LineColour = enumFarg.eBlack
             dr.TextSize = TextSizeAxel
-            dr.DiagramTyp = enumDiagramTyp.emoment '9
-            dr.Zaxel(skala.Skala, skala.TicMin, skala.lengdMin)
+            dr.DiagramTyp = enumDiagramTyp.emoment
+            dr.Zaxel(skala.Skala, skala.TicMin, skala.LengdMin)
             drawObjects.Add(dr)
         End If
         If skala.MaxAxel Then
@@ -693,8 +684,8 @@ Partial Public Class clsGraphics
             dr.zstartpaper = zstart
             dr.LineColour = enumFarg.eBlack
             dr.TextSize = TextSizeAxel
-            dr.DiagramTyp = enumDiagramTyp.emoment '9
-            dr.Zaxel(skala.Skala, skala.TicMax, skala.lengdMax)
+            dr.DiagramTyp = enumDiagramTyp.emoment
+            dr.Zaxel(skala.Skala, skala.TicMax, skala.LengdMax)
             drawObjects.Add(dr)
         End If
         '}*
@@ -712,7 +703,6 @@ Partial Public Class clsGraphics
         ' % of the window height from zstart. With zstart 0 and zwindow 500 it is 400.
         Dim zdh As Single = (zstart + zwindow * 0.8)  'Flyttad
         Dim maxValue(0) As Single
-        Dim FatInitSst As Single = synolorApp.Construction.Fatigue.Lambda_s_span.num
         ' The scale uses the largest Sst of the whole fatigue model, so every line and envelope is
         ' drawn on one common scale.
         maxValue(0) = synolorApp.Construction.Fatigue.GetMaxSst
@@ -726,7 +716,7 @@ Partial Public Class clsGraphics
             ' max being the ends of an ordered range.
             For env = enumEnvelope.min To enumEnvelope.max
 
-                'DeltaSigma(creep + shrinkage)
+                'fst
                 Scrd.Clear() 'Aktiv parameter i FatigueSst set
                 reinfForceY.Clear()
                 ' KurvaSst is state on the Fatigue object that selects which curve GetPunkterSst
@@ -734,7 +724,6 @@ Partial Public Class clsGraphics
                 ' and envelope: the max delta, Sst1, Sst2 and DeltaSst, in that order.
                 synolorApp.Construction.Fatigue.KurvaSst = enumKurvaSst.eMaxDeltaFst
                 synolorApp.Construction.Fatigue.GetPunkterSst(line, CurrentNoOfSections, env, FatSst, Scrd, reinfForceY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -751,7 +740,6 @@ Partial Public Class clsGraphics
                 reinfForceY.Clear()
                 synolorApp.Construction.Fatigue.KurvaSst = enumKurvaSst.eSst1
                 synolorApp.Construction.Fatigue.GetPunkterSst(line, CurrentNoOfSections, env, FatSst, Scrd, reinfForceY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -770,7 +758,6 @@ Partial Public Class clsGraphics
                 reinfForceY.Clear()
                 synolorApp.Construction.Fatigue.KurvaSst = enumKurvaSst.eSst2
                 synolorApp.Construction.Fatigue.GetPunkterSst(line, CurrentNoOfSections, env, FatSst, Scrd, reinfForceY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -783,12 +770,11 @@ Partial Public Class clsGraphics
                 End If
                 dr.Diagram(enumDiagramTyp.ez, xyscalegeom, skala.Skala, Scrd, reinfForceY)
                 drawObjects.Add(dr)
-                'fst
+                'delta Sigma,st
                 Scrd.Clear()
                 reinfForceY.Clear()
                 synolorApp.Construction.Fatigue.KurvaSst = enumKurvaSst.eDeltaSst
                 synolorApp.Construction.Fatigue.GetPunkterSst(line, CurrentNoOfSections, env, FatSst, Scrd, reinfForceY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -800,7 +786,6 @@ Partial Public Class clsGraphics
             Next
         Next
         '*{
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -811,9 +796,8 @@ Partial Public Class clsGraphics
         drawObjects.Add(dr)
         '}*
         '*Kryss
-        For i = 0S To (CurrentNoOfSections - 1)
+        For i = 0 To CurrentNoOfSections - 1
             synolorApp.Construction.Geometry.path.Load(i)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -823,14 +807,12 @@ Partial Public Class clsGraphics
             dr.Kryss()
             drawObjects.Add(dr)
         Next
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
         dr.PappersRam(xwindow, zwindow)
         drawObjects.Add(dr)
         If skala.MinAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -838,11 +820,10 @@ Partial Public Class clsGraphics
             dr.zstartpaper = zdh
             dr.LineColour = enumFarg.eBlack
             dr.TextSize = TextSizeAxel
-            dr.Zaxel(skala.Skala, skala.TicMin, skala.lengdMin)
+            dr.Zaxel(skala.Skala, skala.TicMin, skala.LengdMin)
             drawObjects.Add(dr)
         End If
         If skala.MaxAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -850,21 +831,18 @@ Partial Public Class clsGraphics
             dr.zstartpaper = zdh
             dr.LineColour = enumFarg.eBlack
             dr.TextSize = TextSizeAxel
-            dr.Zaxel(skala.Skala, skala.TicMax, skala.lengdMax)
+            dr.Zaxel(skala.Skala, skala.TicMax, skala.LengdMax)
             drawObjects.Add(dr)
         End If
 
 
         '*Legend
-        Dim str As String = ""
-        str = "delta Sigma,st"
 
         Dim a As Single = 12 / scale
         Dim b As Single = (xwindow - 150) / scale
         Dim d As Double = zwindow * 0.03 ' textizeaxel fixat zstart
         Dim n As Int16 = 0
         Do
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -877,7 +855,7 @@ Partial Public Class clsGraphics
                 Case 1
                     dr.LineColour = enumFarg.eGreen : dr.Legend(n, "Sigma,st bottom")
                 Case 2
-                    dr.LineColour = enumFarg.eRed : dr.Legend(n, str)
+                    dr.LineColour = enumFarg.eRed : dr.Legend(n, "delta Sigma,st")
                 Case 3
                     dr.LineColour = enumFarg.eBlack : dr.Legend(n, "fst")
                 Case 4
@@ -982,7 +960,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             AsY.Clear()
             synolorApp.Construction.CurrentReinforcment.AsBending.CurveAsomm2(synolorApp.Construction.CurrentReinforcment.Lines.current, enumEnvelope.min, ScrdX, AsY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -995,7 +972,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             AsY.Clear()
             synolorApp.Construction.CurrentReinforcment.AsBending.CurveAsomm2(synolorApp.Construction.CurrentReinforcment.Lines.current, enumEnvelope.max, ScrdX, AsY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1006,16 +982,14 @@ Partial Public Class clsGraphics
             dr.Diagram(enumDiagramTyp.eas2, xyscalegeom, skala.Skala, ScrdX, AsY)
             drawObjects.Add(dr)
         End If
-        dr = Nothing
         dr = New clsDrawObject
         dr.xwindow = xwindow
         dr.PixelPerPappersmm = Pixelmm
         dr.PappersRam(xwindow, zwindow)
         drawObjects.Add(dr)
         ' One cross per section at its x position along the axis.
-        For i = 0S To (CurrentNoOfSections - 1)
+        For i = 0 To CurrentNoOfSections - 1
             synolorApp.Construction.Geometry.path.Load(i)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1026,7 +1000,6 @@ Partial Public Class clsGraphics
             dr.Kryss()
             drawObjects.Add(dr)
         Next
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1036,7 +1009,6 @@ Partial Public Class clsGraphics
         dr.Xaxel(xyscalegeom, synolorApp.Construction.CurrentReinforcment.Lengd)
         drawObjects.Add(dr)
         If skala.MinAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1049,7 +1021,6 @@ Partial Public Class clsGraphics
             drawObjects.Add(dr)
         End If
         If skala.MaxAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1061,13 +1032,11 @@ Partial Public Class clsGraphics
             dr.Zaxel(skala.Skala, skala.TicMax, skala.LengdMax)
             drawObjects.Add(dr)
         End If
-        Dim str As String = "Aso"
         Dim a As Single = 12 / scale
         Dim b As Single = (xwindow - 150) / scale
         Dim d As Double = zwindow * 0.02
         Dim n As Int16 = 0
         Do
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1086,7 +1055,7 @@ Partial Public Class clsGraphics
                 Case 4
                     dr.LineColour = enumFarg.eRed : dr.Legend(n, "Fatigue")
                 Case 5
-                    dr.LineColour = enumFarg.eBrown : dr.Legend(n, str)
+                    dr.LineColour = enumFarg.eBrown : dr.Legend(n, "Aso")
             End Select
             drawObjects.Add(dr)
             n += 1
@@ -1104,7 +1073,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             AsY.Clear()
             synolorApp.Construction.CurrentReinforcment.AsBending.CurveAsmm2(synolorApp.Construction.CurrentReinforcment.Lines.current, enumEnvelope.min, ScrdX, AsY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1117,7 +1085,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             AsY.Clear()
             synolorApp.Construction.CurrentReinforcment.AsBending.CurveAsmm2(synolorApp.Construction.CurrentReinforcment.Lines.current, enumEnvelope.max, ScrdX, AsY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1145,7 +1112,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 AsY.Clear()
                 synolorApp.Construction.ULSBending.AlCurve(enumEnvelope.min, line, ScrdX, AsY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1157,7 +1123,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 AsY.Clear()
                 synolorApp.Construction.ULSBending.AlCurve(enumEnvelope.max, line, ScrdX, AsY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1171,7 +1136,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 AsY.Clear()
                 synolorApp.Construction.ULSBending.AsCalc.Asmm2(enumEnvelope.min, line, CurrentNoOfSections, ScrdX, AsY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1183,7 +1147,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 AsY.Clear()
                 synolorApp.Construction.ULSBending.AsCalc.Asmm2(enumEnvelope.max, line, CurrentNoOfSections, ScrdX, AsY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1213,7 +1176,6 @@ Partial Public Class clsGraphics
         Else
             synolorApp.Construction.ULSBending.AsCalc.MaxAsmm2(enumEnvelope.min, synolorApp.Construction.CurrentReinforcment.Lines.ULSBending, CurrentNoOfSections, ScrdX, AsY)
         End If
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1230,7 +1192,6 @@ Partial Public Class clsGraphics
         Else
             synolorApp.Construction.ULSBending.AsCalc.MaxAsmm2(enumEnvelope.max, synolorApp.Construction.CurrentReinforcment.Lines.ULSBending, CurrentNoOfSections, ScrdX, AsY)
         End If
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1245,7 +1206,6 @@ Partial Public Class clsGraphics
         ' The list overload of AlCurve builds one displaced curve over all ULS lines, averaged or
         ' maximal as bAverage says.
         synolorApp.Construction.ULSBending.AlCurve(enumEnvelope.min, synolorApp.Construction.CurrentReinforcment.Lines.ULSBending, ScrdX, AsY, bAverage)
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1258,7 +1218,6 @@ Partial Public Class clsGraphics
         ScrdX.Clear()
         AsY.Clear()
         synolorApp.Construction.ULSBending.AlCurve(enumEnvelope.max, synolorApp.Construction.CurrentReinforcment.Lines.ULSBending, ScrdX, AsY, bAverage)
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1283,7 +1242,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 AsY.Clear()
                 synolorApp.Construction.SLSCrackWidth.AsCalc.Asmm2(enumEnvelope.min, line, CurrentNoOfSections, ScrdX, AsY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1295,7 +1253,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 AsY.Clear()
                 synolorApp.Construction.SLSCrackWidth.AsCalc.Asmm2(enumEnvelope.max, line, CurrentNoOfSections, ScrdX, AsY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1323,7 +1280,6 @@ Partial Public Class clsGraphics
         Else
             synolorApp.Construction.SLSCrackWidth.AsCalc.MaxAsmm2(enumEnvelope.min, synolorApp.Construction.CurrentReinforcment.Lines.SLSBending, CurrentNoOfSections, ScrdX, AsY)
         End If
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1340,7 +1296,6 @@ Partial Public Class clsGraphics
         Else
             synolorApp.Construction.SLSCrackWidth.AsCalc.MaxAsmm2(enumEnvelope.max, synolorApp.Construction.CurrentReinforcment.Lines.SLSBending, CurrentNoOfSections, ScrdX, AsY)
         End If
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1358,7 +1313,6 @@ Partial Public Class clsGraphics
     Private Sub BendingReinforcementSpecGraph(ByVal xwindow As Integer, ByVal zwindow As Integer, ByVal xstart As Integer, ByVal zstartpaper As Integer, ByVal zdh As Integer, ByVal FaktSkala As Single, ByVal xyscalegeom As Single, ByVal drawObjects As List(Of clsDrawObject))
         Dim dr As clsDrawObject
         Dim skala As New clsSkalan
-        Dim minMax(1) As Single
         Dim maxMin(1) As Single
         maxMin(1) = synolorApp.Construction.AsBendingMaxmm2
         maxMin(0) = -maxMin(1)
@@ -1366,7 +1320,6 @@ Partial Public Class clsGraphics
         skala.SetSkala(zwindow * FaktSkala, 2, maxMin)
         ULSBendingGraph(xwindow, xstart, zstartpaper, zdh, xyscalegeom, skala, drawObjects)
         SLSBendingGraph(xwindow, xstart, zstartpaper, zdh, xyscalegeom, skala, drawObjects)
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1374,7 +1327,6 @@ Partial Public Class clsGraphics
         drawObjects.Add(dr)
         For i = 0 To CurrentNoOfSections - 1
             synolorApp.Construction.Geometry.path.Load(i)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1386,7 +1338,6 @@ Partial Public Class clsGraphics
             dr.Kryss()
             drawObjects.Add(dr)
         Next
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1396,7 +1347,6 @@ Partial Public Class clsGraphics
         dr.Xaxel(xyscalegeom, synolorApp.Construction.CurrentReinforcment.Lengd)
         drawObjects.Add(dr)
         If skala.MinAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1409,7 +1359,6 @@ Partial Public Class clsGraphics
             drawObjects.Add(dr)
         End If
         If skala.MaxAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1434,7 +1383,6 @@ Partial Public Class clsGraphics
         Dim lstAs As New List(Of Single)
         Dim lstXBeg As New List(Of Single)
         Dim lstXEnd As New List(Of Single)
-        Dim minMax(1) As Single
         Dim maxMin(1) As Single
         If Not IsNothing(synolorApp.Construction.CurrentReinforcment.AsBending) Then
             maxMin(1) = synolorApp.Construction.AsBendingMaxmm2
@@ -1444,7 +1392,6 @@ Partial Public Class clsGraphics
             synolorApp.Construction.CurrentReinforcment.AsBending.GetBendingList(lstAntal, lstAs, lstXBeg, lstXEnd, lstDiam)
             Dim text As String
             For i = 0 To lstAntal.Count - 1
-                dr = Nothing
                 dr = New clsDrawObject
                 ' The symbol size follows the window height, so zwindow 600 gives 0.9 pixels per
                 ' paper mm.
@@ -1522,7 +1469,6 @@ Partial Public Class clsGraphics
                 synolorApp.Construction.Geometry.as_init()
                 synolorApp.Construction.Geometry.amount_as(synolorApp.Construction.ULSBending.AsCalc, synolorApp.Construction.SLSCrackWidth.AsCalc, xwindow, zwindow, xstart, zstart, xyscale, drawObjects)
             Case enumViewReinforcement.Shear
-                Dim text As String = Nothing
                 Rub_xy(xwindow, zwindow, xstart, zstart, "Shear reinforcement requirement", drawObjects)
                 synolorApp.Construction.Geometry.asv_init()
                 synolorApp.Construction.Geometry.amount_asv(synolorApp.Construction.ShearBuffer, xwindow, zwindow, xstart, zstart, xyscale, drawObjects)
@@ -1531,7 +1477,6 @@ Partial Public Class clsGraphics
             Dim legendStart As Single = 0
             Dim legendText As String = Nothing
             For i = 0 To .Colourmap.Count - 1
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1546,7 +1491,6 @@ Partial Public Class clsGraphics
                 dr.LineColour = .Colourmap(i)
                 drawObjects.Add(dr)
             Next
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1584,7 +1528,6 @@ Partial Public Class clsGraphics
             Dim legendStart As Single = 0
             Dim legendText As String = Nothing
             For i = 0 To .Colourmap.Count - 1
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1596,7 +1539,6 @@ Partial Public Class clsGraphics
                 dr.LineColour = .Colourmap(i)
                 drawObjects.Add(dr)
             Next
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1622,7 +1564,6 @@ Partial Public Class clsGraphics
             Dim legendStart As Single = 0
             Dim legendText As String = Nothing
             For i = 0 To .Colourmap.Count - 1
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1634,7 +1575,6 @@ Partial Public Class clsGraphics
                 dr.LineColour = .Colourmap(i)
                 drawObjects.Add(dr)
             Next
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1656,7 +1596,6 @@ Partial Public Class clsGraphics
         Dim ScrdX As New List(Of Single)
         Dim VY As New List(Of Single)
         Dim maxMin(1) As Single
-        Dim minMax(1) As Single
         Dim buffer As clsShearBuffer = synolorApp.Construction.CurrentReinforcment.ShearBuffer
         ' vdmin and vdmax are multiplied by 1000 for the scale, so 0.25 gives 250.
         maxMin(0) = synolorApp.Construction.ULSShear.Force.vdmin * 1000
@@ -1668,7 +1607,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 VY.Clear()
                 buffer.GetVd(line, CurrentNoOfSections, ScrdX, VY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1680,7 +1618,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 VY.Clear()
                 buffer.GetVcpi(line, CurrentNoOfSections, ScrdX, VY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1692,7 +1629,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 VY.Clear()
                 buffer.GetVc(line, CurrentNoOfSections, ScrdX, VY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1704,7 +1640,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 VY.Clear()
                 buffer.GetVs(line, CurrentNoOfSections, ScrdX, VY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1720,7 +1655,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             VY.Clear()
             buffer.GetVdMax(synolorApp.Construction.CurrentReinforcment.Lines.ULSShear, CurrentNoOfSections, ScrdX, VY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1734,7 +1668,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             VY.Clear()
             buffer.GetVdMedel(synolorApp.Construction.CurrentReinforcment.Lines.ULSShear, CurrentNoOfSections, ScrdX, VY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1746,7 +1679,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             VY.Clear()
             buffer.GetVcMedel(synolorApp.Construction.CurrentReinforcment.Lines.ULSShear, CurrentNoOfSections, ScrdX, VY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1758,7 +1690,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             VY.Clear()
             buffer.GetVsMedel(synolorApp.Construction.CurrentReinforcment.Lines.ULSShear, CurrentNoOfSections, ScrdX, VY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1768,15 +1699,13 @@ Partial Public Class clsGraphics
             dr.Diagram(enumDiagramTyp.easv, xyscalegeom, skala.Skala, ScrdX, VY)
             drawObjects.Add(dr)
         End If
-        dr = Nothing
         dr = New clsDrawObject
         dr.xwindow = xwindow
         dr.PixelPerPappersmm = Pixelmm
         dr.PappersRam(xwindow, zwindow)
         drawObjects.Add(dr)
-        For i = 0S To (CurrentNoOfSections - 1)
+        For i = 0 To CurrentNoOfSections - 1
             synolorApp.Construction.Geometry.path.Load(i)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1786,7 +1715,6 @@ Partial Public Class clsGraphics
             dr.Kryss()
             drawObjects.Add(dr)
         Next
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -1796,7 +1724,6 @@ Partial Public Class clsGraphics
         dr.Xaxel(xyscalegeom, synolorApp.Construction.CurrentReinforcment.Lengd)
         drawObjects.Add(dr)
         If skala.MinAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1809,7 +1736,6 @@ Partial Public Class clsGraphics
             drawObjects.Add(dr)
         End If
         If skala.MaxAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1830,7 +1756,6 @@ Partial Public Class clsGraphics
         Dim b As Single = (xwindow - 120) / scale
         Dim d As Double = zwindow * 0.03
         For n = 0 To legendText.Count - 1
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1863,7 +1788,6 @@ Partial Public Class clsGraphics
                 ScrdX.Clear()
                 AsvY.Clear()
                 buffer.GetAsv(line, CurrentNoOfSections, ScrdX, AsvY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1878,7 +1802,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             AsvY.Clear()
             buffer.GetAsvMax(synolorApp.Construction.CurrentReinforcment.Lines.ULSShear, CurrentNoOfSections, ScrdX, AsvY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1891,7 +1814,6 @@ Partial Public Class clsGraphics
             If synolorApp.Construction.Fatigue.Valid Then
                 AsvY.Clear()
                 synolorApp.Construction.Fatigue.Shear.FatAswMaxGraph(synolorApp.Construction.CurrentReinforcment.Lines.ULSShear, CurrentNoOfSections, AsvY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1910,7 +1832,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             AsvY.Clear()
             buffer.GetAsvMedel(synolorApp.Construction.CurrentReinforcment.Lines.ULSShear, CurrentNoOfSections, ScrdX, AsvY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1923,7 +1844,6 @@ Partial Public Class clsGraphics
             If synolorApp.Construction.Fatigue.Valid Then
                 AsvY.Clear()
                 synolorApp.Construction.Fatigue.Shear.FatAswAverageGraph(synolorApp.Construction.CurrentReinforcment.Lines.ULSShear, CurrentNoOfSections, AsvY)
-                dr = Nothing
                 dr = New clsDrawObject
                 dr.PixelPerPappersmm = Pixelmm
                 dr.xwindow = xwindow
@@ -1941,7 +1861,6 @@ Partial Public Class clsGraphics
             ScrdX.Clear()
             AsvY.Clear()
             synolorApp.Construction.CurrentReinforcment.AsShear.GenTackKurvamm2(ScrdX, AsvY)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -1957,7 +1876,6 @@ Partial Public Class clsGraphics
                 ' Load(i) must come first, since xBeg, xEnd and the other fields read the loaded
                 ' zone.
                 synolorApp.Construction.CurrentReinforcment.AsShear.Data.Load(i)
-                dr = Nothing
                 dr = New clsDrawObject
                 With dr
                     .TextSize = 8
@@ -1971,7 +1889,6 @@ Partial Public Class clsGraphics
                     .text = Format(synolorApp.Construction.CurrentReinforcment.AsShear.Data.AntalByglar, "#") & Chr(216) & Format(synolorApp.Construction.CurrentReinforcment.AsShear.Data.Diameter.num * 1000, "#")
                 End With
                 drawObjects.Add(dr)
-                dr = Nothing
                 dr = New clsDrawObject
                 With dr
                     .TextSize = 8
@@ -1983,7 +1900,6 @@ Partial Public Class clsGraphics
                     .text = "c" & Format(synolorApp.Construction.CurrentReinforcment.AsShear.Data.Delning, "#")
                 End With
                 drawObjects.Add(dr)
-                dr = Nothing
                 dr = New clsDrawObject
                 With dr
                     .TextSize = 8
@@ -1999,15 +1915,13 @@ Partial Public Class clsGraphics
                 drawObjects.Add(dr)
             Next
         End If
-        dr = Nothing
         dr = New clsDrawObject
         dr.xwindow = xwindow
         dr.PixelPerPappersmm = Pixelmm
         dr.PappersRam(xwindow, zwindow)
         drawObjects.Add(dr)
-        For i = 0S To (CurrentNoOfSections - 1)
+        For i = 0 To CurrentNoOfSections - 1
             synolorApp.Construction.Geometry.path.Load(i)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -2017,7 +1931,6 @@ Partial Public Class clsGraphics
             dr.Kryss()
             drawObjects.Add(dr)
         Next
-        dr = Nothing
         dr = New clsDrawObject
         dr.PixelPerPappersmm = Pixelmm
         dr.xwindow = xwindow
@@ -2027,7 +1940,6 @@ Partial Public Class clsGraphics
         dr.Xaxel(xyscalegeom, synolorApp.Construction.CurrentReinforcment.Lengd)
         drawObjects.Add(dr)
         If skala.MinAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -2040,7 +1952,6 @@ Partial Public Class clsGraphics
             drawObjects.Add(dr)
         End If
         If skala.MaxAxel Then
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -2060,7 +1971,6 @@ Partial Public Class clsGraphics
         Dim b As Single = (xwindow - 120) / scale
         Dim d As Double = zwindow * 0.03
         For n = 0 To legendText.Count - 1
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = Pixelmm
             dr.xwindow = xwindow
@@ -2078,7 +1988,6 @@ Partial Public Class clsGraphics
     Private Sub StirrupsGraph(ByVal xwindow As Integer, ByVal zwindow As Integer, ByVal xstart As Integer, ByVal zstartpaper As Integer, ByVal FaktSkala As Single, ByVal diagram As enumGraphics, ByVal xyscalegeom As Single, ByVal drawObjects As List(Of clsDrawObject))
         Dim dr As clsDrawObject
         Dim skala As New clsSkalan
-        Dim minMax(1) As Single
         Dim maxMin(1) As Single
         maxMin(1) = synolorApp.Construction.AsBendingMaxmm2
         maxMin(0) = -maxMin(1)
@@ -2087,7 +1996,6 @@ Partial Public Class clsGraphics
         Dim text As String
         For i As Integer = 0 To synolorApp.Construction.CurrentReinforcment.AsShear.Data.count - 1
             synolorApp.Construction.CurrentReinforcment.AsShear.Data.Load(i)
-            dr = Nothing
             dr = New clsDrawObject
             dr.PixelPerPappersmm = zwindow * 0.0015
             dr.xwindow = xwindow

@@ -120,7 +120,6 @@ Public Class clsShapes
                 xList.Add(xList(0))
                 yList.Add(yList(0))
 
-                dcRitObject = Nothing
                 dcRitObject = New clsDrawObject
 
                 dcRitObject.xwindow = xwindow

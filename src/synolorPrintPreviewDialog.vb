@@ -59,7 +59,7 @@ Public Class synolorPrintPreviewDialog
     ''' </summary>
     Private Shared Sub Skriv(ByVal g As Graphics, ByVal s As String, ByVal f As Font, ByVal x As Single, ByVal y As Single)
         Using gp As New Drawing2D.GraphicsPath
-            gp.AddString(s, f.FontFamily, CInt(f.Style), f.SizeInPoints * 100 / 72, New PointF(x, y), StringFormat.GenericDefault)
+            gp.AddString(s, f.FontFamily, f.Style, f.SizeInPoints * 100 / 72, New PointF(x, y), StringFormat.GenericDefault)
             g.FillPath(Brushes.Black, gp)
         End Using
     End Sub
