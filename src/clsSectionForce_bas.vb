@@ -267,9 +267,9 @@ Public Class clsSectionForce_bas
     ''' extremes. On equal moments the earlier row is kept because the tests are strict.
     ''' </summary>
     Public Sub AddMax(ByRef Line As Integer, ByRef Section As Integer, ByRef ForceList As List(Of structSectionForce_NMV))
-        Dim struKeyMax As structkeySectionForce = New structkeySectionForce
-        struKeyMax.Line = Line
-        struKeyMax.Section = Section
+        Dim key As structkeySectionForce = New structkeySectionForce
+        key.Line = Line
+        key.Section = Section
         Dim bStart = True
         For Each force In ForceList
             If bStart Then
@@ -298,8 +298,8 @@ Public Class clsSectionForce_bas
         Convert2MN()
         ' Dictionary.Add throws if this line and section were already added, so AddMax can run
         ' only once per key until Clear.
-        SectionForceList.Add(struKeyMax, Me.SectionForce)
-        SetCount(struKeyMax)
+        SectionForceList.Add(key, Me.SectionForce)
+        SetCount(key)
 
         ' Envelope rows are kept only while the shared StoreEnvelopes flag is on. MdCurveAll
         ' returns False for anything added with the flag off.
@@ -321,11 +321,11 @@ Public Class clsSectionForce_bas
     ''' the output to its default.
     ''' </summary>
     Public Function GetForce(ByRef Line As Integer, ByRef Section As Integer) As structSectionForce_NMV
-        Dim struKeyMax As structkeySectionForce = New structkeySectionForce
-        struKeyMax.Line = Line
-        struKeyMax.Section = Section
+        Dim key As structkeySectionForce = New structkeySectionForce
+        key.Line = Line
+        key.Section = Section
         Dim force As structSectionForce_NMV = New structSectionForce_NMV
-        SectionForceList.TryGetValue(struKeyMax, force)
+        SectionForceList.TryGetValue(key, force)
         force.NEdmin = CSng(Math.Round(force.NEdmin * 1000, 2))
         force.MEdmin = CSng(Math.Round(force.MEdmin * 1000, 2))
         force.VEdmin = CSng(Math.Round(force.VEdmin * 1000, 2))
@@ -430,8 +430,7 @@ Public Class clsSectionForce_bas
             MEdmax = Me.SectionForce.MEdmax
             VEdmax = Me.SectionForce.VEdmax
         Catch ex As Exception
-            Dim szMeddelande = "SectionForce" & CStr(iLine) & " / " & CStr(iSection)
-            MsgBox(szMeddelande)
+            MsgBox("SectionForce" & CStr(iLine) & " / " & CStr(iSection))
         End Try
     End Sub
     ''' <summary>
@@ -475,8 +474,7 @@ Public Class clsSectionForce_bas
             NEdmax = Me.SectionForce.NEdmax
             MEdmax = Me.SectionForce.MEdmax
         Catch ex As Exception
-            Dim szMeddelande = "SectionForce" & CStr(iLine) & "/" & CStr(iSection)
-            MsgBox(szMeddelande)
+            MsgBox("SectionForce" & CStr(iLine) & "/" & CStr(iSection))
         End Try
     End Sub
 
@@ -562,18 +560,17 @@ Public Class clsSectionForce_bas
         Dim NEd_ As Single
         Dim MEd_ As Single
         Dim VEd_ As Single
-        Dim bNewPage As Boolean
-        Dim headeg As String() = {"           Min curve.................. Max curve...............",
+        Dim headEn As String() = {"           Min curve.................. Max curve...............",
                     "Line Section   NEd      MEd      VEd     NEd       MEd      VEd",
                     " no    no       kN      kNm       kN      kN       kNm       kN"}
-        Dim headsw As String() = {"           Minkurva.................. Maxkurva.................",
+        Dim headSv As String() = {"           Minkurva.................. Maxkurva.................",
                     "Linje Snitt    NEd      MEd      VEd     NEd       MEd      VEd",
                     " nr    nr       kN      kNm       kN      kN       kNm       kN"}
         Dim head As String()
         If clsfrm.CurrentLanguage = enumLanguage.Sv Then
-            head = headsw
+            head = headSv
         Else
-            head = headeg
+            head = headEn
         End If
         ' In VB a String compared with Nothing is equal to an empty string, so an empty szRub also
         ' prints no title.
@@ -588,7 +585,7 @@ Public Class clsSectionForce_bas
                 If synolorApp.Construction.Reportstd.omUtSnitt(iSection) Then
                     Me.Load(iLine, iSection, NEd, MEd, VEd, NEd_, MEd_, VEd_, "kN")
                     If synolorApp.Doc.PrintHeading(1) Then
-                        synolorApp.Doc.AddRows(1) : synolorApp.Doc.AddText(head(1)) : synolorApp.Doc.AddText(head(2)) : bNewPage = False
+                        synolorApp.Doc.AddRows(1) : synolorApp.Doc.AddText(head(1)) : synolorApp.Doc.AddText(head(2))
                     End If
                     synolorApp.Doc.AddWrite({"A", "I6", "1X", "F9.1", "F9.1", "F9.1", "F9.1", "F9.1", "F9.1"}, clsLines.desc4(iLine), iSection + 1, NEd, MEd, VEd, NEd_, MEd_, VEd_)
                 End If
@@ -601,7 +598,6 @@ Public Class clsSectionForce_bas
     ''' turned from MN into kN.
     ''' </summary>
     Public Sub MdCurve(ByVal e As enumEnvelope, ByRef line As Integer, ByRef scrd As List(Of Single), ByRef MEd As List(Of Single))
-        Dim _scrd As Single
         Dim NEdmin As Single
         Dim MEdmin As Single
         Dim VEdmin As Single
@@ -610,8 +606,7 @@ Public Class clsSectionForce_bas
         Dim VEdmax As Single
         For iSection = 0 To clsULSBending.SectionCount(Me, line) - 1
             GetDimMd(line, iSection, NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax)
-            _scrd = synolorApp.Construction.Geometry.path.GetScrd(line, iSection)
-            scrd.Add(_scrd)
+            scrd.Add(synolorApp.Construction.Geometry.path.GetScrd(line, iSection))
             If e = enumEnvelope.min Then
                 MEd.Add(MEdmin * 1000)
             Else
@@ -626,8 +621,7 @@ Public Class clsSectionForce_bas
     ''' </summary>
     Public Function MdCurveAll(ByVal e As enumEnvelope, ByRef line As Integer, ByVal row As Integer, ByRef scrd As List(Of Single), ByRef MEd As List(Of Single)) As Boolean
         If StoreEnvelopes = True Then
-            Dim _scrd As Single
-            Dim keySectionForce As structSectionForce_NMV
+            Dim force As structSectionForce_NMV
             With keySectionForceall
                 .Line = line
                 .Section = 0
@@ -635,13 +629,12 @@ Public Class clsSectionForce_bas
                 If SectionForceListAll.ContainsKey(keySectionForceall) = True Then
                     For iSection = 0 To Count(line) - 1
                         keySectionForceall.Section = iSection
-                        SectionForceListAll.TryGetValue(keySectionForceall, keySectionForce)
-                        _scrd = synolorApp.Construction.Geometry.path.GetScrd(line, iSection)
-                        scrd.Add(_scrd)
+                        SectionForceListAll.TryGetValue(keySectionForceall, force)
+                        scrd.Add(synolorApp.Construction.Geometry.path.GetScrd(line, iSection))
                         If e = enumEnvelope.min Then
-                            MEd.Add(keySectionForce.MEdmin)
+                            MEd.Add(force.MEdmin)
                         Else
-                            MEd.Add(keySectionForce.MEdmax)
+                            MEd.Add(force.MEdmax)
                         End If
                     Next
                     Return True
@@ -653,7 +646,6 @@ Public Class clsSectionForce_bas
         Return False
     End Function
     Public Sub NdCurve(ByVal e As enumEnvelope, ByRef line As Integer, ByRef scrd As List(Of Single), ByRef NEd As List(Of Single))
-        Dim _scrd As Single
         Dim NEdmin As Single
         Dim MEdmin As Single
         Dim VEdmin As Single
@@ -662,8 +654,7 @@ Public Class clsSectionForce_bas
         Dim VEdmax As Single
         For iSection = 0 To clsULSBending.SectionCount(Me, line) - 1
             GetDimMd(line, iSection, NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax)
-            _scrd = synolorApp.Construction.Geometry.path.GetScrd(line, iSection)
-            scrd.Add(_scrd)
+            scrd.Add(synolorApp.Construction.Geometry.path.GetScrd(line, iSection))
             If e = enumEnvelope.min Then
                 NEd.Add(NEdmin * 1000)
             Else
@@ -675,9 +666,9 @@ Public Class clsSectionForce_bas
     ''' Produces one range covering both moments and normal forces, with min in element 0 and max in
     ''' element 1, in kN. The array needs at least two elements.
     ''' </summary>
-    Public Sub MaxMin(ByRef MaxMin As Single())
-        MaxMin(0) = 999999999
-        MaxMin(1) = -999999999
+    Public Sub MaxMin(ByRef minMax As Single())
+        minMax(0) = 999999999
+        minMax(1) = -999999999
         Dim NEdmin As Single
         Dim MEdmin As Single
         Dim VEdmin As Single
@@ -687,14 +678,14 @@ Public Class clsSectionForce_bas
         For iLine = 0 To clsLines.Count - 1
             For iSection = 0 To clsULSBending.SectionCount(Me, iLine) - 1
                 Me.GetDimMd(iLine, iSection, NEdmin, MEdmin, VEdmin, NEdmax, MEdmax, VEdmax)
-                MaxMin(0) = Math.Min(MEdmin, MaxMin(0))
-                MaxMin(1) = Math.Max(MEdmax, MaxMin(1))
-                MaxMin(0) = Math.Min(NEdmin, MaxMin(0))
-                MaxMin(1) = Math.Max(NEdmax, MaxMin(1))
+                minMax(0) = Math.Min(MEdmin, minMax(0))
+                minMax(1) = Math.Max(MEdmax, minMax(1))
+                minMax(0) = Math.Min(NEdmin, minMax(0))
+                minMax(1) = Math.Max(NEdmax, minMax(1))
             Next
         Next
-        MaxMin(0) *= 1000
-        MaxMin(1) *= 1000
+        minMax(0) *= 1000
+        minMax(1) *= 1000
     End Sub
     ''' <summary>
     ''' Returns the live dictionary, not a copy, and its values are in MN.

@@ -171,7 +171,7 @@ Public Class clsSectionShearForce_bas
     End Sub
     Public Overridable Sub GetIndataParam()
         Dim Section As Int32 = 0
-        Dim lElementsDefined As Boolean = False
+        Dim bDefined As Boolean = False
 
         SectionForceList.Clear()
         CountList.Clear()
@@ -188,10 +188,10 @@ Public Class clsSectionShearForce_bas
             SectionForceList.Add(keyForce, SectionForce)
             Section = Section + 1
 
-            lElementsDefined = True
+            bDefined = True
         Loop
 
-        If lElementsDefined Then
+        If bDefined Then
             SetCount(keyForce)
         End If
 
@@ -204,7 +204,7 @@ Public Class clsSectionShearForce_bas
     Public Overridable Sub SetSectionForces(ByRef SecForceList As Generic.Dictionary(Of clsSectionForce_bas.structkeySectionForce, clsSectionForce_bas.structSectionForce_NMV))
 
         Dim MaxList As New Generic.List(Of structSectionForce_NMVV)
-        Dim SectionForce As New structSectionForce_NMVV
+        Dim force As New structSectionForce_NMVV
         Dim Line As Int32
         Dim Section As Int32
 
@@ -213,16 +213,16 @@ Public Class clsSectionShearForce_bas
 
         For Each SecForce As KeyValuePair(Of clsSectionForce_bas.structkeySectionForce, clsSectionForce_bas.structSectionForce_NMV) In SecForceList
 
-            SectionForce.NEdmin = SecForce.Value.NEdmin * 1000
-            SectionForce.MEdmin = SecForce.Value.MEdmin * 1000
-            SectionForce.VEdmin = SecForce.Value.VEdmin * 1000
-            SectionForce.NEdmax = SecForce.Value.NEdmax * 1000
-            SectionForce.MEdmax = SecForce.Value.MEdmax * 1000
-            SectionForce.VEdmax = SecForce.Value.VEdmax * 1000
+            force.NEdmin = SecForce.Value.NEdmin * 1000
+            force.MEdmin = SecForce.Value.MEdmin * 1000
+            force.VEdmin = SecForce.Value.VEdmin * 1000
+            force.NEdmax = SecForce.Value.NEdmax * 1000
+            force.MEdmax = SecForce.Value.MEdmax * 1000
+            force.VEdmax = SecForce.Value.VEdmax * 1000
 
             ' Reused so that AddMax sees exactly one candidate per section.
             MaxList.Clear()
-            MaxList.Add(SectionForce)
+            MaxList.Add(force)
 
             Line = SecForce.Key.Line
             Section = SecForce.Key.Section
@@ -255,47 +255,45 @@ Public Class clsSectionShearForce_bas
 
         bFirst = True
 
-        ' The loop variable hides the field, so the running result is reached through
-        ' Me.SectionForce.
-        For Each SectionForce As structSectionForce_NMVV In ForceList
+        For Each candidate As structSectionForce_NMVV In ForceList
 
             If bFirst Then
 
-                If Math.Abs(SectionForce.VEdmax) > Math.Abs(SectionForce.VEdmin) Then
+                If Math.Abs(candidate.VEdmax) > Math.Abs(candidate.VEdmin) Then
 
-                    Me.SectionForce.NEd = SectionForce.NEdmax
-                    Me.SectionForce.MEd = SectionForce.MEdmax
-                    Me.SectionForce.VEd = SectionForce.VEdmax
-                    Me.SectionForce.VpEd = SectionForce.VpEdmax
+                    Me.SectionForce.NEd = candidate.NEdmax
+                    Me.SectionForce.MEd = candidate.MEdmax
+                    Me.SectionForce.VEd = candidate.VEdmax
+                    Me.SectionForce.VpEd = candidate.VpEdmax
 
                 Else
 
-                    Me.SectionForce.NEd = SectionForce.NEdmin
-                    Me.SectionForce.MEd = SectionForce.MEdmin
-                    Me.SectionForce.VEd = SectionForce.VEdmin
-                    Me.SectionForce.VpEd = SectionForce.VpEdmin
+                    Me.SectionForce.NEd = candidate.NEdmin
+                    Me.SectionForce.MEd = candidate.MEdmin
+                    Me.SectionForce.VEd = candidate.VEdmin
+                    Me.SectionForce.VpEd = candidate.VpEdmin
 
                 End If
 
             Else
 
-                If Math.Abs(SectionForce.VEdmax) > Math.Abs(Me.SectionForce.VEd) Then
+                If Math.Abs(candidate.VEdmax) > Math.Abs(Me.SectionForce.VEd) Then
 
-                    Me.SectionForce.NEd = SectionForce.NEdmax
-                    Me.SectionForce.MEd = SectionForce.MEdmax
-                    Me.SectionForce.VEd = SectionForce.VEdmax
-                    Me.SectionForce.VpEd = SectionForce.VpEdmax
+                    Me.SectionForce.NEd = candidate.NEdmax
+                    Me.SectionForce.MEd = candidate.MEdmax
+                    Me.SectionForce.VEd = candidate.VEdmax
+                    Me.SectionForce.VpEd = candidate.VpEdmax
 
                 End If
 
                 ' Compared against the value possibly just replaced above, so the min set must
                 ' also beat the max set of the same item.
-                If Math.Abs(SectionForce.VEdmin) > Math.Abs(Me.SectionForce.VEd) Then
+                If Math.Abs(candidate.VEdmin) > Math.Abs(Me.SectionForce.VEd) Then
 
-                    Me.SectionForce.NEd = SectionForce.NEdmin
-                    Me.SectionForce.MEd = SectionForce.MEdmin
-                    Me.SectionForce.VEd = SectionForce.VEdmin
-                    Me.SectionForce.VpEd = SectionForce.VpEdmin
+                    Me.SectionForce.NEd = candidate.NEdmin
+                    Me.SectionForce.MEd = candidate.MEdmin
+                    Me.SectionForce.VEd = candidate.VEdmin
+                    Me.SectionForce.VpEd = candidate.VpEdmin
 
                 End If
             End If
@@ -386,9 +384,7 @@ Public Class clsSectionShearForce_bas
             VEd = SectionForce.VEd
             VpEd = SectionForce.VpEd
         Catch ex As Exception
-            Dim s As String
-            s = CStr(iLine) & CStr(iSection)
-            MsgBox(s)
+            MsgBox(CStr(iLine) & CStr(iSection))
             Exit Sub
         End Try
 
@@ -440,8 +436,8 @@ Public Class clsSectionShearForce_bas
 
         Dim Sections As Int32
 
-        For Each Count As KeyValuePair(Of Int32, Int32) In CountList
-            Sections = Math.Max(Count.Value, Sections)
+        For Each kvp As KeyValuePair(Of Int32, Int32) In CountList
+            Sections = Math.Max(kvp.Value, Sections)
         Next
 
         Sections = Sections + 1
