@@ -76,7 +76,7 @@ Public Class clsGeometryPath
                     End If
                     r.X = r.scrd : r.Y = 0 : r.Z = 0
                 End If
-                If r.Typ < 1 Or r.Typ > 10 Then r.Typ = gen.Typ
+                If r.Typ < Typ.MinTal Or r.Typ > Typ.MaxTal Then r.Typ = gen.Typ
                 newRecords(Key(iLine, s)) = r
             Next
         Next
@@ -107,7 +107,7 @@ Public Class clsGeometryPath
         r.scrd = scrd.num : r.hok = hok.num : r.huk = huk.num : r.Nexc = Nexc.num
         r.bw = bw.num : r.bfo = bfo.num : r.tfo = tfo.num : r.tso = tso.num
         r.bfu = bfu.num : r.tfu = tfu.num : r.tsu = tsu.num
-        r.Typ = Math.Max(1, Math.Min(10, Typ.num))
+        r.Typ = Math.Max(Typ.MinTal, Math.Min(Typ.MaxTal, Typ.num))
         m_Records(Key(Line, iSection)) = r
         FieldsModifierad()
         m_bModified = True

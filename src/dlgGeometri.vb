@@ -42,8 +42,8 @@ Public Class dlgGeometri
                 .ColWidth = If(c = 0, 70, 55)
                 .ControlTyp = enumControlTyp.eEdittal
                 If c = colTyp Then
-                    .ColMinTal = 1
-                    .ColMaxTal = 10
+                    .ColMinTal = synolorApp.Construction.Geometry.path.Typ.MinTal
+                    .ColMaxTal = synolorApp.Construction.Geometry.path.Typ.MaxTal
                 Else
                     .ColMinTal = Falt(c).MinTal * Skala(c)
                     .ColMaxTal = Falt(c).MaxTal * Skala(c)
