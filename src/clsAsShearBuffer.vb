@@ -412,7 +412,7 @@ Public Class clsAsShearBuffer
                 readCSV.Init(szRow)
                 indx = 0
             Else
-                readCSV.ValuesFormCsvString(szRow)
+                readCSV.ValuesFromCsvString(szRow)
                 xBeg.txt = readCSV.GetColValue(enumAsSkjuvningReadCsv.exBeg)
                 xEnd.txt = readCSV.GetColValue(enumAsSkjuvningReadCsv.exend)
                 Area.txtbase = readCSV.GetColValue(enumAsSkjuvningReadCsv.eArea)

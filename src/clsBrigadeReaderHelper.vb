@@ -64,7 +64,7 @@ Public Class clsBrigadeReaderHelper
     ''' </summary>
     ''' <param name="FileName">Name of XML file.</param>
     ''' <returns>The deserialized Input object.</returns>
-    ''' <remarks>In case it fails to desirialise the xml-file, every N/A in the file
+    ''' <remarks>In case it fails to deserialise the xml-file, every N/A in the file
     ''' is replaced with 0 (zero) in a temp file, which is deserialized instead of the original file.</remarks>
     Public Shared Function GetInputObject(ByRef FileName As String) As Input
         Dim input As New Input()
@@ -179,15 +179,11 @@ Public Class clsBrigadeReaderHelper
         Dim Yd As Double = brigadeNodeRepresentations(e.Node4).YCoord
         Dim Zd As Double = brigadeNodeRepresentations(e.Node4).ZCoord
 
-        Dim PlaneConst As Double
-
         ' The normal is the cross product (B - A) x (C - A) of the first three nodes. The fourth
         ' node only enters the centre point. A(0,0,0), B(1,0,0) and C(0,1,0) give (0,0,1).
         NodeDir.A = (Yb - Ya) * (Zc - Za) - (Yc - Ya) * (Zb - Za)
         NodeDir.B = (Zb - Za) * (Xc - Xa) - (Zc - Za) * (Xb - Xa)
         NodeDir.C = (Xb - Xa) * (Yc - Ya) - (Xc - Xa) * (Yb - Ya)
-
-        PlaneConst = NodeDir.A * Xa + NodeDir.B * Ya + NodeDir.C * Za
 
         ' If the first three nodes are collinear, NormR is 0 and the normalised components become
         ' NaN.

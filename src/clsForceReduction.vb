@@ -49,7 +49,7 @@ Public Class clsForceReduction
             .SetIndataParamInteger(enumInPar.eSnittkraftReduktion_rad_Antal, list.Count, 0, 0)
             For k = 0 To list.Count - 1
                 .SetIndataParamInteger(enumInPar.eSnittkraftReduktion_rad_kol_Section, list(k).Section, 0, k)
-                .SetIndataParamInteger(enumInPar.eSnittkraftReduktion_rad_kol_Typ, CInt(list(k).eMoment), 0, k)
+                .SetIndataParamInteger(enumInPar.eSnittkraftReduktion_rad_kol_Typ, list(k).eMoment, 0, k)
                 .SetIndataParamInteger(enumInPar.eSnittkraftReduktion_rad_kol_RedSection, list(k).RedSection, 0, k)
                 .SetIndataParamInteger(enumInPar.eSnittkraftReduktion_rad_kol_Left, If(list(k).Left, 1, 0), 0, k)
                 .SetIndataParamSingle(enumInPar.eSnittkraftReduktion_rad_kol_Bredd, list(k).UpplagsBredd.num, 0, k)

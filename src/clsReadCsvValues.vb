@@ -51,7 +51,7 @@ Public Class clsReadCsvValues
         Next
     End Sub
 
-    Public Sub ValuesFormCsvString(szRow As String)
+    Public Sub ValuesFromCsvString(szRow As String)
         m_szValues = szRow.Split(m_chSep)
     End Sub
 

@@ -32,7 +32,6 @@ Public Class clsRsprikBuffer
     Private buffer As Dictionary(Of RsprikBufferKey, RsprikBufferValue)
 
     Public Sub New()
-        MyBase.New()
         buffer = New Dictionary(Of RsprikBufferKey, RsprikBufferValue)()
     End Sub
 

@@ -138,9 +138,9 @@ Public Class ModelIOTests
         csv.Col = 0 : csv.ColName = "b"
         csv.Col = 2 : csv.ColName = "zz"
         csv.Init("a, B ,c")
-        csv.ValuesFormCsvString("1, 2 ,3")
+        csv.ValuesFromCsvString("1, 2 ,3")
         Assert.Equal({"2", ""}, {csv.GetColValue(0), csv.GetColValue(2)})
-        csv.ValuesFormCsvString("1")
+        csv.ValuesFromCsvString("1")
         Assert.Equal("", csv.GetColValue(0))
     End Sub
 
