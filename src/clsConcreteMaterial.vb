@@ -167,7 +167,7 @@ Public Class clsConcreteMaterial
         RowText(If(sv, "Livslängdsklass", "Life class"), Livslangsklass.ToString().Substring(1))
         Row("fct,eff = fctm", fctm, "F8.2", "MPa")
         Row("Ecm", Ecm, "F8.0", "MPa")
-        Row("kt (7.3.4)", 0.4, "F8.2", "")
+        Row("kt (7.3.4)", clsSLSCrackWidth.kt, "F8.2", "")
         Row("k1 (7.3.4), " & If(sv, "kamstång/slät", "ribbed/plain"), 0.8, "F8.1", "/ 1.6")
         Row("k2 (7.3.4), " & If(sv, "böjning/dragning", "bending/tension"), 0.5, "F8.1", "/ 1.0")
         Row("k3 (7.3.4)", 3.4, "F8.1", "")

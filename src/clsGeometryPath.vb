@@ -123,18 +123,18 @@ Public Class clsGeometryPath
         Return Record(iLine, iSection).scrd
     End Function
 
-    ''' <summary>r1 = h, hok, bw, bfo, tfo, tso, bfu, tfu, tsu (m); e unused.</summary>
-    Public Sub GetMatt(iLine As Integer, iSection As Integer, e As enumEnvelope, ByRef Typ As Integer, ByRef r1() As Single, ByRef Nexc As Single)
+    ''' <summary>matt = h, hok, bw, bfo, tfo, tso, bfu, tfu, tsu (m); e unused.</summary>
+    Public Sub GetMatt(iLine As Integer, iSection As Integer, e As enumEnvelope, ByRef Typ As Integer, ByRef matt() As Single, ByRef Nexc As Single)
         Dim x As Single
-        GetMatt(iLine, iSection, x, e, Typ, r1, Nexc)
+        GetMatt(iLine, iSection, x, e, Typ, matt, Nexc)
     End Sub
 
-    Public Sub GetMatt(iLine As Integer, iSection As Integer, ByRef xkrd As Single, e As enumEnvelope, ByRef Typ As Integer, ByRef r1() As Single, ByRef Nexc As Single)
+    Public Sub GetMatt(iLine As Integer, iSection As Integer, ByRef xkrd As Single, e As enumEnvelope, ByRef Typ As Integer, ByRef matt() As Single, ByRef Nexc As Single)
         Dim r As structGeomSection = Record(iLine, iSection)
-        If r1 Is Nothing OrElse r1.Length < 9 Then ReDim Preserve r1(8)
-        r1(0) = r.hok + r.huk : r1(1) = r.hok : r1(2) = r.bw
-        r1(3) = r.bfo : r1(4) = r.tfo : r1(5) = r.tso
-        r1(6) = r.bfu : r1(7) = r.tfu : r1(8) = r.tsu
+        If matt Is Nothing OrElse matt.Length < 9 Then ReDim Preserve matt(8)
+        matt(0) = r.hok + r.huk : matt(1) = r.hok : matt(2) = r.bw
+        matt(3) = r.bfo : matt(4) = r.tfo : matt(5) = r.tso
+        matt(6) = r.bfu : matt(7) = r.tfu : matt(8) = r.tsu
         Typ = r.Typ
         Nexc = r.Nexc
         xkrd = r.scrd

@@ -78,8 +78,8 @@ Public Class clsReport
     Public Sub UtIndConDes(ByRef Lines As clsLines, ByRef DimConcreteSLS As clsSectionConcreteSLS)
 
 
-        ' r1(8) has nine elements, 0 to 8; the table prints indices 1 to 8.
-        Dim r1(8) As Single, sect As Int32, Typ As Int32, No As Int32, Line As Int32
+        ' matt(8) has nine elements, 0 to 8; the table prints indices 1 to 8.
+        Dim matt(8) As Single, sect As Int32, Typ As Int32, No As Int32, Line As Int32
 
         Dim xkrd As Single, left As Single, top As Single, right As Single, bottom As Single
 
@@ -151,7 +151,7 @@ Public Class clsReport
 
         sect_name = IIf(clsfrm.CurrentLanguage = enumLanguage.Sv, sbTypeNameSv, sbTypeName)
 
-        synolorApp.Construction.Geometry.path.GetMatt(0, 0, enumEnvelope.max, Typ, r1, left)
+        synolorApp.Construction.Geometry.path.GetMatt(0, 0, enumEnvelope.max, Typ, matt, left)
 
         synolorApp.Doc.AddRows(2)
         ' Typ is 1-based. Typ 0 gives index -1 and throws, and Typ 11 to 13 would print a heading
@@ -159,19 +159,18 @@ Public Class clsReport
         synolorApp.Doc.AddText(sect_name(Typ - 1))
         synolorApp.Doc.BeginTable(5)
         For Each Line In Lines.All
-            ' Sect and sect are the same variable, because Visual Basic names ignore case.
-            For Sect = 0 To CurrentNoOfSections - 1
-                If synolorApp.Construction.Reportstd.omUtSnitt(Sect) Then
-                    synolorApp.Construction.Geometry.path.GetMatt(Line, Sect, xkrd, enumEnvelope.min, _
-                                             Typ, r1, left)
+            For sect = 0 To CurrentNoOfSections - 1
+                If synolorApp.Construction.Reportstd.omUtSnitt(sect) Then
+                    synolorApp.Construction.Geometry.path.GetMatt(Line, sect, xkrd, enumEnvelope.min, _
+                                             Typ, matt, left)
                     ' Of the values loaded here, only right is printed; it fills the bottom-flange
                     ' h column.
-                    synolorApp.Construction.Geometry.path.Load(Line, Sect, top, right, bottom, bottom, No)
+                    synolorApp.Construction.Geometry.path.Load(Line, sect, top, right, bottom, bottom, No)
 
                     ' After the heading check, each row pairs fourteen format codes one-to-one
                     ' with fourteen values, and a code added without a value shifts every later
                     ' column. The values print as bw, h, bf, t, ts (top), then h, bf, t, ts
-                    ' (bottom) and nexc. bw comes from r1(2) and the top h from r1(1), so the r1
+                    ' (bottom) and nexc. bw comes from matt(2) and the top h from matt(1), so the matt
                     ' order is not the column order. Metres become millimetres, e.g. 0.35 becomes
                     ' 350. Math.Round rounds exact halves to even, so 12.5 prints as 12.
                     If synolorApp.Doc.PrintHeading(1) Then
@@ -197,21 +196,21 @@ Public Class clsReport
                                                       "I5", _
                                                       "I6"}, _
                                               New Object() {clsLines.desc4(Line), _
-                                                            Sect + 1, _
+                                                            sect + 1, _
                                                             xkrd, _
                                                             Typ, _
-                                                            Math.Round(1000.0 * r1(2)), _
-                                                            Math.Round(1000.0 * r1(1)), _
-                                                            Math.Round(1000.0 * r1(3)), _
-                                                            Math.Round(1000.0 * r1(4)), _
-                                                            Math.Round(1000.0 * r1(5)), _
+                                                            Math.Round(1000.0 * matt(2)), _
+                                                            Math.Round(1000.0 * matt(1)), _
+                                                            Math.Round(1000.0 * matt(3)), _
+                                                            Math.Round(1000.0 * matt(4)), _
+                                                            Math.Round(1000.0 * matt(5)), _
                                                             Math.Round(1000.0 * right), _
-                                                            Math.Round(1000.0 * r1(6)), _
-                                                            Math.Round(1000.0 * r1(7)), _
-                                                            Math.Round(1000.0 * r1(8)), _
+                                                            Math.Round(1000.0 * matt(6)), _
+                                                            Math.Round(1000.0 * matt(7)), _
+                                                            Math.Round(1000.0 * matt(8)), _
                                                             Math.Round(left * 1000.0)})
                 End If
-            Next Sect
+            Next sect
         Next Line
         synolorApp.Doc.EndTable()
         'Introduction complete
@@ -219,17 +218,17 @@ Public Class clsReport
 
         'Sections and applied forces
         'uls shear
-        Dim sbSnr As String() = {"ULS, Applied forces for shear design..........................@", _
+        Dim sbShear As String() = {"ULS, Applied forces for shear design..........................@", _
                                 "Line Section Shear..................................... ", _
                                 " no    no      NEd      MEd      VEd    ", _
                                 "                kN      kNm       kN   "}
 
-        ' This must keep the four-entry layout of sbSnr: caption, then three heading rows.
-        Dim sbSsv As String() = {"ULS, Tvärkrafter........................@", _
+        ' This must keep the four-entry layout of sbShear: caption, then three heading rows.
+        Dim sbShearSv As String() = {"ULS, Tvärkrafter........................@", _
                                  "Linj Sektion Tvärkraft................................. ", _
                                  " nr    nr      NEd      MEd      VEd   ", _
                                  "                kN      kNm       kN   "}
-        Dim sS As String() = IIf(clsfrm.CurrentLanguage = enumLanguage.Sv, sbSsv, sbSnr)
+        Dim sS As String() = IIf(clsfrm.CurrentLanguage = enumLanguage.Sv, sbShearSv, sbShear)
 
         Dim NEd As Single, MEd As Single, VEd As Single
 
@@ -239,10 +238,10 @@ Public Class clsReport
             synolorApp.Doc.AddText(sS(0))
             synolorApp.Doc.BeginTable(5)
             For Each Line In Lines.ULSShear
-                For Sect = 0 To CurrentNoOfSections - 1
-                    If omUtSnitt(Sect) Then
+                For sect = 0 To CurrentNoOfSections - 1
+                    If omUtSnitt(sect) Then
 
-                        synolorApp.Construction.ULSShear.Load(Line, Sect, NEd, MEd, VEd, "LOKN")
+                        synolorApp.Construction.ULSShear.Load(Line, sect, NEd, MEd, VEd, "LOKN")
 
                         If synolorApp.Doc.PrintHeading(1) Then
                             synolorApp.Doc.AddRows(1)
@@ -259,12 +258,12 @@ Public Class clsReport
                                                           "F9.1", _
                                                           "F9.1"}, _
                                             New Object() {clsLines.desc4(Line), _
-                                                          Sect + 1, _
+                                                          sect + 1, _
                                                           NEd, _
                                                           MEd, _
                                                           VEd})
                     End If
-                Next Sect
+                Next sect
             Next Line
             synolorApp.Doc.EndTable()
         End If

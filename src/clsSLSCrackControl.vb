@@ -66,9 +66,9 @@ Public Class clsSLSCrackControl
                 For Each env In clsAsCalc.Envs
                     Dim M As Single = If(env = enumEnvelope.min, MEdmin, MEdmax)
                     Dim N As Single = If(env = enumEnvelope.min, NEdmin, NEdmax)
-                    Dim bExpC As eExponeringsklass = If(env = enumEnvelope.min, mat.Exponeringsklass_uk, mat.Exponeringsklass_ok)
+                    Dim eExpC As eExponeringsklass = If(env = enumEnvelope.min, mat.Exponeringsklass_uk, mat.Exponeringsklass_ok)
                     m_Data(New Key With {.Line = line, .Section = i, .Env = env}) =
-                        CheckFace(sc, env, M, N, AsTop, aTop, AsBot, aBot, Ec, uls.Bar(env), mat, StressLimitClass(bExpC))
+                        CheckFace(sc, env, M, N, AsTop, aTop, AsBot, aBot, Ec, uls.Bar(env), mat, StressLimitClass(eExpC))
                 Next
             Next
         Next

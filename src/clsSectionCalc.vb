@@ -26,18 +26,18 @@ Public Class clsSectionCalc
 
     ''' <summary>Section (line, i) of Geometry.path.</summary>
     Public Shared Function Load(line As Integer, i As Integer) As clsSectionCalc
-        Dim r1(8) As Single, iTyp As Integer, fNexc As Single, xkrd As Single
-        synolorApp.Construction.Geometry.path.GetMatt(line, i, xkrd, enumEnvelope.min, iTyp, r1, fNexc)
+        Dim matt(8) As Single, iTyp As Integer, fNexc As Single, xkrd As Single
+        synolorApp.Construction.Geometry.path.GetMatt(line, i, xkrd, enumEnvelope.min, iTyp, matt, fNexc)
         Dim s As New clsSectionCalc
         s.x = xkrd : s.Typ = iTyp : s.nexc = fNexc
-        s.h = r1(0)
-        If s.h <= 0 Then s.h = r1(1)
-        s.bw = r1(2)
+        s.h = matt(0)
+        If s.h <= 0 Then s.h = matt(1)
+        s.bw = matt(2)
         If iTyp = 7 Then
             s.bw = 1.0F
         ElseIf iTyp <> 1 Then
-            s.bfTop = r1(3) : s.tTop = r1(4) : s.tsTop = r1(5)
-            s.bfBottom = r1(6) : s.tBottom = r1(7) : s.tsBottom = r1(8)
+            s.bfTop = matt(3) : s.tTop = matt(4) : s.tsTop = matt(5)
+            s.bfBottom = matt(6) : s.tBottom = matt(7) : s.tsBottom = matt(8)
         End If
         s.Gross()
         Return s
@@ -116,13 +116,13 @@ Public Class clsSectionCalc
     End Sub
 
     ''' <summary>Distance from a face to its bar centroid; layers returned.</summary>
-    Public Shared Function BarCentre(c As Single, fiw As Single, fi As Single, nBars As Integer, nPerLayer As Integer, sv As Single, ByRef layers As Integer) As Single
+    Public Shared Function BarCentre(c As Single, fiw As Single, fi As Single, nBars As Integer, nPerLayer As Integer, gap As Single, ByRef layers As Integer) As Single
         If nPerLayer < 1 Then nPerLayer = 1
         layers = Max(1, CInt(Ceiling(nBars / nPerLayer)))
         Dim sum As Double, rest As Integer = nBars
         For j = 1 To layers
             Dim nj As Integer = Min(nPerLayer, rest)
-            sum += (j - 1) * (fi + sv) * nj
+            sum += (j - 1) * (fi + gap) * nj
             rest -= nj
         Next
         Return CSng(c + fiw + fi / 2 + If(nBars > 0, sum / nBars, 0))

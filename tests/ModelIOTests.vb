@@ -183,8 +183,8 @@ Public Class ModelIOTests
             Assert.Equal(45.0F, r.ConcreteMaterial.fck)
             Assert.Equal(enumDesignsituation.Accidental, r.ConcreteMaterial.Designsituation.Value)
             Assert.Equal({0.05F, 0.0002F, 1.5F}, {r.DimConcreteULS.Section.cBottom.num, r.DimConcreteSLS.wkmaxbottom, r.SLSCrackWidth.Fieff.num})
-            Dim typ As Integer, nexc As Single, r1(8) As Single
-            r.Geometry.path.GetMatt(0, 3, enumEnvelope.min, typ, r1, nexc)
+            Dim typ As Integer, nexc As Single, matt(8) As Single
+            r.Geometry.path.GetMatt(0, 3, enumEnvelope.min, typ, matt, nexc)
             Assert.Equal(-0.2F, nexc)
             With r.CurrentReinforcment
                 Dim b = .AsBending.BendingList.Bar(0)

@@ -51,11 +51,11 @@ Public Class ModelTests
         Assert.Equal(10.0F, p.GetScrd(0, 2))
         Assert.True(p.isSupport(0) And p.isSupport(4))
         Assert.False(p.isSupport(2))
-        Dim typ As Integer, nexc As Single, x As Single, r1(8) As Single
-        p.GetMatt(0, 3, x, enumEnvelope.min, typ, r1, nexc)
+        Dim typ As Integer, nexc As Single, x As Single, matt(8) As Single
+        p.GetMatt(0, 3, x, enumEnvelope.min, typ, matt, nexc)
         Assert.Equal(2, typ)
         Assert.Equal(15.0F, x)
-        Assert.Equal({1.2F, 1.2F, 0.4F, 2.0F, 0.25F}, r1.Take(5).ToArray())
+        Assert.Equal({1.2F, 1.2F, 0.4F, 2.0F, 0.25F}, matt.Take(5).ToArray())
         Dim hok, huk, scrd As Single
         p.Load(0, 1, hok, huk, scrd, nexc, typ)
         Assert.Equal({1.2F, 0.0F, 5.0F}, {hok, huk, scrd})
@@ -70,8 +70,8 @@ Public Class ModelTests
         p.Save(2)
         c.CheckModifierad(False)
         Assert.Equal(1.5F, p.MaxHojd)
-        p.GetMatt(0, 2, enumEnvelope.max, typ, r1, nexc)
-        Assert.Equal({1.5F, 0.9F}, {r1(0), r1(1)})
+        p.GetMatt(0, 2, enumEnvelope.max, typ, matt, nexc)
+        Assert.Equal({1.5F, 0.9F}, {matt(0), matt(1)})
         Assert.Equal(0.1F, nexc)
     End Sub
 
