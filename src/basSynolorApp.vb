@@ -29,10 +29,6 @@ Public Module basSynolorApp
         Application.Run(frmMain)
     End Sub
 
-    Public Function pi() As Double
-        Return Math.PI
-    End Function
-
     ''' <summary>Cotangent of an angle in degrees.</summary>
     Public Function cot(deg As Double) As Double
         Return 1.0 / Math.Tan(deg * Math.PI / 180.0)

@@ -1,7 +1,7 @@
 Public Class clsAsShearBuffer
 
     Protected Structure AsShearBufferValue
-        Dim Littra As String
+        Dim Littera As String
         Dim eRef As Int32
         Dim xRef As Single
         Dim xbeg As Single
@@ -52,7 +52,6 @@ Public Class clsAsShearBuffer
     Private mModifierad As Boolean = False
     Private AsShearBuffer As Dictionary(Of AsShearKey, AsShearBufferValue)
     Public Sub New()
-        MyBase.New()
         AsShearBuffer = New Dictionary(Of AsShearKey, AsShearBufferValue)
         ' Area is limited to 0..0.999999. Delning and AntalByglar treat anything under 1E-6 as no
         ' reinforcement.
@@ -85,8 +84,8 @@ Public Class clsAsShearBuffer
     End Sub
 
     ''' <summary>
-    ''' This is a read-and-reset: it returns True once after a Save while omEdited is set, then
-    ''' False until the next Save.
+    ''' This is a read-and-reset: it returns True once after a Save or a Delete while omEdited is
+    ''' set, then False until the next one.
     ''' </summary>
     Public Function Modifierad() As Boolean
         If omEdited.Value And (mModifierad = True) Then
@@ -101,12 +100,12 @@ Public Class clsAsShearBuffer
             ' Areas below 1E-6 count as no reinforcement and report spacing 0, which keeps the
             ' division below from running on a zero area.
             If (Area.num < 0.000001) Then
-                Return CInt(0)
+                Return 0
             Else
                 ' Spacing is 1000 divided by how many bar groups the area holds. Diameter 0.016
                 ' with 2 legs gives 4.021E-4 per group, so an Area of 0.002011 gives 1000 / 5.0 =
                 ' 200.
-                Return CInt(1000 / (Area.num / (Math.Pow(Diameter.num, 2.0) * pi() / 4 * AntalSkar.num)))
+                Return CInt(1000 / (Area.num / (Math.Pow(Diameter.num, 2.0) * Math.PI / 4 * AntalSkar.num)))
             End If
         End Get
         Set(value As Int16)
@@ -115,7 +114,7 @@ Public Class clsAsShearBuffer
             Else
                 ' This is the inverse of the getter: spacing 200 with the same bars gives 1000 /
                 ' 200 * 4.021E-4 = 0.002011. Spacing 0 clears the area.
-                Area.num = 1000 / value * (Math.Pow(Diameter.num, 2.0) * pi() / 4 * AntalSkar.num)
+                Area.num = 1000 / value * (Math.Pow(Diameter.num, 2.0) * Math.PI / 4 * AntalSkar.num)
             End If
         End Set
     End Property
@@ -147,7 +146,7 @@ Public Class clsAsShearBuffer
     Public ReadOnly Property TetaMinTal() As Single
         Get
             If (omGeCotTeta.Value) Then
-                Return CSng(1.5)
+                Return 1.5F
             Else
                 Return TetaGrader.MinTal
             End If
@@ -156,7 +155,7 @@ Public Class clsAsShearBuffer
     Public ReadOnly Property TetaMaxTal() As Single
         Get
             If (omGeCotTeta.Value) Then
-                Return CSng(2.5)
+                Return 2.5F
             Else
                 Return TetaGrader.MaxTal
             End If
@@ -170,7 +169,7 @@ Public Class clsAsShearBuffer
     Public ReadOnly Property AntalByglar() As Int16
         Get
             If (Area.num < 0.000001) Then
-                Return CInt(0)
+                Return 0
             Else
                 ' Stirrup count over the zone: xBeg 0, xEnd 2.0 and spacing 200 give 1000 * 2.0 /
                 ' 200 = 10. The same area threshold as Delning keeps its zero spacing out of this
@@ -209,11 +208,11 @@ Public Class clsAsShearBuffer
     Public Function DataAccess(ByRef Id As Int32, ByRef eRef As Int32, ByRef xRef As Single, ByRef fxbeg As Single,
                                ByRef fxend As Single, ByRef farea As Single, ByRef fdiam As Single,
                                ByRef falpha As Single, ByRef fteta As Single, ByRef fAntalSkar As Single,
-                               ByRef szLittra As String, ByRef szComnd As String)
+                               ByRef szLittera As String, ByRef szComnd As String)
         Dim as_key As New AsShearKey()
         as_key.Id = Id
         If szComnd = "LOAD" Then
-            Load(as_key, eRef, xRef, fxbeg, fxend, farea, fdiam, falpha, fteta, fAntalSkar, szLittra)
+            Load(as_key, eRef, xRef, fxbeg, fxend, farea, fdiam, falpha, fteta, fAntalSkar, szLittera)
             ' Stored bounds are relative to the zone's xRef, so loading adds it back: xRef 10.0
             ' with a stored xbeg of 2.5 gives 12.5. If the id is absent, the outputs keep their
             ' incoming values and True is still returned.
@@ -227,7 +226,7 @@ Public Class clsAsShearBuffer
             ' up holding the relative values.
             fxbeg = fxbeg - xRef
             fxend = fxend - xRef
-            Return Save(as_key, eRef, xRef, fxbeg, fxend, farea, fdiam, falpha, fteta, fAntalSkar, szLittra)
+            Return Save(as_key, eRef, xRef, fxbeg, fxend, farea, fdiam, falpha, fteta, fAntalSkar, szLittera)
         End If
         ' Any command other than "LOAD" or "SAVE" does nothing and returns False.
         Return False
@@ -236,7 +235,7 @@ Public Class clsAsShearBuffer
     Private Function Load(ByVal key As AsShearKey, ByRef eRef As Int32, ByRef xRef As Single,
                           ByRef fxbeg As Single, ByRef fxend As Single, ByRef farea As Single,
                           ByRef fdiam As Single, ByRef falpha As Single, ByRef fteta As Single,
-                          ByRef fAntalSkar As Single, ByRef szLittra As String)
+                          ByRef fAntalSkar As Single, ByRef szLittera As String)
         If AsShearBuffer.ContainsKey(key) Then
             Dim val As AsShearBufferValue
             val = AsShearBuffer(key)
@@ -249,7 +248,7 @@ Public Class clsAsShearBuffer
             falpha = val.alpha
             fteta = val.teta
             fAntalSkar = val.AntalSkar
-            szLittra = val.Littra
+            szLittera = val.Littera
             Return True
         Else
             Return False
@@ -258,7 +257,7 @@ Public Class clsAsShearBuffer
     Private Function Save(ByVal key As AsShearKey, ByRef eRef As Int32, ByRef xRef As Single, ByRef fxbeg As Single,
                           ByRef fxend As Single, ByRef farea As Single, ByRef fdiam As Single,
                           ByRef falpha As Single, ByRef fteta As Single, ByRef fAntalSkar As Single,
-                          ByRef szLittra As String)
+                          ByRef szLittera As String)
         Dim val As AsShearBufferValue
         val.eRef = eRef
         val.xRef = xRef
@@ -269,7 +268,7 @@ Public Class clsAsShearBuffer
         val.alpha = falpha
         val.teta = fteta
         val.AntalSkar = fAntalSkar
-        val.Littra = szLittra
+        val.Littera = szLittera
 
         ' An existing id is overwritten, so one id never holds two zones.
         If AsShearBuffer.ContainsKey(key) Then
@@ -289,7 +288,7 @@ Public Class clsAsShearBuffer
             For Each pair As KeyValuePair(Of AsShearKey, AsShearBufferValue) In AsShearBuffer
                 Dim val As AsShearBufferValue
                 val = pair.Value
-                synolorApp.InputParam.SetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, val.Littra, id, indx)
+                synolorApp.InputParam.SetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, val.Littera, id, indx)
                 synolorApp.InputParam.SetIndataParamInteger(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_eRef, val.eRef, id, indx)
                 synolorApp.InputParam.SetIndataParamSingle(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_xRef, val.xRef, id, indx)
                 synolorApp.InputParam.SetIndataParamSingle(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_xBeg, val.xbeg, id, indx)
@@ -300,7 +299,6 @@ Public Class clsAsShearBuffer
                 synolorApp.InputParam.SetIndataParamSingle(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Teta, val.teta, id, indx)
                 synolorApp.InputParam.SetIndataParamSingle(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Skar, val.AntalSkar, id, indx)
                 indx += 1
-                val = New AsShearBufferValue()
             Next
             synolorApp.InputParam.SetIndataParamInteger(enumInPar.eArmering_Inlagd_Skjuvning_rad_Antal, AsShearBuffer.Count, id, 0)
         End If
@@ -313,7 +311,7 @@ Public Class clsAsShearBuffer
         AsShearBuffer.Clear()
         Dim val As AsShearBufferValue
         For indx As Integer = 0 To (synolorApp.InputParam.GetIndataParamInteger(enumInPar.eArmering_Inlagd_Skjuvning_rad_Antal, id, 0) - 1)
-            val.Littra = synolorApp.InputParam.GetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, id, indx)
+            val.Littera = synolorApp.InputParam.GetIndataParamText(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_Littera, id, indx)
             ' eRef is read as a Single, and CInt rounds it to the nearest integer.
             val.eRef = CInt(synolorApp.InputParam.GetIndataParamSingle(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_eRef, id, indx))
             val.xRef = synolorApp.InputParam.GetIndataParamSingle(enumInPar.eArmering_Inlagd_Skjuvning_rad_kol_xRef, id, indx)
@@ -353,7 +351,6 @@ Public Class clsAsShearBuffer
                 fteta = val.teta
                 GetAsShearTeta = True
             End If
-            val = New AsShearBufferValue()
         Next
         fAsw = fAsw + fAswEnd
         Return GetAsShearTeta
@@ -372,7 +369,6 @@ Public Class clsAsShearBuffer
                 fAntalSkar = val.AntalSkar
                 Return True
             End If
-            val = New AsShearBufferValue()
         Next
         Return False
     End Function
