@@ -37,7 +37,7 @@ Public Class clscaeApp_bas
                    MsgBoxStyle.Exclamation, Application.ProductName)
             Return False
         End If
-        ' First: the construction reads the force file beside it.
+        ' Set before GetIndataParam, which reads the force file beside the input file.
         m_CurrentInputFile = szFileName
         DirectCast(Me, clscaeApp).Construction.GetIndataParam()
         Return True

@@ -42,7 +42,7 @@ Public Class dlgKrafterSkjuv
             Dim c As Int16
             For c = 0 To .NumberOfCols - 1
                 .CurrentCol = c
-                'Radtiteln
+                'Kolumntiteln
                 .ColLabel = arrString(c)
                 .ControlTyp = enumControlTyp.eEdittal
                 ' All four columns take their limits and format from NEd.
@@ -151,7 +151,7 @@ Public Class dlgKrafterSkjuv
 
     Private Sub mnuFileOpen_Click()
         Dim strFilename As String = ""
-        If CStr(strFilename) <> vbNullString Then SetDataToGridEdit()
+        If strFilename <> vbNullString Then SetDataToGridEdit()
     End Sub
 
     Private Sub SetDataToGridEdit()

@@ -14,14 +14,14 @@ Partial Class dlgTvarsnittVisa
         Me.pictSektion.Location = New Point(12, 36)
         Me.pictSektion.Name = "pictSektion"
         Me.pictSektion.Size = New Size(396, 340)
-        Me.pictSektion.Anchor = CType(15, AnchorStyles)
+        Me.pictSektion.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
         Me.pictSektion.BackColor = Color.White
         Me.OKButton.Location = New Point(318, 386)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New Size(90, 26)
         Me.OKButton.Text = "Close"
         Me.OKButton.DialogResult = DialogResult.Cancel
-        Me.OKButton.Anchor = CType(10, AnchorStyles)
+        Me.OKButton.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
         Me.AutoScaleMode = AutoScaleMode.None
         Me.ClientSize = New Size(420, 420)
         Me.Controls.Add(Me.lblX)

@@ -164,7 +164,7 @@ Public Class ModelIOTests
         c.ULSBending.Force.Line = 0
         c.ULSBending.Force.Load(2) : c.ULSBending.Force.MEdmax.num = 1234 : c.ULSBending.Force.Save(2)
         c.ULSShear.Force.Load(2) : c.ULSShear.Force.VpEd.num = 25 : c.ULSShear.Force.Save(2)
-        Dim syn As String = Path.Combine(Path.GetTempPath(), "synolor_b2_" & Guid.NewGuid().ToString("N") & ".syn")
+        Dim syn As String = Path.Combine(Path.GetTempPath(), "synolor_" & Guid.NewGuid().ToString("N") & ".syn")
         Dim xml As String = Path.ChangeExtension(syn, ".xml")
         Try
             Assert.True(basSynolorApp.synolorApp.SaveAsInputfile(syn))
