@@ -21,10 +21,6 @@ Public Class clsAsBending
         Return If(e = enumEnvelope.min, enumKant.eok, enumKant.euk)
     End Function
 
-    Private Shared Function Sign(e As enumEnvelope) As Single
-        Return If(e = enumEnvelope.min, 1.0F, -1.0F)
-    End Function
-
     ''' <summary>Anchorage length lbd (m), EN 1992-1-1 8.4.</summary>
     Public Function Lbd(diam As Single, kant As enumKant) As Single
         Dim r As clsRebar_bas = If(kant = enumKant.eok, synolorApp.Construction.DimConcreteULS.AsTop, synolorApp.Construction.DimConcreteULS.AsBottom)
@@ -53,7 +49,7 @@ Public Class clsAsBending
 
     ''' <summary>Provided area at x (mm², + top/min, − bottom/max).</summary>
     Public Function AsAtmm2(line As Integer, e As enumEnvelope, x As Single) As Single
-        Return Sign(e) * ProvidedAt(BarsOf(KantOf(e)), line, x) * 1000000.0F
+        Return clsAsCalc.Sign(e) * ProvidedAt(BarsOf(KantOf(e)), line, x) * 1000000.0F
     End Function
 
     Private Function BarsOf(kant As enumKant) As List(Of clsBendingList.structBar)
@@ -98,7 +94,7 @@ Public Class clsAsBending
         Dim bars As List(Of clsBendingList.structBar) = BarsOf(KantOf(e))
         For Each x In Points(bars, line, True)
             ScrdX.Add(x)
-            AsY.Add(Sign(e) * ProvidedAt(bars, line, x) * 1000000.0F)
+            AsY.Add(clsAsCalc.Sign(e) * ProvidedAt(bars, line, x) * 1000000.0F)
         Next
     End Sub
 
@@ -116,7 +112,7 @@ Public Class clsAsBending
                 a += clsBendingList.Area(b, bBalk)
             End If
         Next
-        Return Sign(e) * a * 1000000.0F
+        Return clsAsCalc.Sign(e) * a * 1000000.0F
     End Function
 
     Private Function Height(line As Integer, x As Single) As Single
@@ -167,7 +163,7 @@ Public Class clsAsBending
             Dim DX As New List(Of Single), DY As New List(Of Single), SX As New List(Of Single), SY As New List(Of Single)
             If c.CurrentReinforcment.Lines.ULSBending.Contains(line) Then c.ULSBending.AlCurve(e, line, DX, DY)
             If c.CurrentReinforcment.Lines.SLSBending.Contains(line) Then c.SLSCrackWidth.AsCalc.Asmm2(e, line, N, SX, SY)
-            Dim diam As Single = If(kant = enumKant.eok, c.DimConcreteULS.AsTop, c.DimConcreteULS.AsBottom).fi
+            Dim diam As Single = c.DimConcreteULS.Bar(e).fi
             Dim nLayer As Integer = If(kant = enumKant.eok, c.DimConcreteULS.Section.nPerLayerTop.num, c.DimConcreteULS.Section.nPerLayerBottom.num)
             For Each b In Cover(line, kant, diam, nLayer, DX, DY, SX, SY)
                 BendingList.Add(b)
