@@ -99,7 +99,7 @@ Public Class clsAsCalc
     End Sub
 
     ''' <summary>Status code of the report column.</summary>
-    Private Function StatusCode(s As Integer) As String
+    Friend Function StatusCode(s As Integer) As String
         If IsSLS Then
             Select Case CType(s, enumSLSStatusCode)
                 Case enumSLSStatusCode.Uncracked : Return "UNC"

@@ -173,7 +173,7 @@ Public Class clsSLSCrackWidth
                         doc.AddRows(1) : doc.AddText(head1) : doc.AddText(head2)
                     End If
                     Dim wkmax As Single = If(env = enumEnvelope.min, sls.wkmaxtop, sls.wkmaxbottom)
-                    Dim szSt As String = If(st = enumSLSStatusCode.Uncracked, "UNC", If(st = enumSLSStatusCode.NoSolution, "NOS", If(st = enumSLSStatusCode.SectionError, "SEC", If(st = enumSLSStatusCode.ToManyLayers, "LAY", "OK"))))
+                    Dim szSt As String = AsCalc.StatusCode(st)
                     doc.AddWrite(New String() {"A", "I4", "1X", "A", "F8.1", "F8.1", "I7", "F7.1", "F6.1", "I5", "F6.3", "F5.2", "F5.2", "1X", "A"},
                         New Object() {clsLines.desc4(line), i + 1, edges(CInt(env)), r.MEd * 1000, r.NEd * 1000, r.As_ * 1000000.0F,
                                       MSPRIK * 1000, SST, SRM * 1000, esmecm * 1000, WK * 1000, wkmax * 1000, szSt})
