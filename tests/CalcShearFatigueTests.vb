@@ -138,15 +138,7 @@ Public Class CalcShearFatigueTests
 
     <Fact>
     Public Sub Recalculate_TwoLineModel_GivesShearAndFatigueResults()
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim c = basSynolorApp.synolorApp.Construction
-        c.omFatigue.Value = True
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory, f As String = Nothing
-        Do While dir IsNot Nothing AndAlso f Is Nothing
-            If File.Exists(Path.Combine(dir, "tests", "data", "twolines.xml")) Then f = Path.Combine(dir, "tests", "data", "twolines.xml")
-            dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Assert.True(c.ReadSectionForceFile(f))
+        Dim c = ModelIOTests.ReadTwoLines(True)
         Assert.True(c.Valid, c.ToolTipMsg)
         Assert.True(c.ULSShear.Valid())
         Assert.True(c.Fatigue.Valid())

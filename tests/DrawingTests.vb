@@ -169,15 +169,6 @@ Public Class DrawingTests
         Assert.Equal(objs.Single(Function(o) o.bGeometri).lxstart + 5 * c.Graphics.XYScaleMain, objs.Single(Function(o) o.Id = 1 AndAlso o.LineColour = enumFarg.eDeepPink).lxstart, 1)
     End Sub
 
-    ' twolines.xml read with fatigue, as Section forces > Read section forces does.
-    Private Shared Function ReadModel() As clsConcreteDesigner
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim c As clsConcreteDesigner = synolorApp.Construction
-        c.omFatigue.Value = True
-        Assert.True(c.ReadSectionForceFile(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "data", "twolines.xml")))
-        Return c
-    End Function
-
     Private Shared Function Drawn(ctl As Control) As Bitmap
         Dim bmp As New Bitmap(ctl.ClientSize.Width, ctl.ClientSize.Height)
         ctl.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
@@ -203,7 +194,7 @@ Public Class DrawingTests
 
     <Fact>
     Public Sub DiagramWindows_DrawTheCurvesOfAReadModel_AndLeaveTheMainViewAsItWas()
-        Dim c = ReadModel()
+        Dim c = ModelIOTests.ReadTwoLines(True)
         Dim main As New List(Of clsDrawObject)
         c.Graphics.CreateMain(enumShowGraphic.exz, 1000, 600, 0, 0, 1, main)
         ' A curve, not only its legend (168 pixels): MEd and As magenta, bars, VEd and Asv blue, Δσs red.
@@ -236,7 +227,7 @@ Public Class DrawingTests
 
     <Fact>
     Public Sub DiagramSettings_AnUntickedCurveLeavesTheWindow()
-        ReadModel()
+        ModelIOTests.ReadTwoLines(True)
         ' Aso brown in the bending window, VRd,c per line red in the shear window; their legends stay.
         For Each w In {Tuple.Create(Of Form, String, Color)(New frmAsDiagram(), "chkShowAso", Color.Brown),
                        Tuple.Create(Of Form, String, Color)(New frmSkjuvning(), "chkSkjuvLinjer", Color.Red)}
@@ -250,7 +241,7 @@ Public Class DrawingTests
 
     <Fact>
     Public Sub CopyToClipboard_HandsOverTheViewAsDrawn()
-        ReadModel()
+        ModelIOTests.ReadTwoLines(True)
         Using frm As New frmAsDiagram()
             Dim drawn = Window(frm)
             frm.MainMenuStrip.Items("mnuCopy").PerformClick()

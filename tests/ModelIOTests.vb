@@ -1,6 +1,6 @@
 ''' <summary>Model IO: result XML and its dialog, force reductions, CSV import, input-file round trip, File > Information, DXF.</summary>
 Public Class ModelIOTests
-    Private Shared Function DataFile(name As String) As String
+    Friend Shared Function DataFile(name As String) As String
         Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
         Do While dir IsNot Nothing
             Dim f As String = Path.Combine(dir, "tests", "data", name)
@@ -10,9 +10,11 @@ Public Class ModelIOTests
         Throw New FileNotFoundException(name)
     End Function
 
-    Private Shared Function ReadTwoLines() As clsConcreteDesigner
+    ''' <summary>twolines.xml read as Section forces > Read section forces does, with fatigue on when asked.</summary>
+    Friend Shared Function ReadTwoLines(Optional fatigue As Boolean = False) As clsConcreteDesigner
         basSynolorApp.synolorApp = New clscaeApp()
         Dim c As clsConcreteDesigner = basSynolorApp.synolorApp.Construction
+        If fatigue Then c.omFatigue.Value = True
         Assert.True(c.ReadSectionForceFile(DataFile("twolines.xml")))
         Return c
     End Function

@@ -58,10 +58,7 @@ Public Class ReportContentTests
 
     <Fact>
     Public Sub Report_PrintsEveryTableAndOnePagePerChosenDiagram_InBothLanguages()
-        basSynolorApp.synolorApp = New clscaeApp()
-        Dim c As clsConcreteDesigner = synolorApp.Construction
-        c.omFatigue.Value = True
-        Assert.True(c.ReadSectionForceFile(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "data", "twolines.xml")))
+        Dim c As clsConcreteDesigner = ModelIOTests.ReadTwoLines(True)
         Assert.True(c.Valid, c.ToolTipMsg)
         ' As Results > Report: the printer's page list, then the preview, which writes the report; its document is printed.
         c.Graphics.Diagram = enumGraphics.ePrinter
