@@ -3,7 +3,7 @@ Imports System.Reflection
 ''' <summary>Framework: value fields, input file, angles, grid and Basic data dialog (never frmMain).</summary>
 Public Class FrameworkTests
 
-    ''' <summary>Closes message boxes, counts them and keeps their texts (Mono's message box holds its text in msgbox_text).</summary>
+    ''' <summary>Closes message boxes (modal forms not of the program), counts them and keeps their texts (Mono's message box holds its text in msgbox_text).</summary>
     Friend Class MessageCloser
         Implements IDisposable
         Private WithEvents m_Timer As New Timer With {.Interval = 100}
@@ -14,7 +14,7 @@ Public Class FrameworkTests
         End Sub
         Private Sub Tick() Handles m_Timer.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If f.Modal Then
+                If f.Modal AndAlso f.GetType().Assembly IsNot GetType(clsfrm).Assembly Then
                     Texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)))
                     f.Close() : Closed += 1
                 End If

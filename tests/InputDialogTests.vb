@@ -31,22 +31,6 @@ Public Class InputDialogTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Closes the next message box from a timer.</summary>
-    Private Shared Function StangMeddelande() As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
-                                       t.Stop()
-                                       f.Close()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     <Fact>
     Public Sub Betong_WritesClassEdgesDiameterAndCover_AndRefusesCoverOutOfRange()
         Dim c As clsConcreteDesigner = NyModell()
@@ -60,7 +44,7 @@ Public Class InputDialogTests
         Skriv(dlg, "edtDiameterOk", "25")
         Skriv(dlg, "edtTackskiktOk", "55")
         Dim fore As Single = c.DimConcreteULS.Section.cStirrup.num
-        Dim t As Timer = StangMeddelande()
+        Dim t As New FrameworkTests.MessageCloser()
         Skriv(dlg, "edtTackskiktByg", "500")
         t.Dispose()
         Assert.Equal(fore, c.DimConcreteULS.Section.cStirrup.num)
@@ -142,7 +126,7 @@ Public Class InputDialogTests
         Skriv(dlg, "edtZetaUk", "1.3")
         Skriv(dlg, "edtLambdaS", "1.2")
         Skriv(dlg, "edtAntalCykler", "2000000")
-        Dim t As Timer = StangMeddelande()
+        Dim t As New FrameworkTests.MessageCloser()
         Skriv(dlg, "edtAlfacc", "2")
         t.Dispose()
         Skriv(dlg, "edtAlfacc", "1")

@@ -35,18 +35,6 @@ Public Class ReinforcementTests
         DirectCast(dlg.Controls.Find(namn, True)(0), Button).PerformClick()
     End Sub
 
-    ''' <summary>Closes the refusal messages (modal forms not of the program) until disposed.</summary>
-    Private Shared Function Meddelanden() As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If f.Modal AndAlso f.GetType().Assembly IsNot GetType(dlgBygel).Assembly Then f.Close()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     ''' <summary>Once the program shows its dialog T, act fills it and presses.</summary>
     Private Shared Sub Sedan(Of T As Form)(act As Action(Of T))
         Dim tm As New Timer With {.Interval = 100}
@@ -155,7 +143,7 @@ Public Class ReinforcementTests
     Public Sub BendingReinforcement_AddChangeRemove_ListAndWeightFollow()
         Dim c As clsConcreteDesigner = NyModell()
         Dim lista As clsBendingList = c.CurrentReinforcment.AsBending.BendingList
-        Using m As Timer = Meddelanden(), dlg As New dlgAsBojning()
+        Using m As New FrameworkTests.MessageCloser(), dlg As New dlgAsBojning()
             dlg.AsBending = c.CurrentReinforcment.AsBending
             Visa(dlg)
             Dim lst As ListBox = DirectCast(dlg.Controls.Find("lstJarn", True)(0), ListBox)
@@ -242,7 +230,7 @@ Public Class ReinforcementTests
         ' After a stored change of zone 1 as it is, Add: an empty count of legs is refused and the dialog stays
         ' open; closed by X then, it adds no zone.
         ' Removing zone 1 moves zone 2 down to id 1.
-        Dim m As Timer = Meddelanden()
+        Dim m As New FrameworkTests.MessageCloser()
         Using dlg As New dlgAsSkjuvning()
             dlg.AsSkjuvning = ash
             Visa(dlg)
